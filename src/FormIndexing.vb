@@ -1,6 +1,5 @@
 Imports System.Data.OleDb
 Public Class FormIndexing
-   Dim tb() As MaskedTextBox
    Dim lbl() As Label
    Dim ck() As CheckBox
    ''' <summary>

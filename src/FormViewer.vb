@@ -49,6 +49,8 @@ Public Class FormViewer
     ''' </summary>
     Public Sub openfile(ByVal filename As String)
 
+        ' System.Drawing opens the file itself, so a path joined with "\" is made native first.
+        filename = filename.Replace("\"c, Path.DirectorySeparatorChar)
         openfilename = filename
         nrpages = 1
 
@@ -284,6 +286,13 @@ Public Class FormViewer
                 End If
             End If
         End If
+
+    End Sub
+
+    Private Sub PictureBox1_MouseDown(sender As Object, e As MouseEventArgs)
+
+        ' Panning in MouseMove measures the drag from this point.
+        startpoint = e.Location
 
     End Sub
 
