@@ -111,7 +111,7 @@ Module Module1
     ''' <summary>
     ''' Opens the database named by xmlsetupfile: reads the setup elements, reads the table's
     ''' columns and splits the specs by column. The screens built for the previous table are
-    ''' dropped, so each is built again for this one.
+    ''' dropped, so each is built again for this one. Operations and Setup need an open database.
     ''' </summary>
     Public Function opendatabase_init() As Boolean
         If Not frmSearch Is Nothing Then frmSearch.Dispose()
@@ -187,6 +187,7 @@ Module Module1
                 FormMDI.ToolStripStatusLabel1.Text = "Database link: " & xmlsetupfile
             End If
             FormMDI.ButtonMenuOpt.Enabled = True
+            FormMDI.SetupToolStripMenuItem.Enabled = True
             Return True
         Catch ex As Exception
             Try
@@ -197,6 +198,7 @@ Module Module1
             databaseopened = False
             FormMDI.LabelDatabase.Text = "Select database"
             FormMDI.ButtonMenuOpt.Enabled = False
+            FormMDI.SetupToolStripMenuItem.Enabled = False
             MessageBox.Show("Cannot open the database of " & xmlsetupfile & vbCrLf & vbCrLf & ex.Message, "Database", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try

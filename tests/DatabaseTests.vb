@@ -14,6 +14,7 @@ Public Class DatabaseTests
                    Assert.Equal(0, Id_index)
                    Assert.Equal(1, IMG_index)
                    Assert.True(Main.ButtonMenuOpt.Enabled)
+                   Assert.True(Main.SetupToolStripMenuItem.Enabled)
                End Sub)
     End Sub
 
