@@ -865,6 +865,8 @@ Public Class FormMDI
                 IO.File.Copy(sdb, tempfolder & "\Tutorial.mdb")
                 IO.File.Copy(str2, tempfolder & "\Tutorial.xml")
                 str2 = tempfolder & "\Tutorial.xml"
+                ' The shipped setup file names the copy's folder as |DataDirectory|.
+                IO.File.WriteAllText(str2, IO.File.ReadAllText(str2).Replace("|DataDirectory|", tempfolder))
                 xmlsetupfile = str2
             Catch ex As Exception
                 MessageBox.Show("Error copying the tutorial database", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
