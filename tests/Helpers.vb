@@ -14,6 +14,8 @@ Public Module UI
     Private uiThread As Thread
     Private WithEvents watcher As System.Windows.Forms.Timer
     Private ReadOnly answers As New Queue(Of Object)
+    ' Windows being answered; an answer may open another one, which the next tick answers.
+    Private ReadOnly answering As New HashSet(Of Form)
 
     ''' <summary>
     ''' Caption and text of each modal window answered, in order.
@@ -94,29 +96,36 @@ Public Module UI
     End Function
 
     Private Sub watcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles watcher.Tick
-        Dim modal As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        Dim modal As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not answering.Contains(f))
         If modal Is Nothing Then Exit Sub
-        watcher.Stop()
-        Try
-            Dim field As FieldInfo = modal.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-            Dim text As String = If(field Is Nothing, String.Join(" ", controls(modal).OfType(Of Label).Select(Function(l) l.Text)), CStr(field.GetValue(modal)))
-            Said.Add(modal.Text & ": " & text)
-            Dim reply As Object = If(answers.Count > 0, answers.Dequeue(), Nothing)
-            Dim buttons As List(Of Button) = controls(modal).OfType(Of Button).Where(Function(b) b.Visible).ToList()
-            If TypeOf reply Is Action(Of Form) Then
-                CType(reply, Action(Of Form))(modal)
-            ElseIf reply Is Nothing Then
-                If buttons.Count > 0 AndAlso field IsNot Nothing Then buttons(0).PerformClick() Else modal.Close()
-            ElseIf buttons.Exists(Function(b) b.Text = CStr(reply)) Then
-                buttons.First(Function(b) b.Text = CStr(reply)).PerformClick()
-            Else
-                Dim box As Control = controls(modal).FirstOrDefault(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle <> ComboBoxStyle.DropDownList))
-                box.Text = CStr(reply)
-                buttons.First(Function(b) b.Text = "OK" OrElse b.Text = "Open" OrElse b.Text = "Save").PerformClick()
-            End If
-        Finally
-            watcher.Start()
-        End Try
+        answering.Add(modal)
+        Dim field As FieldInfo = modal.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+        Dim text As String = If(field Is Nothing, String.Join(" ", controls(modal).OfType(Of Label).Select(Function(l) l.Text)), CStr(field.GetValue(modal)))
+        Said.Add(modal.Text & ": " & text)
+        Dim reply As Object = If(answers.Count > 0, answers.Dequeue(), Nothing)
+        ' The answer runs after this tick, so that the timer ticks for a window it opens.
+        modal.BeginInvoke(New Action(Sub()
+                                         Try
+                                             answer(modal, reply, field IsNot Nothing)
+                                         Finally
+                                             answering.Remove(modal)
+                                         End Try
+                                     End Sub))
+    End Sub
+
+    Private Sub answer(ByVal modal As Form, ByVal reply As Object, ByVal isMessageBox As Boolean)
+        Dim buttons As List(Of Button) = controls(modal).OfType(Of Button).Where(Function(b) b.Visible).ToList()
+        If TypeOf reply Is Action(Of Form) Then
+            CType(reply, Action(Of Form))(modal)
+        ElseIf reply Is Nothing Then
+            If buttons.Count > 0 AndAlso isMessageBox Then buttons(0).PerformClick() Else modal.Close()
+        ElseIf buttons.Exists(Function(b) b.Text = CStr(reply)) Then
+            buttons.First(Function(b) b.Text = CStr(reply)).PerformClick()
+        Else
+            Dim box As Control = controls(modal).FirstOrDefault(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle <> ComboBoxStyle.DropDownList))
+            box.Text = CStr(reply)
+            buttons.First(Function(b) b.Text = "OK" OrElse b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+        End If
     End Sub
 
     Private Function controls(ByVal parent As Control) As IEnumerable(Of Control)

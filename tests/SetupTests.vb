@@ -1,0 +1,91 @@
+Public Class SetupTests
+
+    ''' <summary>
+    ''' The editors of one column's row on the setup screen: pattern, mask, default, block, list.
+    ''' </summary>
+    Private Function row(ByVal column As Integer) As Control()
+        ' Panel1 holds five header labels, then seven controls a column: number, name and the five.
+        Return frmSetup.Panel1.Controls.Cast(Of Control)().Skip(5 + column * 7 + 2).Take(5).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub SaveWritesTheSpecsAndReopens()
+        UI.Run(Sub()
+                   Dim xml As String = NewDatabase("setup")
+                   Dim text As String = IO.File.ReadAllText(xml).Replace("<Mask />", "<Mask>;;;;;00/00/0000</Mask>").Replace("<DirSubstitution />", "<DirSubstitution>D:\Scans\</DirSubstitution>")
+                   IO.File.WriteAllText(xml, text)
+                   opendatabase_init()
+                   Main.SetupToolStripMenuItem.PerformClick()
+                   Assert.Equal("00/00/0000", row(5)(1).Text)
+                   Assert.Equal("D:\Scans\", frmSetup.TextBoxDirSubstitution.Text)
+                   Assert.Equal("DOC", frmSetup.ComboBoxImgField.SelectedItem)
+
+                   row(2)(0).Text = "##*"
+                   row(3)(2).Text = "TODAY"
+                   CType(row(4)(3), CheckBox).Checked = True
+                   row(2)(4).Text = "A|B"
+                   row(5)(1).Text = ""
+                   frmSetup.TextBoxSearchLineup.Text = "3|4"
+                   frmSetup.TextBoxQueryLineup.Text = "3*|3"
+                   frmSetup.ComboxOrderby.SelectedItem = "Title DESC"
+                   UI.Answer(xml)
+                   frmSetup.ButtonSave.PerformClick()
+                   Assert.Null(frmSetup)
+                   Assert.Equal({"", "", "##*", "", "", "", ""}, pattern)
+                   Assert.Equal({"", "", "", "TODAY", "", "", ""}, defaults)
+                   Assert.True(blocked(4))
+                   Assert.Equal(";;A|B;;;;", listspecs)
+                   Assert.Equal("", mask(5))
+                   Assert.Equal("3|4", searchfields)
+                   Assert.Equal("3*|3", queryfields)
+                   Assert.Equal("Title DESC", orderby)
+                   Assert.Equal("D:\Scans\", DirSubstitution)
+
+                   ' The archive fields take the new specs; Setup opens again.
+                   Main.ButtonMenuArchive.PerformClick()
+                   Assert.Equal(Now.ToShortDateString, tb(3).Text)
+                   Assert.Equal("", tb(5).Mask)
+                   Main.SetupToolStripMenuItem.PerformClick()
+                   Assert.Equal("##*", row(2)(0).Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LineupsAndDirSubstitutionAreChecked()
+        UI.Run(Sub()
+                   NewDatabase("lineups")
+                   Main.SetupToolStripMenuItem.PerformClick()
+                   Dim leave = Sub(box As TextBox, value As String)
+                                   box.Text = value
+                                   box.Focus()
+                                   frmSetup.TextBoxDirSubstitution.Focus()
+                               End Sub
+                   leave(frmSetup.TextBoxSearchLineup, "1|2|3|4|5")
+                   leave(frmSetup.TextBoxSearchLineup, "1|3|1")
+                   leave(frmSetup.TextBoxSearchLineup, "2|9")
+                   leave(frmSetup.TextBoxSearchLineup, "2|3*")
+                   frmSetup.TextBoxSearchLineup.Text = ""
+                   leave(frmSetup.TextBoxQueryLineup, "2|3*|3")
+                   leave(frmSetup.TextBoxQueryLineup, "0|1")
+                   frmSetup.TextBoxQueryLineup.Text = ""
+                   Assert.Equal({"Fields lineup: Error:  Number of items must not exceed four (4).",
+                                 "Fields lineup: Error: Duplicate field number",
+                                 "Fields lineup: Error:  Incompatible row number",
+                                 "Fields lineup: Error:  Incompatible row number",
+                                 "Fields lineup: Error:  Incompatible row number"}, Said)
+
+                   frmSetup.TextBoxDirSubstitution.Text = "D:\Scans"
+                   frmSetup.ButtonSave.PerformClick()
+                   Assert.True(Saw("Dir substitution string must end with a  '\'"))
+                   Assert.NotNull(frmSetup)
+
+                   row(2)(0).Text = "##"
+                   frmSetup.Button1.PerformClick()
+                   Assert.Equal("", row(2)(0).Text)
+                   frmSetup.ButtonClose.PerformClick()
+                   Assert.Null(frmSetup)
+                   Assert.True(databaseopened)
+               End Sub)
+    End Sub
+
+End Class
