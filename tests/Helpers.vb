@@ -170,4 +170,17 @@ Public Module Databases
         Return IO.Path.ChangeExtension(file, ".xml")
     End Function
 
+    ''' <summary>
+    ''' The first value that a query on the open database gives.
+    ''' </summary>
+    Public Function Scalar(ByVal sql As String) As Object
+        Dim c As New System.Data.OleDb.OleDbConnection(connectionstring)
+        c.Open()
+        Try
+            Return New System.Data.OleDb.OleDbCommand(sql, c).ExecuteScalar()
+        Finally
+            c.Close()
+        End Try
+    End Function
+
 End Module
