@@ -638,7 +638,7 @@ Public Class FormSearch
                     img = DirSubstitution & Path.GetFileName(IMG_value)
                     If File.Exists(img) = True Then mm = img
                 Else
-                    mm = IMG_value
+                    If File.Exists(IMG_value) = True Then mm = IMG_value
                 End If
                 If File.Exists(mm) = False Then
                     Dim drvarr() As String = Directory.GetLogicalDrives()
