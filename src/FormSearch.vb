@@ -874,6 +874,7 @@ Public Class FormSearch
         Catch EX As Exception
 
             MessageBox.Show(EX.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         Me.DataGridView1.DataSource = tb_query
