@@ -857,7 +857,6 @@ Public Class FormSearch
     Public Sub finalizesearch()
         Try
             Me.DataGridView1.DataSource = Nothing
-            Me.DataGridView1.Refresh()
         Catch EX As Exception
         End Try
 
