@@ -638,7 +638,7 @@ Public Class FormSearch
                     img = DirSubstitution & Path.GetFileName(IMG_value)
                     If File.Exists(img) = True Then mm = img
                 Else
-                    mm = IMG_value
+                    If File.Exists(IMG_value) = True Then mm = IMG_value
                 End If
                 If File.Exists(mm) = False Then
                     Dim drvarr() As String = Directory.GetLogicalDrives()
@@ -857,7 +857,6 @@ Public Class FormSearch
     Public Sub finalizesearch()
         Try
             Me.DataGridView1.DataSource = Nothing
-            Me.DataGridView1.Refresh()
         Catch EX As Exception
         End Try
 
@@ -874,6 +873,7 @@ Public Class FormSearch
         Catch EX As Exception
 
             MessageBox.Show(EX.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         Me.DataGridView1.DataSource = tb_query
