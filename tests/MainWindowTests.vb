@@ -73,4 +73,41 @@ Public Class MainWindowTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AboutAndRegisterKeepTheDemoWithoutAValidCode()
+        UI.Run(Sub()
+                   Main.SboutToolStripMenuItem.PerformClick()
+                   Assert.True(Saw("Version " & Application.ProductVersion))
+                   Assert.True(Saw("DEMO VERSION"))
+
+                   UI.Answer("abcdefgh1234-xyz", "OK")
+                   Main.RegisterToolStripMenuItem1.PerformClick()
+                   Assert.True(Saw("The program must be restarted"))
+                   Assert.Contains("<Lic>ABCDEFGH1234-XYZ</Lic>", IO.File.ReadAllText(setup3))
+                   ' The next start checks the code's layout: a wrong one reverts to demo with its message.
+                   Dim window As New FormMDI
+                   window.Show()
+                   Assert.True(Saw("You have entered an incorrect license code. System reverts back to Demo mode**."))
+                   Assert.True(demoversion)
+                   window.Dispose()
+
+                   UI.Answer("short")
+                   Main.RegisterToolStripMenuItem1.PerformClick()
+                   Said.Clear()
+                   window = New FormMDI
+                   window.Show()
+                   Assert.Empty(Said)
+                   Assert.True(demoversion)
+                   window.Dispose()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HelpSaysWhereToGetTheMissingUserGuide()
+        UI.Run(Sub()
+                   Main.HelpToolStripMenuItem2.PerformClick()
+                   Assert.True(Saw("UserGuide_Infothek_Jet.pdf file, or a PDF viewer is not available. Please download the file from"))
+               End Sub)
+    End Sub
+
 End Class

@@ -88,4 +88,56 @@ Public Class SetupTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ChangeConnectionStringRewritesTheChosenFile()
+        UI.Run(Sub()
+                   Dim xml As String = NewDatabase("moved")
+                   IO.File.WriteAllText(xml, IO.File.ReadAllText(xml).Replace("<OrderBy />", "<OrderBy>Title</OrderBy>"))
+                   Dim moved As String = IO.Path.Combine(UI.Folder, "elsewhere.mdb")
+                   IO.File.Copy(IO.Path.ChangeExtension(xml, ".mdb"), moved)
+                   Dim fix = Sub(connection As String)
+                                 UI.Answer(New Action(Of Form)(Sub(f)
+                                                                   CType(f, FormFixXML).TextBoxConnectionString.Text = connection
+                                                                   CType(f, FormFixXML).ButtonOK.PerformClick()
+                                                                   If f.Visible Then CType(f, FormFixXML).ButtonCancel.PerformClick()
+                                                               End Sub))
+                             End Sub
+                   UI.Answer("Yes", xml)
+                   fix("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=xxxxxxxx;Persist Security Info=False")
+                   Main.ChangeConnectionStringToolStripMenuItem.PerformClick()
+                   UI.Answer("Yes", xml)
+                   fix("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & UI.Folder & "/none.mdb")
+                   Main.ChangeConnectionStringToolStripMenuItem.PerformClick()
+                   Assert.True(Saw("Please change the 'xxxxxxx' in the connection string"))
+                   Assert.True(Saw("none.mdb databasefile does not exist"))
+                   Assert.DoesNotContain("elsewhere", IO.File.ReadAllText(xml))
+
+                   UI.Answer("Yes", xml)
+                   fix("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & moved & ";Persist Security Info=False")
+                   Main.ChangeConnectionStringToolStripMenuItem.PerformClick()
+                   Assert.True(Saw("Connection string: Done"))
+                   Dim text As String = IO.File.ReadAllText(xml)
+                   Assert.Contains("Data Source=" & moved & ";", text)
+                   Assert.Contains("<Tablename>Docs</Tablename>", text)
+                   Assert.Contains("<OrderBy>Title</OrderBy>", text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BlankXmlFileFindsTheTableName()
+        UI.Run(Sub()
+                   Dim mdb As String = IO.Path.ChangeExtension(NewDatabase("blank"), ".mdb")
+                   Dim xml As String = IO.Path.Combine(UI.Folder, "blank2.xml")
+                   Dim table As String = ""
+                   UI.Answer("Yes", mdb, New Action(Of Form)(Sub(f)
+                                                                 table = CType(f, FormFixXML).TextBoxTablename.Text
+                                                                 CType(f, FormFixXML).ButtonOK.PerformClick()
+                                                             End Sub), xml)
+                   Main.CreateBlankXMLFileToolStripMenuItem.PerformClick()
+                   Assert.Equal("Docs", table)
+                   Assert.True(Saw("Connection string: Done"))
+                   Assert.Contains("<Connection>Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb & ";Persist Security Info=False</Connection><Tablename>Docs</Tablename></Setup>", IO.File.ReadAllText(xml))
+               End Sub)
+    End Sub
+
 End Class
