@@ -264,19 +264,9 @@ Namespace Global.System.Data.OleDb
             Dim types(n - 1) As Type
             Dim lengths(n - 1) As Integer
             Dim autos(n - 1) As Boolean
-            Dim used As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
             For i As Integer = 0 To n - 1
-                ' A repeated name gets a number, as ADO.NET does (a, a1, a2).
-                Dim name As String = rd.GetName(i)
-                If name = "" Then name = "Expr" & (1000 + i)
-                Dim candidate As String = name
-                Dim k As Integer = 0
-                While used.Contains(candidate)
-                    k += 1
-                    candidate = name & k
-                End While
-                used.Add(candidate)
-                names(i) = candidate
+                names(i) = rd.GetName(i)
+                If names(i) = "" Then names(i) = "Expr" & (1000 + i)
                 types(i) = JetSql.JetType(rd.GetDataTypeName(i), lengths(i), autos(i))
             Next
 
@@ -390,10 +380,9 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ''' <summary>
-        ''' Jet SQL to SQLite, outside '...' literals and [...] names: "..." literals become '...',
-        ''' #date# the stored date text, True/False 1/0, ? the parameters @p0, @p1, ..., &amp; ||,
+        ''' Jet SQL to SQLite, outside '...' literals and [...] names: #date# the stored date text, True/False 1/0, ? the parameters @p0, @p1, ..., &amp; ||,
         ''' =&gt; and =&lt; &gt;= and &lt;=, @@IDENTITY last_insert_rowid(), SELECT TOP n a LIMIT n,
-        ''' and in CREATE TABLE and ALTER TABLE ... ADD the Jet column types.
+        ''' and in CREATE TABLE the Jet column types.
         ''' </summary>
         Friend Shared Function Translate(ByVal sql As String, ByRef paramCount As Integer) As String
             Dim sb As New StringBuilder()
@@ -408,11 +397,6 @@ Namespace Global.System.Data.OleDb
                 If c = "'"c Then
                     Dim j As Integer = QuoteEnd(sql, i)
                     sb.Append(sql, i, j - i)
-                    i = j
-                ElseIf c = """"c Then
-                    Dim j As Integer = QuoteEnd(sql, i)
-                    Dim inner As String = sql.Substring(i + 1, Math.Max(0, j - i - 2)).Replace("""""", """")
-                    sb.Append("'").Append(inner.Replace("'", "''")).Append("'")
                     i = j
                 ElseIf c = "["c Then
                     Dim j As Integer = sql.IndexOf("]"c, i)
@@ -540,8 +524,6 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Private Shared Function TranslateDdl(ByVal sql As String) As String
-            Dim alter As Match = Regex.Match(sql, "^(\s*ALTER\s+TABLE\s+(?:\[[^\]]*\]|\S+)\s+ADD\s+(?:COLUMN\s+)?)(.*)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
-            If alter.Success Then Return alter.Groups(1).Value & ColumnDefinition(alter.Groups(2).Value)
             If Not Regex.IsMatch(sql, "^\s*CREATE\s+TABLE\s", RegexOptions.IgnoreCase) Then Return sql
 
             ' The first ( that is not part of a [name] opens the column list.
@@ -571,6 +553,7 @@ Namespace Global.System.Data.OleDb
         ''' One "name TYPE(size) rest" column definition: COUNTER becomes SQLite's rowid alias,
         ''' INTEGER becomes LONG (a declared INTEGER then always means COUNTER), MEMO and a TEXT
         ''' without size LONGTEXT (text affinity), and text columns compare without case, as in Jet.
+        ''' The other Jet types keep their names, which JetType reads back.
         ''' </summary>
         Private Shared Function ColumnDefinition(ByVal def As String) As String
             Dim m As Match = Regex.Match(def, "^(\s*(?:\[[^\]]*\]|\w+)\s+)(\w+)(\s*\([^)]*\))?(.*)$", RegexOptions.Singleline)
@@ -584,17 +567,15 @@ Namespace Global.System.Data.OleDb
                     Return def
             End Select
             Select Case type.ToUpperInvariant()
-                Case "COUNTER", "AUTOINCREMENT", "IDENTITY"
+                Case "COUNTER"
                     rest = Regex.Replace(rest, "\bPRIMARY\s+KEY\b", "", RegexOptions.IgnoreCase)
                     Return name & "INTEGER PRIMARY KEY AUTOINCREMENT" & rest
-                Case "INTEGER", "INT", "INTEGER4"
+                Case "INTEGER"
                     Return name & "LONG" & rest
-                Case "MEMO", "NOTE", "LONGTEXT", "LONGCHAR", "NTEXT"
+                Case "MEMO"
                     Return name & "LONGTEXT COLLATE NOCASE" & rest
                 Case "TEXT"
                     If size = "" Then Return name & "LONGTEXT COLLATE NOCASE" & rest
-                    Return name & type & size & " COLLATE NOCASE" & rest
-                Case "CHAR", "VARCHAR", "NVARCHAR", "NCHAR", "CHARACTER", "STRING", "ALPHANUMERIC"
                     Return name & type & size & " COLLATE NOCASE" & rest
             End Select
             Return def
@@ -617,35 +598,25 @@ Namespace Global.System.Data.OleDb
                 name = name.Substring(0, p).Trim
             End If
             Select Case name
-                Case ""
-                    Return Nothing
-                Case "TEXT", "CHAR", "VARCHAR", "NVARCHAR", "NCHAR", "CHARACTER", "STRING", "ALPHANUMERIC"
+                Case "TEXT"
                     maxLength = If(size > 0, size, 255)
                     Return GetType(String)
-                Case "MEMO", "NOTE", "LONGTEXT", "LONGCHAR", "NTEXT", "CLOB"
+                Case "LONGTEXT"
                     maxLength = MemoLength
                     Return GetType(String)
-                Case "INTEGER", "COUNTER", "AUTOINCREMENT", "IDENTITY"
+                Case "INTEGER"
                     autoIncrement = True
                     Return GetType(Integer)
-                Case "LONG", "INT", "INTEGER4"
+                Case "LONG"
                     Return GetType(Integer)
-                Case "SHORT", "SMALLINT", "INTEGER2"
-                    Return GetType(Short)
-                Case "BYTE", "TINYINT", "INTEGER1"
-                    Return GetType(Byte)
-                Case "SINGLE", "REAL", "FLOAT4", "IEEESINGLE"
+                Case "SINGLE"
                     Return GetType(Single)
-                Case "DOUBLE", "FLOAT", "FLOAT8", "NUMBER", "IEEEDOUBLE"
+                Case "DOUBLE"
                     Return GetType(Double)
-                Case "CURRENCY", "MONEY", "DECIMAL", "NUMERIC"
-                    Return GetType(Decimal)
-                Case "DATETIME", "DATE", "TIME", "TIMESTAMP"
+                Case "DATETIME"
                     Return GetType(DateTime)
-                Case "BIT", "YESNO", "LOGICAL", "LOGICAL1", "BOOLEAN"
+                Case "BIT", "YESNO"
                     Return GetType(Boolean)
-                Case "BINARY", "VARBINARY", "LONGBINARY", "BLOB", "IMAGE", "OLEOBJECT", "GENERAL"
-                    Return GetType(Byte())
             End Select
             Return Nothing
         End Function
@@ -659,10 +630,7 @@ Namespace Global.System.Data.OleDb
             If TypeOf value Is DateTime Then Return DateText(CDate(value))
             If TypeOf value Is Boolean Then Return If(CBool(value), 1L, 0L)
             If TypeOf value Is Single Then Return Double.Parse(CSng(value).ToString("R", Inv), Inv)
-            If TypeOf value Is Decimal Then Return Convert.ToDouble(value)
-            If TypeOf value Is String OrElse TypeOf value Is Byte() OrElse TypeOf value Is Double Then Return value
-            If TypeOf value Is Integer OrElse TypeOf value Is Long OrElse TypeOf value Is Short OrElse TypeOf value Is Byte Then Return value
-            Return Convert.ToString(value, Inv)
+            Return value
         End Function
 
         ''' <summary>
@@ -705,7 +673,7 @@ Namespace Global.System.Data.OleDb
                 If Not TypeOf values(k) Is String OrElse columns(k) Is Nothing OrElse Not declared.TryGetValue(columns(k), decl) Then Continue For
                 Dim maxLength As Integer, autoIncrement As Boolean
                 Dim type As Type = JetType(decl, maxLength, autoIncrement)
-                If type Is Nothing OrElse type Is GetType(String) OrElse type Is GetType(Byte()) Then Continue For
+                If type Is Nothing OrElse type Is GetType(String) Then Continue For
                 Dim s As String = CStr(values(k)).Trim
                 If s = "" Then
                     values(k) = DBNull.Value

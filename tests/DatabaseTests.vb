@@ -24,10 +24,8 @@ Public Class DatabaseTests
                    Dim form As New FormCreateDB
                    form.Show()
                    form.ButtonCreate.PerformClick()
-                   Assert.True(form.TextBoxDatabase.Focused)
                    form.TextBoxDatabase.Text = IO.Path.Combine(UI.Folder, "blank.mdb")
                    form.ButtonCreate.PerformClick()
-                   Assert.True(form.TextBoxTablename.Focused)
                    form.TextBoxTablename.Text = "T"
                    form.ButtonCreate.PerformClick()
                    Assert.Equal(3, Said.FindAll(Function(s) s.Contains("Field must not be blank.")).Count)

@@ -146,6 +146,8 @@ Public Module Databases
     ''' </summary>
     Public Function NewDatabase(ByVal name As String, ByVal ParamArray rows()() As Object) As String
         Dim file As String = IO.Path.Combine(UI.Folder, name & ".mdb")
+        ' A test of another class may have used the name.
+        IO.File.Delete(file)
         Dim form As New FormCreateDB
         form.Show()
         form.TextBoxDatabase.Text = file

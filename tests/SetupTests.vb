@@ -126,7 +126,7 @@ Public Class SetupTests
     <Fact>
     Public Sub BlankXmlFileFindsTheTableName()
         UI.Run(Sub()
-                   Dim mdb As String = IO.Path.ChangeExtension(NewDatabase("blank"), ".mdb")
+                   Dim mdb As String = IO.Path.ChangeExtension(NewDatabase("blankxml"), ".mdb")
                    Dim xml As String = IO.Path.Combine(UI.Folder, "blank2.xml")
                    Dim table As String = ""
                    UI.Answer("Yes", mdb, New Action(Of Form)(Sub(f)
