@@ -66,8 +66,9 @@ Public Class FormViewer
         Try
             refreshonoff = False
 
-            ' Only the first three bytes are read, to pick the decoder.
-            Dim fstream As New System.IO.FileStream(filename, System.IO.FileMode.Open)
+            ' Only the first three bytes are read, to pick the decoder. Read-only and shared, since
+            ' bitmapStream may still hold the same file open.
+            Dim fstream As New System.IO.FileStream(filename, System.IO.FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
             Dim BR As BinaryReader = New BinaryReader(fstream)
             Dim ascii As System.Text.Encoding = System.Text.Encoding.ASCII
             Dim fheadertest As String
