@@ -1147,8 +1147,9 @@ Public Class FormIndexing
             If st1.Trim <> "" Then
                verificationstring = st1
                ' The clipboard is cleared when it holds the first entry, so the confirming entry
-               ' has to be typed rather than pasted.
-               If Clipboard.GetDataObject.GetData(DataFormats.Text) = verificationstring Then
+               ' has to be typed rather than pasted. GetText gives "" for an empty clipboard, where
+               ' Mono's GetDataObject gives Nothing.
+               If Clipboard.GetText() = verificationstring Then
                   Clipboard.Clear()
                End If
                Dim st2 As String = InputBox("For verification, enter same data again.", "Input", "", pt.X, pt.Y)
@@ -1156,14 +1157,14 @@ Public Class FormIndexing
                   If st2 = verificationstring Then
                      tb(currenttextbox).Text = verificationstring
                   Else
-                     If Clipboard.GetDataObject.GetData(DataFormats.Text) = verificationstring Then
+                     If Clipboard.GetText() = verificationstring Then
                         Clipboard.Clear()
                      End If
                      verificationstring = ""
                      Dim st1a As String = InputBox("Incorrect input, try again. " & s1, "Input", "", pt.X, pt.Y)
                      If st1a.Trim <> "" Then
                         verificationstring = st1a
-                        If Clipboard.GetDataObject.GetData(DataFormats.Text) = verificationstring Then
+                        If Clipboard.GetText() = verificationstring Then
                            Clipboard.Clear()
                         End If
                         Dim st2a As String = InputBox("For verification, enter same data again.", "Input", "", pt.X, pt.Y)

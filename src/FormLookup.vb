@@ -128,15 +128,17 @@ Public Class FormLookup
             End Try
 
         Catch ex As Exception
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         End Try
-        Me.Hide()
+        ' Setting DialogResult hides the modal form as Hide does; under Mono, Hide left the
+        ' other windows disabled.
+        Me.DialogResult = DialogResult.OK
     End Sub
     Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
 
     End Sub
     Private Sub ButtonClose_Click(sender As Object, e As System.EventArgs) Handles ButtonClose.Click
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub Button1_Click_1(sender As Object, e As System.EventArgs) Handles Button1.Click
