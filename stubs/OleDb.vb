@@ -685,7 +685,8 @@ Namespace Global.System.Data.OleDb
             Else
                 Dim t As Match = Regex.Match(sql, "\b(?:FROM|UPDATE|INTO)\s+(\[[^\]]+\]|\w+)", RegexOptions.IgnoreCase)
                 If t.Success Then table = t.Groups(1).Value
-                For Each pm As Match In Regex.Matches(sql, "(\[[^\]]+\]|\w+)\s*(?:=|<>|<=|>=|<|>|\bNOT\s+LIKE\b|\bLIKE\b)\s*@p(\d+)\b", RegexOptions.IgnoreCase)
+                ' A LIKE pattern stays text, as Jet compares a number or date with LIKE as text.
+                For Each pm As Match In Regex.Matches(sql, "(\[[^\]]+\]|\w+)\s*(?:=|<>|<=|>=|<|>)\s*@p(\d+)\b", RegexOptions.IgnoreCase)
                     columns(CInt(pm.Groups(2).Value)) = Unbracket(pm.Groups(1).Value)
                 Next
             End If

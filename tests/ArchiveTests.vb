@@ -42,6 +42,26 @@ Public Class ArchiveTests
     End Sub
 
     ''' <summary>
+    ''' Runs the answer to a dialog, closing the message boxes it raises meanwhile (noted in Said),
+    ''' which the shared helper answers only between answers.
+    ''' </summary>
+    Private Sub Nested(ByVal work As Action)
+        Dim guard As New Timer With {.Interval = 100}
+        AddHandler guard.Tick, Sub()
+                                   Dim box As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal AndAlso o.Visible AndAlso o.GetType().Name = "MessageBoxForm")
+                                   If box Is Nothing Then Exit Sub
+                                   Said.Add(box.Text & ": " & CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)))
+                                   box.Close()
+                               End Sub
+        guard.Start()
+        Try
+            work()
+        Finally
+            guard.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Picks a file in Mono's file dialog once it has made the thumbnails of the images in its
     ''' folder: its thumbnail thread deadlocks with an Open clicked while it runs.
     ''' </summary>
@@ -60,7 +80,7 @@ Public Class ArchiveTests
                                                     End Sub
                    walk(d)
                    all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = file
-                   all.OfType(Of Button).First(Function(c) c.Text = "Open").PerformClick()
+                   Nested(AddressOf all.OfType(Of Button).First(Function(c) c.Text = "Open").PerformClick)
                End Sub
     End Function
 
@@ -259,22 +279,28 @@ Public Class ArchiveTests
     <Fact>
     Public Sub LooksUpAnotherDatabaseAndFillsTheField()
         UI.Run(Sub()
-                   Dim other As String = NewDatabase("source", New Object() {"s.tif", "Annual report", 3, 1, Nothing, False}, New Object() {"t.tif", "Budget", 4, 1, Nothing, False})
+                   Dim other As String = NewDatabase("source", New Object() {"s.tif", "Annual report", 12, 1, #3/4/2026#, False}, New Object() {"t.tif", "Budget", 4, 1, Nothing, False})
                    Dim f As FormIndexing = ArchiveScreen("lookup")
-                   Dim found As Integer = -1
+                   Dim found As New List(Of String)
                    tb(2).Focus()
-                   UI.Answer(other, New Action(Of Form)(Sub(d)
-                                                            Dim l As FormLookup = CType(d, FormLookup)
-                                                            l.ListBoxSearchField.SelectedItem = "Title"
-                                                            l.TextBoxSearchString1.Text = "Ann"
-                                                            l.ButtonSearch1.PerformClick()
-                                                            found = l.DataGridView1.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
-                                                            GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(l.DataGridView1, {New DataGridViewCellEventArgs(2, 0)})
-                                                        End Sub))
+                   UI.Answer(other, New Action(Of Form)(Sub(d) Nested(Sub()
+                                                                       Dim l As FormLookup = CType(d, FormLookup)
+                                                                       ' By prefix, also on a number; a date is found by the exact search after it.
+                                                                       For Each search As String() In {({"Title", "Ann"}), ({"Pages", "1"}), ({"Filed", "03/04/2026"}), ({"Title", "Zed"})}
+                                                                           l.ListBoxSearchField.SelectedItem = search(0)
+                                                                           l.TextBoxSearchString1.Text = search(1)
+                                                                           l.ButtonSearch1.PerformClick()
+                                                                           found.Add(String.Join("|", l.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) r.Cells(2).Value)))
+                                                                       Next
+                                                                       l.ListBoxSearchField.SelectedItem = "Title"
+                                                                       l.TextBoxSearchString1.Text = "Ann"
+                                                                       l.ButtonSearch1.PerformClick()
+                                                                       GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(l.DataGridView1, {New DataGridViewCellEventArgs(2, 0)})
+                                                                   End Sub)))
                    f.DatabaseLookupToolStripMenuItem.PerformClick()
-                   Assert.True(Main.Enabled)
-                   Assert.Equal(1, found)
+                   Assert.Equal({"Annual report", "Annual report", "Annual report", ""}, found)
                    Assert.Equal("Annual report", tb(2).Text)
+                   Assert.True(Main.Enabled)
                End Sub)
     End Sub
 
