@@ -99,6 +99,9 @@ Public Module UI
         Dim modal As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not answering.Contains(f))
         If modal Is Nothing Then Exit Sub
         answering.Add(modal)
+        ' The program leaves its dialogs to the finalizer, where Mono's Form.Dispose lays out the
+        ' owner window from the finalizer thread and may end the test run.
+        GC.SuppressFinalize(modal)
         Dim field As FieldInfo = modal.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
         Dim text As String = If(field Is Nothing, String.Join(" ", controls(modal).OfType(Of Label).Select(Function(l) l.Text)), CStr(field.GetValue(modal)))
         Said.Add(modal.Text & ": " & text)

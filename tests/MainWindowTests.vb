@@ -38,6 +38,10 @@ Public Class MainWindowTests
                    Assert.True(vieweroptionsearch)
                    Assert.Equal(3, filterix)
                    window.Dispose()
+                   ' Later tests start from the defaults.
+                   IO.File.Delete(setup2)
+                   filterix = 1
+                   vieweroptionsearch = False
                End Sub)
     End Sub
 
