@@ -42,26 +42,6 @@ Public Class ArchiveTests
     End Sub
 
     ''' <summary>
-    ''' Runs the answer to a dialog, closing the message boxes it raises meanwhile (noted in Said),
-    ''' which the shared helper answers only between answers.
-    ''' </summary>
-    Private Sub Nested(ByVal work As Action)
-        Dim guard As New Timer With {.Interval = 100}
-        AddHandler guard.Tick, Sub()
-                                   Dim box As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Modal AndAlso o.Visible AndAlso o.GetType().Name = "MessageBoxForm")
-                                   If box Is Nothing Then Exit Sub
-                                   Said.Add(box.Text & ": " & CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)))
-                                   box.Close()
-                               End Sub
-        guard.Start()
-        Try
-            work()
-        Finally
-            guard.Dispose()
-        End Try
-    End Sub
-
-    ''' <summary>
     ''' Picks a file in Mono's file dialog once it has made the thumbnails of the images in its
     ''' folder: its thumbnail thread deadlocks with an Open clicked while it runs.
     ''' </summary>
@@ -80,16 +60,8 @@ Public Class ArchiveTests
                                                     End Sub
                    walk(d)
                    all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = file
-                   Nested(AddressOf all.OfType(Of Button).First(Function(c) c.Text = "Open").PerformClick)
+                   all.OfType(Of Button).First(Function(c) c.Text = "Open").PerformClick()
                End Sub
-    End Function
-
-    Private Function Scalar(ByVal sql As String) As Object
-        Dim c As New System.Data.OleDb.OleDbConnection(connectionstring)
-        c.Open()
-        Dim value As Object = New System.Data.OleDb.OleDbCommand(sql, c).ExecuteScalar()
-        c.Close()
-        Return value
     End Function
 
     ''' <summary>
@@ -283,7 +255,7 @@ Public Class ArchiveTests
                    Dim f As FormIndexing = ArchiveScreen("lookup")
                    Dim found As New List(Of String)
                    tb(2).Focus()
-                   UI.Answer(other, New Action(Of Form)(Sub(d) Nested(Sub()
+                   UI.Answer(other, New Action(Of Form)(Sub(d)
                                                                        Dim l As FormLookup = CType(d, FormLookup)
                                                                        ' By prefix, also on a number; a date is found by the exact search after it.
                                                                        For Each search As String() In {({"Title", "Ann"}), ({"Pages", "1"}), ({"Filed", "03/04/2026"}), ({"Title", "Zed"})}
@@ -296,7 +268,7 @@ Public Class ArchiveTests
                                                                        l.TextBoxSearchString1.Text = "Ann"
                                                                        l.ButtonSearch1.PerformClick()
                                                                        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(l.DataGridView1, {New DataGridViewCellEventArgs(2, 0)})
-                                                                   End Sub)))
+                                                                   End Sub))
                    f.DatabaseLookupToolStripMenuItem.PerformClick()
                    Assert.Equal({"Annual report", "Annual report", "Annual report", ""}, found)
                    Assert.Equal("Annual report", tb(2).Text)

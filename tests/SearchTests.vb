@@ -88,16 +88,6 @@ Public Class SearchTests
         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(l, {EventArgs.Empty})
     End Sub
 
-    Private Shared Function Stored(ByVal sql As String) As Object
-        Dim c As New System.Data.OleDb.OleDbConnection(connectionstring)
-        c.Open()
-        Try
-            Return New System.Data.OleDb.OleDbCommand(sql, c).ExecuteScalar()
-        Finally
-            c.Close()
-        End Try
-    End Function
-
     <Fact>
     Public Sub PercentListsAllInTheSetupSortOrder()
         UI.Run(Sub()
@@ -239,7 +229,7 @@ Public Class SearchTests
                    Search(f, "Title|STARTS WITH|%")
                    EditCell(f, "Title", 1, "Letter Gamma")
                    Assert.True(Saw("Update: Record updated"))
-                   Assert.Equal("Letter Gamma", Stored("SELECT [Title] FROM [Docs] WHERE [Idx] = 2"))
+                   Assert.Equal("Letter Gamma", Scalar("SELECT [Title] FROM [Docs] WHERE [Idx] = 2"))
                    Assert.Equal("Invoice Alpha,Letter Gamma,Alpha report,O'Brien memo", Titles(f))
                    Click(f.DataGridView1, "Idx", 1)
                    f.EditCellToolStripMenuItem.PerformClick()
@@ -258,7 +248,7 @@ Public Class SearchTests
                    EditCell(f, "Done", 0, "maybe")
                    Assert.True(Saw("Edit data: The value must be 'True' or 'False'."))
                    EditCell(f, "Done", 1, "true")
-                   Assert.Equal(True, Stored("SELECT [Done] FROM [Docs] WHERE [Idx] = 2"))
+                   Assert.Equal(True, Scalar("SELECT [Done] FROM [Docs] WHERE [Idx] = 2"))
                    Dim mask As String = ""
                    Click(f.DataGridView1, "Filed", 0)
                    UI.Answer(New Action(Of Form)(Sub(d)
@@ -268,11 +258,11 @@ Public Class SearchTests
                                                  End Sub))
                    f.EditCellToolStripMenuItem.PerformClick()
                    Assert.Equal("00/00/0000", mask)
-                   Assert.Equal(#3/4/2024#, Stored("SELECT [Filed] FROM [Docs] WHERE [Idx] = 1"))
+                   Assert.Equal(#3/4/2024#, Scalar("SELECT [Filed] FROM [Docs] WHERE [Idx] = 1"))
                    EditCell(f, "Pages", 0, "", "Yes")
                    Assert.True(Saw("Edit: The field will be blank (Null). OK to proceed?"))
-                   Assert.Equal(DBNull.Value, Stored("SELECT [Pages] FROM [Docs] WHERE [Idx] = 1"))
-                   Assert.Equal("Invoice Alpha", Stored("SELECT [Title] FROM [Docs] WHERE [Idx] = 1"))
+                   Assert.Equal(DBNull.Value, Scalar("SELECT [Pages] FROM [Docs] WHERE [Idx] = 1"))
+                   Assert.Equal("Invoice Alpha", Scalar("SELECT [Title] FROM [Docs] WHERE [Idx] = 1"))
                End Sub)
     End Sub
 
@@ -287,7 +277,7 @@ Public Class SearchTests
                    f.DeleteRecordToolStripMenuItem.PerformClick()
                    Assert.True(Saw("Delete record: You have selected 2 rows."))
                    Assert.Equal("Invoice Alpha,Alpha report", Titles(f))
-                   Assert.Equal(2, Stored("SELECT COUNT(*) FROM [Docs]"))
+                   Assert.Equal(2, Scalar("SELECT COUNT(*) FROM [Docs]"))
                End Sub)
     End Sub
 
@@ -309,7 +299,7 @@ Public Class SearchTests
                    UI.Answer("No")
                    f.DeleteRecordToolStripMenuItem.PerformClick()
                    Assert.True(Saw("Delete record: You have selected 50 rows."))
-                   Assert.Equal(51, Stored("SELECT COUNT(*) FROM [Docs]"))
+                   Assert.Equal(51, Scalar("SELECT COUNT(*) FROM [Docs]"))
                End Sub)
     End Sub
 
