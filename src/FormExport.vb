@@ -110,14 +110,12 @@ Public Class FormExport
                 Catch ex As Exception
                 End Try
 
-                ' The number of fields per line follows Module1.nrcolumns, not the number of
-                ' columns the query returns.
-                If Module1.nrcolumns = 1 Then
+                If table.Columns.Count = 1 Then
                     allrecords = allrecords & columnvalue & ControlChars.CrLf
 
                 Else
                     ' Multi field
-                    For counter = 1 To Module1.nrcolumns - 1
+                    For counter = 1 To table.Columns.Count - 1
                         ' Fields after the first are appended as they are, without trimming or tab
                         ' replacement.
                         columnvalue = columnvalue & ControlChars.Tab & r.Item(counter)
@@ -232,11 +230,11 @@ Public Class FormExport
                 Catch ex As Exception
                 End Try
 
-                If Module1.nrcolumns = 1 Then
+                If table.Columns.Count = 1 Then
                     objWriter.WriteLine(columnvalue)
                 Else
                     ' Multi field
-                    For counter = 1 To Module1.nrcolumns - 1
+                    For counter = 1 To table.Columns.Count - 1
                         ' Fields after the first are appended as they are, without trimming or tab
                         ' replacement.
                         columnvalue = columnvalue & ControlChars.Tab & r.Item(counter)

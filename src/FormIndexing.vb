@@ -202,10 +202,11 @@ Public Class FormIndexing
       Dim oldfile As String = tb(IMG_index).Text
       Dim vals As New System.Collections.Generic.List(Of Object)
 
-      ' A record counts as new only when some non-blank field differs from the file path. The file
-      ' name alone is not enough unless the table has exactly two columns (see below).
+      ' A record counts as new only when some non-blank field, other than an unticked "False",
+      ' differs from the file path. The file name alone is not enough unless the table has exactly
+      ' two columns (see below).
       For j As Integer = 0 To nrcolumns - 1
-         If tb(j).Text.Trim <> "" Then
+         If tb(j).Text.Trim <> "" And tb(j).Text <> "False" Then
             If IMG_index >= 0 Then
                If tb(j).Text <> oldfile Then
                   newerecord = True
@@ -312,6 +313,7 @@ Public Class FormIndexing
                Catch ex As Exception
                   MessageBox.Show(originalfilename & " file could not be moved to " & newfilename & ". Please move the file manually.", "Insert", MessageBoxButtons.OK)
                End Try
+               replacing = False
             End If
 
             ButtonUpdate.Enabled = True
@@ -459,7 +461,7 @@ Public Class FormIndexing
                ElseIf defaults(j) = "TODAY" Then
                   tb(j).Text = Now.ToShortDateString
                Else
-
+                  tb(j).Text = defaults(j)
                End If
             End If
 
@@ -1103,7 +1105,7 @@ Public Class FormIndexing
 
       Try
          Dim datatype As String = tableschema(1, currenttextbox)
-         If datatype = "bit" Then
+         If datatype = "System.Boolean" Then
             ck(currenttextbox).Checked = tb(currenttextbox).Text
          End If
       Catch ex As Exception

@@ -967,6 +967,7 @@ Public Class FormMDI
         Dim filedir As String = ""
         Dim Msgtext As String
         Dim searchline As String = ""
+        Dim queryline As String = ""
         Dim delimiter As String = ""
         Dim mask As String = ""
         Dim block As String = ""
@@ -1018,6 +1019,7 @@ Public Class FormMDI
                     block = CType(r("Block"), String)
                     defaults = CType(r("Default"), String)
                     orderby = CType(r("OrderBy"), String)
+                    queryline = CType(r("QueryLineup"), String)
                 Catch ex As Exception
                 End Try
             Next
@@ -1082,6 +1084,10 @@ Public Class FormMDI
             myWriter.WriteString(searchline)
             myWriter.WriteEndElement()
 
+            myWriter.WriteStartElement("QueryLineup")
+            myWriter.WriteString(queryline)
+            myWriter.WriteEndElement()
+
             myWriter.WriteStartElement("Patterns")
             myWriter.WriteString(delimiter)
             myWriter.WriteEndElement()
@@ -1132,6 +1138,7 @@ Public Class FormMDI
 
     Private Sub CreateBlankXMLFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreateBlankXMLFileToolStripMenuItem.Click
         Dim connectionstring As String = ""
+        Dim tablename As String = ""
         Dim fn As String = ""
         Dim msgtext As String
         msgtext = "The XML file holds the connection string for the database. The connection string includes the all-important path to the database file name (.mdb) and the database table name. All databases are opened via the XML file and connection string stored therein. "
@@ -1163,7 +1170,6 @@ Public Class FormMDI
             For i As Integer = 0 To myTables.Rows.Count - 1
                 Value = myTables.Rows(i)(myTables.Columns(2).ColumnName).ToString()
                 If Mid(Value, 1, 4) <> "MSys" Then
-                    ' This sets the shared tablename, not a local value.
                     tablename = Value
                     Exit For
                 End If

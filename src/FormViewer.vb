@@ -121,6 +121,7 @@ Public Class FormViewer
                 ' The GDI+ path loads every frame of the file into img; pages are then switched
                 ' with SelectActiveFrame.
                 img = New System.Drawing.Bitmap(filename)
+                If img.HorizontalResolution = 0 Then img.SetResolution(100, 100)
 
                 ' Two 180-degree turns leave the orientation unchanged.
                 If img.RawFormat.Equals(Imaging.ImageFormat.Jpeg) Then
@@ -909,7 +910,7 @@ Public Class FormViewer
                 PrintDocument1.PrinterSettings.FromPage = 1
                 PrintDocument1.PrinterSettings.ToPage = pgs_print
                 PrintDocument1.PrinterSettings.MinimumPage = 1
-                PrintDocument1.PrinterSettings.MaximumPage = pgs_print + 1
+                PrintDocument1.PrinterSettings.MaximumPage = pgs_print
                 PrintDocument1.PrinterSettings.Copies = 1
                 ' A page range is offered only for files with at least 2 pages.
                 If pgs_print < 2 Then
@@ -1113,6 +1114,11 @@ Public Class FormViewer
     ''' </summary>
     Public Sub rotate(ByVal r As Integer)
 
+        ' A copy is turned: libgdiplus fails to turn a bitmap that has given a thumbnail.
+        Dim turned As New Bitmap(img)
+        turned.SetResolution(img.HorizontalResolution, img.VerticalResolution)
+        img.Dispose()
+        img = turned
         Select Case r
             Case 90
                 img.RotateFlip(Rotate90FlipNone)

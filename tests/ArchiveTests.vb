@@ -153,16 +153,36 @@ Public Class ArchiveTests
     <Fact>
     Public Sub AsksForDataWhenNothingIsEntered()
         UI.Run(Sub()
-                   Dim form As New FormCreateDB
-                   form.Show()
-                   form.TextBoxDatabase.Text = IO.Path.Combine(UI.Folder, "notes.mdb")
-                   form.TextBoxTablename.Text = "Notes"
-                   form.Panel1.Controls(0).Text = "Note"
-                   form.ButtonCreate.PerformClick()
+                   ' An unticked yes/no field is no data.
+                   NewDatabase("empty")
                    Main.ButtonMenuArchive.PerformClick()
                    frmIndexing.ButtonConfirm.PerformClick()
                    Assert.True(Saw("Please enter the data."))
-                   Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [Notes]")))
+                   Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [Docs]")))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PutsBackPlainDefaultsAndRepeatsAYesNoField()
+        UI.Run(Sub()
+                   frmView.Close()
+                   Dim xml As String = NewDatabase("defaults")
+                   IO.File.WriteAllText(xml, IO.File.ReadAllText(xml).Replace("<Mask />", "<Mask>;;;999</Mask>").Replace("<Default />", "<Default>;;none;1</Default>"))
+                   xmlsetupfile = xml
+                   opendatabase_init()
+                   Main.ButtonMenuArchive.PerformClick()
+                   Assert.Equal({"none", "1"}, {tb(2).Text, tb(3).Text})
+                   tb(2).Text = "urgent"
+                   tb(3).Text = "3"
+                   frmIndexing.ButtonClear.PerformClick()
+                   Assert.Equal({"none", "1"}, {tb(2).Text, tb(3).Text})
+                   Dim done As CheckBox = frmIndexing.PanelIndexing.Controls.OfType(Of CheckBox).Single()
+                   done.Checked = True
+                   frmIndexing.ButtonConfirm.PerformClick()
+                   Assert.Equal(True, Scalar("SELECT [Done] FROM [Docs]"))
+                   tb(6).Focus()
+                   frmIndexing.ButtonRepeat.PerformClick()
+                   Assert.True(done.Checked)
                End Sub)
     End Sub
 
@@ -183,6 +203,11 @@ Public Class ArchiveTests
                    Assert.Equal(stored, Scalar("SELECT [DOC] FROM [Docs]"))
                    Assert.True(IO.File.Exists(stored))
                    Assert.False(IO.File.Exists(png))
+                   ' The next record, with no file, is stored as it is.
+                   tb(2).Text = "Letter"
+                   f.ButtonConfirm.PerformClick()
+                   Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM [Docs]")))
+                   Assert.False(Saw("Insert: "))
                End Sub)
     End Sub
 

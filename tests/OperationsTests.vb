@@ -88,6 +88,14 @@ Public Class OperationsTests
                    Dim lines() As String = IO.File.ReadAllLines(file)
                    Assert.Equal(2, lines.Length)
                    Assert.Equal({"3", "C:\c.tif", "Alpha three", "1", ""}, lines(1).Split(vbTab).Take(5))
+                   ' A query of some columns gives those columns, in the sample and the file.
+                   form.TextBoxSQL.Text = "SELECT [Idx], [Title], [Pages] FROM [Docs] WHERE [Title] LIKE 'Alpha%'"
+                   form.ButtonSample.PerformClick()
+                   Assert.Contains("3" & vbTab & "Alpha three" & vbTab & "1" & vbCrLf, Said.Last())
+                   file = IO.Path.Combine(UI.Folder, "export3.txt")
+                   UI.Answer(file)
+                   form.ButtonExport.PerformClick()
+                   Assert.Equal({"3", "Alpha three", "1"}, IO.File.ReadAllLines(file)(1).Split(vbTab))
                    form.Close()
                End Sub)
     End Sub

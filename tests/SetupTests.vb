@@ -92,7 +92,7 @@ Public Class SetupTests
     Public Sub ChangeConnectionStringRewritesTheChosenFile()
         UI.Run(Sub()
                    Dim xml As String = NewDatabase("moved")
-                   IO.File.WriteAllText(xml, IO.File.ReadAllText(xml).Replace("<OrderBy />", "<OrderBy>Title</OrderBy>"))
+                   IO.File.WriteAllText(xml, IO.File.ReadAllText(xml).Replace("<OrderBy />", "<OrderBy>Title</OrderBy>").Replace("<QueryLineup />", "<QueryLineup>3|4</QueryLineup>"))
                    Dim moved As String = IO.Path.Combine(UI.Folder, "elsewhere.mdb")
                    IO.File.Copy(IO.Path.ChangeExtension(xml, ".mdb"), moved)
                    Dim fix = Sub(connection As String)
@@ -120,6 +120,7 @@ Public Class SetupTests
                    Assert.Contains("Data Source=" & moved & ";", text)
                    Assert.Contains("<Tablename>Docs</Tablename>", text)
                    Assert.Contains("<OrderBy>Title</OrderBy>", text)
+                   Assert.Contains("<SearchLineup /><QueryLineup>3|4</QueryLineup><Patterns />", text)
                End Sub)
     End Sub
 
@@ -127,6 +128,7 @@ Public Class SetupTests
     Public Sub BlankXmlFileFindsTheTableName()
         UI.Run(Sub()
                    Dim mdb As String = IO.Path.ChangeExtension(NewDatabase("blankxml"), ".mdb")
+                   Main.TutorialToolStripMenuItem.PerformClick()
                    Dim xml As String = IO.Path.Combine(UI.Folder, "blank2.xml")
                    Dim table As String = ""
                    UI.Answer("Yes", mdb, New Action(Of Form)(Sub(f)
@@ -135,6 +137,7 @@ Public Class SetupTests
                                                              End Sub), xml)
                    Main.CreateBlankXMLFileToolStripMenuItem.PerformClick()
                    Assert.Equal("Docs", table)
+                   Assert.Equal("Documents", tablename)
                    Assert.True(Saw("Connection string: Done"))
                    Assert.Contains("<Connection>Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb & ";Persist Security Info=False</Connection><Tablename>Docs</Tablename></Setup>", IO.File.ReadAllText(xml))
                End Sub)

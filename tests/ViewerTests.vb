@@ -135,6 +135,24 @@ Public Class ViewerTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub RotatesAPngAndShowsABmpAtItsSize()
+        UI.Run(Sub()
+                   Dim v As FormViewer = Viewer(MakePng(IO.Path.Combine(folder, "turn.png")))
+                   v.RotateToolStripMenuItem.PerformClick()
+                   Assert.Equal(New Size(417, 625), v.PictureBox1.Size)
+                   ' libgdiplus reads no resolution from a BMP.
+                   Dim bmp As String = IO.Path.Combine(folder, "scan.bmp")
+                   Using b As New Bitmap(300, 200)
+                       b.Save(bmp, ImageFormat.Bmp)
+                   End Using
+                   v.openfile(bmp)
+                   Assert.Equal(New Size(300, 200), v.PictureBox1.Size)
+                   v.RotateToolStripMenuItem.PerformClick()
+                   Assert.Equal(New Size(200, 300), v.PictureBox1.Size)
+               End Sub)
+    End Sub
+
     ''' <summary>
     ''' Prints through the print dialog, with a page range when one is given, and returns the widths
     ''' of the page images in the PDF that the CUPS PDF printer writes to ~/PDF.
@@ -172,6 +190,7 @@ Public Class ViewerTests
                    Dim v As FormViewer = Viewer(MakeTiff(IO.Path.Combine(folder, "print.tif"), 3))
                    Assert.Equal({"200", "300", "400"}, Print(v, "", ""))
                    Assert.Equal({"300", "400"}, Print(v, "2", "3"))
+                   Assert.Equal(3, v.PrintDocument1.PrinterSettings.MaximumPage)
                End Sub)
     End Sub
 
