@@ -8,16 +8,23 @@ Public Class ArchiveTests
     ''' <summary>
     ''' A database whose setup file gives Title a pattern, a text default and a drop-down list,
     ''' Pages the default REPEAT, Price a VERIFY double entry and Filed a date mask with the default
-    ''' TODAY; Done is the yes/no column. Returns the archive screen as the Archive button opens it,
-    ''' with the integrated viewer chosen and the last viewer closed.
+    ''' TODAY; Done is the yes/no column. Returns its archive screen (see OpenArchive).
     ''' </summary>
     Private Function ArchiveScreen(ByVal name As String, ByVal ParamArray rows()() As Object) As FormIndexing
-        frmView.Close()
         Dim xml As String = NewDatabase(name, rows)
         Dim text As String = IO.File.ReadAllText(xml)
         text = text.Replace("<Patterns />", "<Patterns>;;[A-Z]*;;VERIFY</Patterns>").Replace("<Mask />", "<Mask>;;;;;00/00/0000</Mask>")
         text = text.Replace("<Default />", "<Default>;;Memo;REPEAT;;TODAY</Default>").Replace("<DropdownList />", "<DropdownList>;;Memo|Letter</DropdownList>")
         IO.File.WriteAllText(xml, text)
+        Return OpenArchive(xml)
+    End Function
+
+    ''' <summary>
+    ''' Opens the database of a setup file and returns its archive screen as the Archive button opens
+    ''' it, with the integrated viewer chosen and the last viewer closed.
+    ''' </summary>
+    Private Function OpenArchive(ByVal xml As String) As FormIndexing
+        frmView.Close()
         xmlsetupfile = xml
         opendatabase_init()
         Main.ButtonMenuArchive.PerformClick()
@@ -165,23 +172,20 @@ Public Class ArchiveTests
     <Fact>
     Public Sub PutsBackPlainDefaultsAndRepeatsAYesNoField()
         UI.Run(Sub()
-                   frmView.Close()
                    Dim xml As String = NewDatabase("defaults")
                    IO.File.WriteAllText(xml, IO.File.ReadAllText(xml).Replace("<Mask />", "<Mask>;;;999</Mask>").Replace("<Default />", "<Default>;;none;1</Default>"))
-                   xmlsetupfile = xml
-                   opendatabase_init()
-                   Main.ButtonMenuArchive.PerformClick()
+                   Dim f As FormIndexing = OpenArchive(xml)
                    Assert.Equal({"none", "1"}, {tb(2).Text, tb(3).Text})
                    tb(2).Text = "urgent"
                    tb(3).Text = "3"
-                   frmIndexing.ButtonClear.PerformClick()
+                   f.ButtonClear.PerformClick()
                    Assert.Equal({"none", "1"}, {tb(2).Text, tb(3).Text})
-                   Dim done As CheckBox = frmIndexing.PanelIndexing.Controls.OfType(Of CheckBox).Single()
+                   Dim done As CheckBox = f.PanelIndexing.Controls.OfType(Of CheckBox).Single()
                    done.Checked = True
-                   frmIndexing.ButtonConfirm.PerformClick()
+                   f.ButtonConfirm.PerformClick()
                    Assert.Equal(True, Scalar("SELECT [Done] FROM [Docs]"))
                    tb(6).Focus()
-                   frmIndexing.ButtonRepeat.PerformClick()
+                   f.ButtonRepeat.PerformClick()
                    Assert.True(done.Checked)
                End Sub)
     End Sub
