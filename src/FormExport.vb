@@ -86,10 +86,9 @@ Public Class FormExport
                 ' cpt counts rows already added, so the loop stops at cpt = 6 and the preview
                 ' shows at most six rows.
                 If cpt > 5 Then Exit For
-                columnvalue = r.Item(0)
+                ' A NULL value gives an empty field, as it does for the fields after the first.
+                columnvalue = "" & r.Item(0)
 
-                ' Trim throws when the value is Nothing; the empty Catch keeps the value unchanged
-                ' and carries on.
                 Try
                     columnvalue = columnvalue.Trim()
                 Catch ex As Exception
@@ -210,7 +209,7 @@ Public Class FormExport
         ' Loop through the rows.
         With table
             For Each r In table.Rows
-                columnvalue = r.Item(0)
+                columnvalue = "" & r.Item(0)
 
                 Try
                     columnvalue = columnvalue.Trim()

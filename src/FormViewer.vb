@@ -121,7 +121,6 @@ Public Class FormViewer
                 ' The GDI+ path loads every frame of the file into img; pages are then switched
                 ' with SelectActiveFrame.
                 img = New System.Drawing.Bitmap(filename)
-                If img.HorizontalResolution = 0 Then img.SetResolution(100, 100)
 
                 ' Two 180-degree turns leave the orientation unchanged.
                 If img.RawFormat.Equals(Imaging.ImageFormat.Jpeg) Then
@@ -870,8 +869,10 @@ Public Class FormViewer
                 MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Beep()
             End Try
-        Else
+        ElseIf Not hasrotated Then
+            ' A turned image is a one-frame copy of the current page and is shown as it is.
             img.SelectActiveFrame(oFDimension, currentpage)
+            If img.HorizontalResolution = 0 Then img.SetResolution(100, 100)
         End If
 
         Select Case sizemethod
@@ -1014,11 +1015,14 @@ Public Class FormViewer
                     End Using
                 Catch ex As Exception
                     img_print.SelectActiveFrame(oFDimension, printedpages + fromPage)
-                    pageimg = img_print.Clone
+                    pageimg = New Bitmap(img_print)
+                    If img_print.HorizontalResolution > 0 Then pageimg.SetResolution(img_print.HorizontalResolution, img_print.VerticalResolution)
                 End Try
             Else
                 img_print.SelectActiveFrame(oFDimension, printedpages + fromPage)
-                pageimg = img_print.Clone
+                ' A copy holds the selected frame; Clone gives the first under libgdiplus.
+                pageimg = New Bitmap(img_print)
+                If img_print.HorizontalResolution > 0 Then pageimg.SetResolution(img_print.HorizontalResolution, img_print.VerticalResolution)
             End If
             'Doevents is important : with printing in thread was a problem
             Application.DoEvents()

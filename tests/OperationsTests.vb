@@ -88,14 +88,17 @@ Public Class OperationsTests
                    Dim lines() As String = IO.File.ReadAllLines(file)
                    Assert.Equal(2, lines.Length)
                    Assert.Equal({"3", "C:\c.tif", "Alpha three", "1", ""}, lines(1).Split(vbTab).Take(5))
-                   ' A query of some columns gives those columns, in the sample and the file.
-                   form.TextBoxSQL.Text = "SELECT [Idx], [Title], [Pages] FROM [Docs] WHERE [Title] LIKE 'Alpha%'"
+                   ' A query of some columns gives those columns, in the sample and the file; a NULL
+                   ' first value gives an empty field.
+                   form.TextBoxSQL.Text = "SELECT [Price], [Title], [Pages] FROM [Docs] WHERE [Title] LIKE 'Alpha%'"
                    form.ButtonSample.PerformClick()
-                   Assert.Contains("3" & vbTab & "Alpha three" & vbTab & "1" & vbCrLf, Said.Last())
+                   Assert.Contains(vbTab & "Alpha one" & vbTab & "3" & vbCrLf & vbTab & "Alpha three" & vbTab & "1" & vbCrLf, Said.Last())
                    file = IO.Path.Combine(UI.Folder, "export3.txt")
                    UI.Answer(file)
                    form.ButtonExport.PerformClick()
-                   Assert.Equal({"3", "Alpha three", "1"}, IO.File.ReadAllLines(file)(1).Split(vbTab))
+                   lines = IO.File.ReadAllLines(file)
+                   Assert.Equal({"Alpha one", "3"}, lines(0).Split(vbTab).Skip(1))
+                   Assert.Equal({"", "Alpha three", "1"}, lines(1).Split(vbTab))
                    form.Close()
                End Sub)
     End Sub

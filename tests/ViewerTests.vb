@@ -154,6 +154,29 @@ Public Class ViewerTests
     End Sub
 
     ''' <summary>
+    ''' A big-endian TIFF, made with ImageMagick, takes the GDI+ path. It has no resolution tags, and
+    ''' its pages are 60 x 40, 40 x 80 and 30 x 30 pixels.
+    ''' </summary>
+    Private ReadOnly bigEndian As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pages-msb.tif")
+
+    <Fact>
+    Public Sub ShowsEveryPageOfABigEndianTiffAndTurnsIt()
+        UI.Run(Sub()
+                   Dim v As FormViewer = Viewer(bigEndian)
+                   Assert.Equal(New Size(60, 40), v.PictureBox1.Size)
+                   v.nextpage()
+                   Assert.EndsWith("page 2 of 3", v.Text)
+                   Assert.Equal(New Size(40, 80), v.PictureBox1.Size)
+                   v.RotateToolStripMenuItem.PerformClick()
+                   v.ZoominToolStripMenuItem.PerformClick()
+                   Assert.Equal(New Size(100, 50), v.PictureBox1.Size)
+                   v.nextpage()
+                   Assert.EndsWith("page 3 of 3", v.Text)
+                   Assert.Equal(New Size(38, 38), v.PictureBox1.Size)
+               End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Prints through the print dialog, with a page range when one is given, and returns the widths
     ''' of the page images in the PDF that the CUPS PDF printer writes to ~/PDF.
     ''' </summary>
@@ -191,6 +214,8 @@ Public Class ViewerTests
                    Assert.Equal({"200", "300", "400"}, Print(v, "", ""))
                    Assert.Equal({"300", "400"}, Print(v, "2", "3"))
                    Assert.Equal(3, v.PrintDocument1.PrinterSettings.MaximumPage)
+                   v.openfile(bigEndian)
+                   Assert.Equal({"40", "30"}, Print(v, "2", "3"))
                End Sub)
     End Sub
 
