@@ -544,7 +544,7 @@ Public Class FormViewer
         Dim shortfilename As String
 
         Try
-            ' A rotated GDI+ image is reloaded from originalfilename so the new page starts
+            ' A rotated GDI+ image is reloaded from openfilename so the new page starts
             ' unrotated. In the TIFF decoder path each page is decoded fresh from the decoder, so
             ' no reload is done here.
             If hasrotated Then
@@ -554,7 +554,7 @@ Public Class FormViewer
                         img = Nothing
                     End If
 
-                    img = New System.Drawing.Bitmap(originalfilename)
+                    img = New System.Drawing.Bitmap(openfilename)
                     oFDimension = New System.Drawing.Imaging.FrameDimension(img.FrameDimensionsList(0))
                     hasrotated = False
                 End If
@@ -619,7 +619,7 @@ Public Class FormViewer
                         img.Dispose()
                         img = Nothing
                     End If
-                    img = New System.Drawing.Bitmap(originalfilename)
+                    img = New System.Drawing.Bitmap(openfilename)
                     oFDimension = New System.Drawing.Imaging.FrameDimension(img.FrameDimensionsList(0))
                     hasrotated = False
                 End If
@@ -677,7 +677,7 @@ Public Class FormViewer
                         img.Dispose()
                         img = Nothing
                     End If
-                    img = New System.Drawing.Bitmap(originalfilename)
+                    img = New System.Drawing.Bitmap(openfilename)
                     oFDimension = New System.Drawing.Imaging.FrameDimension(img.FrameDimensionsList(0))
                     hasrotated = False
                 End If
@@ -736,7 +736,7 @@ Public Class FormViewer
                         img.Dispose()
                         img = Nothing
                     End If
-                    img = New System.Drawing.Bitmap(originalfilename)
+                    img = New System.Drawing.Bitmap(openfilename)
                     oFDimension = New System.Drawing.Imaging.FrameDimension(img.FrameDimensionsList(0))
                     hasrotated = False
                 End If
@@ -808,7 +808,7 @@ Public Class FormViewer
                         img.Dispose()
                         img = Nothing
                     End If
-                    img = New System.Drawing.Bitmap(originalfilename)
+                    img = New System.Drawing.Bitmap(openfilename)
                     oFDimension = New System.Drawing.Imaging.FrameDimension(img.FrameDimensionsList(0))
                     hasrotated = False
                 End If

@@ -162,7 +162,10 @@ Public Class ViewerTests
     <Fact>
     Public Sub ShowsEveryPageOfABigEndianTiffAndTurnsIt()
         UI.Run(Sub()
-                   Dim v As FormViewer = Viewer(bigEndian)
+                   ' Opened as the search screen does, while the archive screen's file is another one.
+                   Dim v As FormViewer = Viewer("")
+                   originalfilename = MakePng(IO.Path.Combine(folder, "other.png"))
+                   v.openfile(bigEndian)
                    Assert.Equal(New Size(60, 40), v.PictureBox1.Size)
                    v.nextpage()
                    Assert.EndsWith("page 2 of 3", v.Text)
