@@ -156,6 +156,7 @@ Public Class FormApps
             Close()
             '
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
         '
     End Sub

@@ -100,12 +100,12 @@ Public Class FormExport
                 Try
                     ' Only the first tab is replaced, e.g. "a<tab>b<tab>c" becomes "a b<tab>c"; a
                     ' second tab still splits the line into an extra column.
-                    If columnvalue.IndexOf(ControlChars.Tab) > -1 Then
+                    Do While columnvalue.IndexOf(ControlChars.Tab) > -1
                         position = CInt(columnvalue.IndexOf(ControlChars.Tab))
                         part1 = columnvalue.Substring(0, position)
                         part2 = columnvalue.Substring(position + 1)
                         columnvalue = part1 & " " & part2
-                    End If
+                    Loop
                 Catch ex As Exception
                 End Try
 
@@ -115,9 +115,9 @@ Public Class FormExport
                 Else
                     ' Multi field
                     For counter = 1 To table.Columns.Count - 1
-                        ' Fields after the first are appended as they are, without trimming or tab
-                        ' replacement.
-                        columnvalue = columnvalue & ControlChars.Tab & r.Item(counter)
+                        ' Fields after the first are appended without trimming; a tab in them becomes
+                        ' a space, as in the first.
+                        columnvalue = columnvalue & ControlChars.Tab & Replace("" & r.Item(counter), ControlChars.Tab, " ")
                     Next
                     allrecords = allrecords & columnvalue & ControlChars.CrLf
 
@@ -220,12 +220,12 @@ Public Class FormExport
                 Dim part2 As String
 
                 Try
-                    If columnvalue.IndexOf(ControlChars.Tab) > -1 Then
+                    Do While columnvalue.IndexOf(ControlChars.Tab) > -1
                         position = CInt(columnvalue.IndexOf(ControlChars.Tab))
                         part1 = columnvalue.Substring(0, position)
                         part2 = columnvalue.Substring(position + 1)
                         columnvalue = part1 & " " & part2
-                    End If
+                    Loop
                 Catch ex As Exception
                 End Try
 
@@ -234,9 +234,9 @@ Public Class FormExport
                 Else
                     ' Multi field
                     For counter = 1 To table.Columns.Count - 1
-                        ' Fields after the first are appended as they are, without trimming or tab
-                        ' replacement.
-                        columnvalue = columnvalue & ControlChars.Tab & r.Item(counter)
+                        ' Fields after the first are appended without trimming; a tab in them becomes
+                        ' a space, as in the first.
+                        columnvalue = columnvalue & ControlChars.Tab & Replace("" & r.Item(counter), ControlChars.Tab, " ")
                     Next
                     objWriter.WriteLine(columnvalue)
                 End If

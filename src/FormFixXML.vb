@@ -25,11 +25,12 @@ Public Class FormFixXML
             mdbname = s.Substring(idx + 7)
         Else
             idx = s.ToUpper.IndexOf("SOURCE =")
-            mdbname = s.Substring(idx + 8)
+            If idx > -1 Then mdbname = s.Substring(idx + 8)
         End If
         Dim idx2 As Integer = mdbname.ToUpper.IndexOf(".MDB")
-        ' This keeps the text up to and including ".mdb", so "C:\a.mdb;X" becomes "C:\a.mdb".
-        Dim checkname As String = mdbname.Substring(0, idx2 + 4)
+        ' This keeps the text up to and including ".mdb", so "C:\a.mdb;X" becomes "C:\a.mdb". A
+        ' value without ".mdb" is checked as it is.
+        Dim checkname As String = If(idx2 > -1, mdbname.Substring(0, idx2 + 4), mdbname)
         If Not System.IO.File.Exists(checkname) Then
             MessageBox.Show(checkname & " databasefile does not exist or is not correctly specified. Please correct.", "Error", MessageBoxButtons.OK)
             Me.TextBoxConnectionString.Focus()

@@ -118,9 +118,9 @@ Public Class FormGlobal
                 ' Access date literals are enclosed in # characters.
                 sql = "SELECT * FROM [" & tablename & "] WHERE [" & fd_name & "] = #" & prefix & "#"
             Case "System.Boolean"
-                ' Only True or False is accepted, in any case, because the value goes into the SQL
-                ' without quotes.
-                If prefix.ToUpper = "TRUE" Or prefix.ToUpper = "FALSE" Then
+                ' Only True or False is accepted, in any case, for the criteria and the replacement,
+                ' because the values go into the SQL without quotes.
+                If (prefix.ToUpper = "TRUE" Or prefix.ToUpper = "FALSE") And (newprefix.ToUpper = "TRUE" Or newprefix.ToUpper = "FALSE") Then
                     'no quotes
                 Else
                     MessageBox.Show("Text must be indicated as True or False", "Global edit", MessageBoxButtons.OK)
@@ -163,6 +163,9 @@ Public Class FormGlobal
             End With
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            ' A failed search edits nothing, not even the rows of an earlier search.
+            Cursor = Cursors.Default
+            Exit Sub
         End Try
 
         'number of matches: 
@@ -179,6 +182,7 @@ Public Class FormGlobal
             End If
         Else
             If MessageBox.Show(tb_global.Rows.Count & " record(s) may be edited. OK to proceed?", "Global edit", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
+                cn_global.Close()
                 Exit Sub
             End If
         End If

@@ -27,7 +27,8 @@ Public Class FormImport
             filename = OpenFileDialog1.FileName
             Dim sr As StreamReader = New StreamReader(filename)
             Dim lne As String = ""
-            lne = sr.ReadLine()
+            ' An empty file gives no line; it is listed as one empty item.
+            lne = "" & sr.ReadLine()
             sr.Close()
             ' Only the first line is listed. Its 1-based numbers are the ones the user types into
             ' the mapping boxes.
@@ -38,6 +39,9 @@ Public Class FormImport
             Next
 
 
+        Else
+            ' Without an import file there is nothing to map, test or import.
+            Me.Close()
         End If
 
         Dim k As Integer = 0
@@ -87,8 +91,6 @@ Public Class FormImport
         ' a log that has the same name.
         Dim timeid As Long = Now.Ticks
         Dim importerrorlogpath As String = tempfolder & "\importerrorlog" & timeid.ToString & ".txt"
-        Dim fs As FileStream = New FileStream(importerrorlogpath, FileMode.Create)
-        Dim w As StreamWriter = New StreamWriter(fs)
         For i = 0 To tb2.GetUpperBound(0)
             checkstring = checkstring & tb2(i).Text.Trim
         Next
@@ -114,6 +116,9 @@ Public Class FormImport
             MessageBox.Show("Cannot open database.", "Import", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
+        ' The log is made only when the import starts, so a refused import leaves none open.
+        Dim fs As FileStream = New FileStream(importerrorlogpath, FileMode.Create)
+        Dim w As StreamWriter = New StreamWriter(fs)
 
         Dim completeimport As Boolean = True
 

@@ -873,7 +873,8 @@ Public Class FormMDI
                 Exit Sub
             End Try
         Else
-            xmlsetupfile = tempfolder & "\Tutorial.xml"
+            str2 = tempfolder & "\Tutorial.xml"
+            xmlsetupfile = str2
         End If
 
         ' The program-folder copy must exist even when a copy is already in the temp folder.
@@ -990,7 +991,7 @@ Public Class FormMDI
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             fn = OpenFileDialog1.FileName
         Else
-            End
+            Exit Sub
         End If
 
         Try
@@ -1046,7 +1047,7 @@ Public Class FormMDI
 
         Dim newconnectionstring As String = frmFix.TextBoxConnectionString.Text
         Dim Newtablename As String = frmFix.TextBoxTablename.Text
-        If newconnectionstring = connectionstring And Newtablename = tablename Then
+        If newconnectionstring = connectionstring And Newtablename = xmlTablename Then
             Exit Sub
         End If
         ' An emptied text box keeps the value read from the file instead of clearing it.
@@ -1153,7 +1154,7 @@ Public Class FormMDI
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             fn = OpenFileDialog1.FileName
         Else
-            End
+            Exit Sub
         End If
 
         ' Builds a Jet 4.0 connection string from the chosen .mdb path.
@@ -1174,6 +1175,7 @@ Public Class FormMDI
                     Exit For
                 End If
             Next
+            myConnection.Close()
         Catch ex As Exception
         End Try
 

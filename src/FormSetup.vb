@@ -252,7 +252,7 @@ Public Class FormSetup
             Next
 
         End If
-        If Id_name = "Id" And Id_index > -1 Then
+        If Id_name = "Idx" And Id_index > -1 Then
             ComboBoxIdField.Enabled = False
         End If
         If Img_name = "DOC" And IMG_index > -1 Then

@@ -67,6 +67,18 @@ Public Class OperationsTests
                    Assert.Equal("C:\e.tif", Scalar("SELECT [DOC] FROM [Docs] WHERE [Title] = 'Epsilon' AND [Filed] = #3/31/2026#"))
                    Dim log As String = IO.Directory.GetFiles(tempfolder, "importerrorlog*.txt").Single()
                    Assert.Equal({"", "short line", "", "Delta" & vbTab & "C:\d.tif" & vbTab & "many" & vbTab & "02/28/2026"}, IO.File.ReadAllLines(log))
+
+                   ' Without a chosen file the dialog closes; an empty file lists one empty item.
+                   UI.Answer("Cancel")
+                   form = New FormImport
+                   form.Show()
+                   Assert.True(form.IsDisposed)
+                   IO.File.WriteAllText(file, "")
+                   UI.Answer(file)
+                   form = New FormImport
+                   form.Show()
+                   Assert.Equal({"1. "}, form.ListBox1.Items.Cast(Of String)())
+                   form.Close()
                End Sub)
     End Sub
 
@@ -126,6 +138,20 @@ Public Class OperationsTests
                    Assert.True(Saw("Global edit: No matches"))
                    edit("Pages", "Prefix=3", "4")
                    Assert.True(Saw("Prefix option is available only for text-type fields."))
+
+                   ' A failed search after a declined one edits none of the declined rows.
+                   Dim declined As New FormGlobal
+                   declined.Show()
+                   declined.ComboBoxFields.SelectedItem = "Title"
+                   declined.TextBoxPrefix.Text = "Prefix=Omega"
+                   declined.TextBoxReplaceWith.Text = "Zeta"
+                   UI.Answer("Yes", "No")
+                   declined.ButtonOK.PerformClick()
+                   declined.TextBoxSQLExtension.Text = "AND [Nowhere] = 1"
+                   UI.Answer("Yes", "OK", "Yes", "Yes")
+                   declined.ButtonOK.PerformClick()
+                   declined.Dispose()
+                   Assert.Equal(0, Scalar("SELECT COUNT(*) FROM [Docs] WHERE [Title] LIKE 'Zeta%'"))
                End Sub)
     End Sub
 

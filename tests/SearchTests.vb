@@ -389,6 +389,16 @@ Public Class SearchTests
                                                  End Sub))
                    Main.AddLinkedApplicationsToolStripMenuItem.PerformClick()
                    Assert.Equal(first & "|/x|||" & second & "|", shown)
+                   ' A save that fails says why, and the dialog stays open.
+                   Dim saved As String = setup4
+                   setup4 = IO.Path.Combine(UI.Folder, "none", "setu4.xml")
+                   UI.Answer(New Action(Of Form)(Sub(d)
+                                                     CType(d, FormApps).ButtonOK.PerformClick()
+                                                     CType(d, FormApps).ButtonClose.PerformClick()
+                                                 End Sub))
+                   Main.AddLinkedApplicationsToolStripMenuItem.PerformClick()
+                   setup4 = saved
+                   Assert.StartsWith("Error: ", Said.Last())
                    Dim f As FormSearch = OpenSearch("apps")
                    Search(f, "Title|STARTS WITH|%")
                    Click(f.DataGridView1, "Title", 0)

@@ -102,6 +102,9 @@ Public Class SetupTests
                                                                    If f.Visible Then CType(f, FormFixXML).ButtonCancel.PerformClick()
                                                                End Sub))
                              End Sub
+                   ' Cancelling the file dialog ends the command alone.
+                   UI.Answer("Yes", "Cancel")
+                   Main.ChangeConnectionStringToolStripMenuItem.PerformClick()
                    UI.Answer("Yes", xml)
                    fix("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=xxxxxxxx;Persist Security Info=False")
                    Main.ChangeConnectionStringToolStripMenuItem.PerformClick()
@@ -110,6 +113,13 @@ Public Class SetupTests
                    Main.ChangeConnectionStringToolStripMenuItem.PerformClick()
                    Assert.True(Saw("Please change the 'xxxxxxx' in the connection string"))
                    Assert.True(Saw("none.mdb databasefile does not exist"))
+                   ' A string without "Source=", or a source without ".mdb", is refused as a missing file.
+                   For Each connection As String In {"abc", "Data Source=a"}
+                       UI.Answer("Yes", xml)
+                       fix(connection)
+                       Main.ChangeConnectionStringToolStripMenuItem.PerformClick()
+                   Next
+                   Assert.Equal(2, Said.Where(Function(m) m.StartsWith("Error:  databasefile") OrElse m.StartsWith("Error: a databasefile")).Count())
                    Assert.DoesNotContain("elsewhere", IO.File.ReadAllText(xml))
 
                    UI.Answer("Yes", xml)
@@ -130,6 +140,8 @@ Public Class SetupTests
                    Dim mdb As String = IO.Path.ChangeExtension(NewDatabase("blankxml"), ".mdb")
                    Main.TutorialToolStripMenuItem.PerformClick()
                    Dim xml As String = IO.Path.Combine(UI.Folder, "blank2.xml")
+                   UI.Answer("Yes", "Cancel")
+                   Main.CreateBlankXMLFileToolStripMenuItem.PerformClick()
                    Dim table As String = ""
                    UI.Answer("Yes", mdb, New Action(Of Form)(Sub(f)
                                                                  table = CType(f, FormFixXML).TextBoxTablename.Text
