@@ -1120,7 +1120,7 @@ Public Class FormMDI
             myWriter.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error *", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            End
+            Exit Sub
         End Try
 
         MessageBox.Show("Done", "Connection string", MessageBoxButtons.OK)
