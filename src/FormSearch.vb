@@ -173,14 +173,15 @@ Public Class FormSearch
 
             For Each rw In rws
                 Try
-                    cbOptions(0).SelectedIndex = rw.Item("SearchOptions0")
-                    cbOptions(1).SelectedIndex = rw.Item("SearchOptions1")
-                    cbOptions(2).SelectedIndex = rw.Item("SearchOptions2")
-                    cbOptions(3).SelectedIndex = rw.Item("SearchOptions3")
+                    ' The fields first: choosing a field resets its options.
                     cbFields(0).SelectedIndex = rw.Item("SearchField0")
                     cbFields(1).SelectedIndex = rw.Item("SearchField1")
                     cbFields(2).SelectedIndex = rw.Item("SearchField2")
                     cbFields(3).SelectedIndex = rw.Item("SearchField3")
+                    cbOptions(0).SelectedIndex = rw.Item("SearchOptions0")
+                    cbOptions(1).SelectedIndex = rw.Item("SearchOptions1")
+                    cbOptions(2).SelectedIndex = rw.Item("SearchOptions2")
+                    cbOptions(3).SelectedIndex = rw.Item("SearchOptions3")
                 Catch ex As Exception
                 End Try
             Next 'loop to the next row
@@ -590,7 +591,7 @@ Public Class FormSearch
             End If
 
             If Not orderby = "" Then
-                If orderby.IndexOf("DESC") > -1 Then
+                If orderby.EndsWith(" DESC") Then
                     Dim ss As String = orderby.Substring(0, orderby.Length - 5)
                     sql_query = sql_query & " ORDER BY [" & ss & "] DESC"
                 Else
@@ -846,8 +847,8 @@ Public Class FormSearch
                 objProcess.StartInfo.FileName = Chr(34) & app & Chr(34)
                 objProcess.Start()
                 Exit Sub
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, "Open file", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Catch EX As Exception
             MessageBox.Show(EX.Message, "Open file", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1061,7 +1062,8 @@ Public Class FormSearch
                 If type = "System.DateTime" Then
                     If Not mask(idxcol) = "" Then
                         If IsDate(dataname) = False Then
-                            dataname = ""
+                            MessageBox.Show("Incorrect date format", "Edit data", MessageBoxButtons.OK)
+                            Exit Sub
                         End If
                     End If
                     dataname = "#" + dataname + "#"
@@ -1091,10 +1093,10 @@ Public Class FormSearch
         Try
             i = cmd1.ExecuteNonQuery()
             MessageBox.Show("Record updated", "Update", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            cn.Close()
+            conn.Close()
 
         Catch exception2 As Exception
-            cn.Close()
+            conn.Close()
             MessageBox.Show(exception2.Message, "Entry error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End Try
@@ -1152,6 +1154,7 @@ Public Class FormSearch
                     i = cmd1.ExecuteNonQuery()
                 Catch exception2 As Exception
                     MessageBox.Show(exception2.Message, "Delete", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    conn.Close()
                     Exit Sub
                 End Try
 

@@ -51,13 +51,13 @@ Public Class FormViewer
 
         ' System.Drawing opens the file itself, so a path joined with "\" is made native first.
         filename = filename.Replace("\"c, Path.DirectorySeparatorChar)
-        openfilename = filename
-        nrpages = 1
 
         If filename = "" Then
             Me.Text = ("Image Viewer")
             Exit Sub
         End If
+        openfilename = filename
+        nrpages = 1
 
         currentpage = 0
         scalevalue = 1
@@ -310,12 +310,17 @@ Public Class FormViewer
             Dim myPen As New Pen(Color.FromArgb(128, 12, 95, 161), 2)
             Dim brush As New SolidBrush(Color.FromArgb(128, 12, 95, 161))
             Dim brushwrite As New SolidBrush(Color.White)
+            Dim optionsfont As New Font("Segoe UI", 10)
 
             ' The overlay is drawn at minus Left and minus Top, so it stays at the panel's
             ' top-left corner however far the image is panned. Alpha 128 makes it
             ' semi-transparent.
             e.Graphics.FillRectangle(brush, New Rectangle(0 - PictureBox1.Left, 0 - PictureBox1.Top, 56, 12))
-            e.Graphics.DrawString("Options", New Font("Segoe UI", 10), brushwrite, New Point(0 - PictureBox1.Left, -5 - PictureBox1.Top))
+            e.Graphics.DrawString("Options", optionsfont, brushwrite, New Point(0 - PictureBox1.Left, -5 - PictureBox1.Top))
+            myPen.Dispose()
+            brush.Dispose()
+            brushwrite.Dispose()
+            optionsfont.Dispose()
 
         End If
 
@@ -571,6 +576,7 @@ Public Class FormViewer
                         Dim encoder As System.Windows.Media.Imaging.BmpBitmapEncoder = New System.Windows.Media.Imaging.BmpBitmapEncoder()
                         encoder.Frames.Add(BitmapFrame.Create(FrameD))
                         encoder.Save(tiffstream)
+                        If Not img Is Nothing Then img.Dispose()
                         img = New Bitmap(tiffstream)
                     End Using
                 Catch ex As Exception
@@ -633,6 +639,7 @@ Public Class FormViewer
                         Dim encoder As System.Windows.Media.Imaging.BmpBitmapEncoder = New System.Windows.Media.Imaging.BmpBitmapEncoder()
                         encoder.Frames.Add(BitmapFrame.Create(FrameD))
                         encoder.Save(tiffstream)
+                        If Not img Is Nothing Then img.Dispose()
                         img = New Bitmap(tiffstream)
                     End Using
                 Catch ex As Exception
@@ -691,6 +698,7 @@ Public Class FormViewer
                         Dim encoder As System.Windows.Media.Imaging.BmpBitmapEncoder = New System.Windows.Media.Imaging.BmpBitmapEncoder()
                         encoder.Frames.Add(BitmapFrame.Create(FrameD))
                         encoder.Save(tiffstream)
+                        If Not img Is Nothing Then img.Dispose()
                         img = New Bitmap(tiffstream)
                     End Using
                 Catch ex As Exception
@@ -750,6 +758,7 @@ Public Class FormViewer
                         Dim encoder As System.Windows.Media.Imaging.BmpBitmapEncoder = New System.Windows.Media.Imaging.BmpBitmapEncoder()
                         encoder.Frames.Add(BitmapFrame.Create(FrameD))
                         encoder.Save(tiffstream)
+                        If Not img Is Nothing Then img.Dispose()
                         img = New Bitmap(tiffstream)
                     End Using
                 Catch ex As Exception
@@ -822,6 +831,7 @@ Public Class FormViewer
                         Dim encoder As System.Windows.Media.Imaging.BmpBitmapEncoder = New System.Windows.Media.Imaging.BmpBitmapEncoder()
                         encoder.Frames.Add(BitmapFrame.Create(FrameD))
                         encoder.Save(tiffstream)
+                        If Not img Is Nothing Then img.Dispose()
                         img = New Bitmap(tiffstream)
                     End Using
                 Catch ex As Exception
@@ -863,6 +873,7 @@ Public Class FormViewer
                     Dim encoder As System.Windows.Media.Imaging.BmpBitmapEncoder = New System.Windows.Media.Imaging.BmpBitmapEncoder()
                     encoder.Frames.Add(BitmapFrame.Create(FrameD))
                     encoder.Save(tiffstream)
+                    If Not img Is Nothing Then img.Dispose()
                     img = New Bitmap(tiffstream)
                 End Using
             Catch ex As Exception
@@ -1056,6 +1067,7 @@ Public Class FormViewer
             End If
             rect_img = New Rectangle(0, 0, realwidth * scalevalue, realheight * scalevalue)
             e.Graphics.DrawImage(pageimg, rect_img)
+            pageimg.Dispose()
 
             e.HasMorePages = False
             ' The loop ends when the count printed equals the size of the range. The GDI+ print

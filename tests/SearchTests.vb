@@ -122,6 +122,14 @@ Public Class SearchTests
                    Assert.Equal("Letter Beta,Alpha report", Search(f, "Title|STARTS WITH|Letter", "Pages|MORE THAN / EQUAL|40|OR"))
                    Assert.Equal("Invoice Alpha", Search(f, "Title|INCLUDES|alpha", "Pages|LESS THAN / EQUAL|12|AND"))
                    Assert.Equal("Records listed: 1", f.LabelCount.Text)
+                   ' The fields and options chosen are saved to a settings file and loaded back.
+                   Dim saved As String = IO.Path.Combine(UI.Folder, "searchsetup.xml")
+                   Search(f, "Title|STARTS WITH|Alpha", "Filed|LESS THAN / EQUAL|1/1/2024", "Done|0 or 1|1")
+                   f.writexmlfile(saved)
+                   Search(f, "Pages|IS NOT|3", "Title|IS EXACTLY|x", "Price|INCLUDES|2", "Filed|IS NULL|")
+                   Assert.True(f.readxmlfile(saved))
+                   Assert.Equal({"Title", "Filed", "Done"}, cbFields.Take(3).Select(Function(c) c.Text))
+                   Assert.Equal({"STARTS WITH", "LESS THAN / EQUAL", "0 or 1"}, cbOptions.Take(3).Select(Function(c) c.Text))
                End Sub)
     End Sub
 
@@ -222,13 +230,23 @@ Public Class SearchTests
         f.EditCellToolStripMenuItem.PerformClick()
     End Sub
 
+    ''' <summary>
+    ''' How many handles this process holds open on database files.
+    ''' </summary>
+    Private Shared Function OpenHandles() As Integer
+        Dim info As New ProcessStartInfo("ls", "-l /proc/" & Process.GetCurrentProcess().Id & "/fd") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Return Process.Start(info).StandardOutput.ReadToEnd().Split(Microsoft.VisualBasic.ControlChars.Lf).Count(Function(l) l.EndsWith(".mdb"))
+    End Function
+
     <Fact>
     Public Sub EditCellUpdatesTheRecordAndTheGridButNotTheId()
         UI.Run(Sub()
                    Dim f As FormSearch = OpenSearch("edit")
                    Search(f, "Title|STARTS WITH|%")
+                   Dim held As Integer = OpenHandles()
                    EditCell(f, "Title", 1, "Letter Gamma")
                    Assert.True(Saw("Update: Record updated"))
+                   Assert.Equal(held, OpenHandles())
                    Assert.Equal("Letter Gamma", Scalar("SELECT [Title] FROM [Docs] WHERE [Idx] = 2"))
                    Assert.Equal("Invoice Alpha,Letter Gamma,Alpha report,O'Brien memo", Titles(f))
                    Click(f.DataGridView1, "Idx", 1)

@@ -72,6 +72,13 @@ Public Class ViewerTests
         Return frmView
     End Function
 
+    ''' <summary>
+    ''' The bitmap of the page the viewer shows.
+    ''' </summary>
+    Private Shared Function Page(ByVal v As FormViewer) As Bitmap
+        Return CType(GetType(FormViewer).GetField("img", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(v), Bitmap)
+    End Function
+
     <Fact>
     Public Sub ShowsTiffPagesAndLaysThemOut()
         UI.Run(Sub()
@@ -79,9 +86,12 @@ Public Class ViewerTests
                    Dim v As FormViewer = Viewer(file)
                    Assert.Equal(file & "  page 1 of 3", v.Text)
                    Assert.Equal(New Size(200, 300), v.PictureBox1.Size)
+                   ' The decoder path decodes each page into a new bitmap and releases the one before.
+                   Dim shown As Bitmap = Page(v)
                    v.nextpage()
                    Assert.EndsWith("page 2 of 3", v.Text)
                    Assert.Equal(New Size(300, 300), v.PictureBox1.Size)
+                   Assert.Throws(Of ArgumentException)(Function() shown.Width)
                    v.LastPageToolStripMenuItem.PerformClick()
                    Assert.EndsWith("page 3 of 3", v.Text)
                    Assert.Equal(400, v.PictureBox1.Width)
@@ -95,8 +105,10 @@ Public Class ViewerTests
                    Assert.EndsWith("page 2 of 3", v.Text)
                    v.FirstPageToolStripMenuItem.PerformClick()
                    Assert.EndsWith("page 1 of 3", v.Text)
+                   shown = Page(v)
                    v.ZoominToolStripMenuItem.PerformClick()
                    Assert.Equal(New Size(250, 375), v.PictureBox1.Size)
+                   Assert.Throws(Of ArgumentException)(Function() shown.Width)
                    v.ZoomoutToolStripMenuItem.PerformClick()
                    Assert.Equal(New Size(200, 300), v.PictureBox1.Size)
                    v.RotateToolStripMenuItem.PerformClick()
