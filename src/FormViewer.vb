@@ -861,12 +861,13 @@ Public Class FormViewer
     End Sub
 
     ''' <summary>
-    ''' Decodes currentpage into img and lays it out for sizemethod. Only "actual", "fit" and
-    ''' "width" trigger a layout. Zoom is enabled only in actual mode.
+    ''' Decodes currentpage into img and lays it out for sizemethod. After a turn, img already
+    ''' holds the page (turned, or as the page change decoded it) and is not decoded again.
+    ''' Only "actual", "fit" and "width" trigger a layout. Zoom is enabled only in actual mode.
     ''' </summary>
     Sub displaypage()
 
-        If TiffdecoderON Then
+        If TiffdecoderON And Not hasrotated Then
             Try
                 Dim FrameD As BitmapFrame = TiffDecoder.Frames(currentpage)
                 Using tiffstream As New MemoryStream()
