@@ -199,7 +199,7 @@ Public Class FormIndexing
 
       Dim cn As New OleDbConnection
       Dim newerecord As Boolean = False
-      Dim oldfile As String = tb(IMG_index).Text
+      Dim oldfile As String = If(IMG_index >= 0, tb(IMG_index).Text, "")
       Dim vals As New System.Collections.Generic.List(Of Object)
 
       ' A record counts as new only when some non-blank field, other than an unticked "False",
@@ -344,10 +344,13 @@ Public Class FormIndexing
                   g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                   Dim gPath As New System.Drawing.Drawing2D.GraphicsPath
                   Dim font As New Font("Segoe UI", 30, FontStyle.Bold)
+                  Dim sf As New StringFormat
+                  Dim pen As New Pen(Color.FromArgb(12, 95, 161), 1)
 
-                  gPath.AddString("ARCHIVED", font.FontFamily, font.Style, 30, New Point(60, 30), New StringFormat)
-                  g.DrawPath(New Pen(Color.FromArgb(12, 95, 161), 1), gPath)
+                  gPath.AddString("ARCHIVED", font.FontFamily, font.Style, 30, New Point(60, 30), sf)
+                  g.DrawPath(pen, gPath)
 
+                  pen.Dispose() : sf.Dispose() : gPath.Dispose() : font.Dispose()
                   g.Dispose()
                   g = Nothing
                End If
@@ -380,12 +383,12 @@ Public Class FormIndexing
    Private Sub MonthCalendar1_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateSelected
       Try
          Dim cb As Integer = currenttextbox
-         ' The short date is split on "/", and its parts keep their order. One-digit parts are
-         ' zero-padded (3 becomes 03), and the two-digit masks keep only the last two digits of
-         ' the year. Any failure is swallowed.
+         ' The short date is split on "/", "." or "-", and its parts keep their order. One-digit
+         ' parts are zero-padded (3 becomes 03), and the two-digit masks keep only the last two
+         ' digits of the year. Any failure is swallowed.
          Dim x As String = FormatDateTime(MonthCalendar1.SelectionStart, DateFormat.ShortDate)
          If mask(cb) <> "" Then
-            Dim sa() As String = x.Split("/")
+            Dim sa() As String = x.Split("/"c, "."c, "-"c)
             If sa(0).Length = 1 Then sa(0) = "0" & sa(0)
             If sa(1).Length = 1 Then sa(1) = "0" & sa(1)
             Select Case mask(cb)
@@ -514,7 +517,7 @@ Public Class FormIndexing
    End Sub
 
    Private Sub ButtonDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDelete.Click
-      If primaryindex > 1 Then
+      If primaryindex >= 0 Then
          If MessageBox.Show("Are you sure you want to delete the last posted record?", "Delete record", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             Exit Sub
          End If
@@ -581,7 +584,6 @@ Public Class FormIndexing
    Sub openimage(ByVal filename As String)
       originalfilename = filename
       newfilename = ""
-      tempsourcefile = ""
       clearindexing()
       replacing = False
 
@@ -623,7 +625,7 @@ Public Class FormIndexing
          ' A file whose name contains [[P]] is stored under the name without the marker, and
          ' insertrecord renames it on insert: "scan[[P]]01.tif" becomes "scan01.tif".
          If originalfilename.IndexOf("[[P]]", StringComparison.CurrentCultureIgnoreCase) > -1 Then
-            newfilename = originalfilename.Replace("[[P]]", "")
+            newfilename = Replace(originalfilename, "[[P]]", "", Compare:=CompareMethod.Text)
             replacing = True
          Else
             newfilename = originalfilename
@@ -662,7 +664,7 @@ Public Class FormIndexing
          Or ext1 = ".PNG" Or ext1 = ".JPG" Or ext1 = ".JPEG" Then
          doview = True
       End If
-      If CheckBoxViewer.Checked = True And (OpenFileDialog1.FilterIndex > 2 Or doview = True) Then
+      If CheckBoxViewer.Checked = True And (OpenFileDialog2.FilterIndex > 2 Or doview = True) Then
 
          If frmView.Visible = False Then
             frmView = New FormViewer
@@ -758,9 +760,9 @@ Public Class FormIndexing
       If arrayfiles.GetUpperBound(0) = -1 Then
          Try
             ' The patterns are indexed by the 1-based FilterIndex, with slot 0 unused. Index 4
-            ' lists only the opened file's extension, so opening x.png lists *.png. Only indexes 1
-            ' to 4 have an entry.
-            Dim searchpatterns() As String = {Nothing, "*.*", "*.pdf", "*.tif*", "*" & IO.Path.GetExtension(OpenFileDialog2.FileName)}
+            ' lists only the opened file's extension, so opening x.png lists *.png. Index 5 lists
+            ' all files, as its filter does.
+            Dim searchpatterns() As String = {Nothing, "*.*", "*.pdf", "*.tif*", "*" & IO.Path.GetExtension(OpenFileDialog2.FileName), "*.*"}
             Dim filter As String = searchpatterns(OpenFileDialog2.FilterIndex)
             ' At most 1000 files are kept, taken in GetFiles order and sorted only after the cut.
             ReDim arrayfiles(999)
@@ -829,9 +831,12 @@ Public Class FormIndexing
                   End If
                End If
                b1 = "[" & tableschema(0, j) & "]"
-               b0 &= "," & b1 & "= ?"
-               vals.Add(b2)
-               types.Add(dt)
+               ' A masked date that is not a real date is written as NULL, like a blank field.
+               b0 &= "," & b1 & If(b2 = "", "= NULL", "= ?")
+               If b2 <> "" Then
+                  vals.Add(b2)
+                  types.Add(dt)
+               End If
             End If
          Else
             b1 = "[" & tableschema(0, j) & "]"

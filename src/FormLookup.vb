@@ -108,6 +108,8 @@ Public Class FormLookup
         End Try
     End Sub
     Private Sub DataGridView1_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DataGridView1.CellClick
+        ' A click on a column header (row -1) sorts the grid and picks no value.
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim myrow As Integer = e.RowIndex
             Dim mycol As Integer = e.ColumnIndex
@@ -147,6 +149,7 @@ Public Class FormLookup
     Sub selectdatabase()
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             Dim filename As String = OpenFileDialog1.FileName
+            Dim previous As String = TextBoxXML.Text
             TextBoxXML.Text = filename
             Try
                 Dim ds As DataSet = New DataSet
@@ -154,7 +157,8 @@ Public Class FormLookup
                 Dim dt As DataTable = ds.Tables(0)
                 ' Select("True") returns every row, so a later row overwrites earlier settings. If
                 ' a column is missing, the assignments before it are kept and the rest of that row
-                ' is skipped.
+                ' is skipped. Nothing is kept from a file chosen before.
+                connstr = "" : tbl = "" : qlineup = "" : lookupcol = ""
                 For Each row As DataRow In dt.Select("True")
                     Try
                         connstr = row("Connection")
@@ -166,7 +170,10 @@ Public Class FormLookup
                 Next
                 ds.Clear()
             Catch ex As Exception
-                Beep()
+                ' The settings and connection of the previous file stay in use.
+                TextBoxXML.Text = previous
+                MessageBox.Show("Cannot open database. " & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                Exit Sub
             End Try
         Else
             Exit Sub
@@ -174,14 +181,17 @@ Public Class FormLookup
         Dim colcount% = 0
         ' Only a few rows are read, because the query's purpose is to get the column names for the
         ' search-field list.
-        Dim sql = "SELECT TOP 3 * FROM " & tbl
+        Dim sql = "SELECT TOP 3 * FROM [" & tbl & "]"
         Try
+            If Not cn2 Is Nothing Then cn2.Close()
             cn2 = New OleDbConnection(connstr) : cn2.Open()
             da_query = New OleDbDataAdapter(sql, cn2)
             ds_query = New DataSet
             da_query.FillSchema(ds_query, SchemaType.Source, tbl)
             da_query.Fill(ds_query, tbl)
             colcount = ds_query.Tables(tbl).Columns.Count
+            ' Fill opens the closed connection itself for each search.
+            cn2.Close()
         Catch exc As Exception
             MessageBox.Show("Cannot open database. " & vbCrLf & exc.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Exit Sub

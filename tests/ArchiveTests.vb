@@ -161,11 +161,17 @@ Public Class ArchiveTests
     Public Sub AsksForDataWhenNothingIsEntered()
         UI.Run(Sub()
                    ' An unticked yes/no field is no data.
-                   NewDatabase("empty")
+                   Dim xml As String = NewDatabase("empty")
                    Main.ButtonMenuArchive.PerformClick()
                    frmIndexing.ButtonConfirm.PerformClick()
                    Assert.True(Saw("Please enter the data."))
                    Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [Docs]")))
+                   ' A table whose setup names an image file field that it lacks takes a record too.
+                   IO.File.WriteAllText(xml, IO.File.ReadAllText(xml).Replace("<ImgName>DOC<", "<ImgName>Scan<"))
+                   Dim f As FormIndexing = OpenArchive(xml)
+                   tb(2).Text = "Letter"
+                   f.ButtonConfirm.PerformClick()
+                   Assert.Equal("Letter", Scalar("SELECT [Title] FROM [Docs]"))
                End Sub)
     End Sub
 
@@ -256,6 +262,11 @@ Public Class ArchiveTests
                    Assert.Equal("New", Scalar("SELECT [Title] FROM [Docs]"))
                    Assert.Equal(DBNull.Value, Scalar("SELECT [Pages] FROM [Docs]"))
                    Assert.Equal(#3/4/2026#, Scalar("SELECT [Filed] FROM [Docs]"))
+                   ' An emptied masked date is written as NULL too.
+                   tb(5).Text = ""
+                   f.ButtonUpdate.PerformClick()
+                   Assert.False(Saw("Entry error"))
+                   Assert.Equal(DBNull.Value, Scalar("SELECT [Filed] FROM [Docs]"))
                End Sub)
     End Sub
 
@@ -281,6 +292,9 @@ Public Class ArchiveTests
     Public Sub LooksUpAnotherDatabaseAndFillsTheField()
         UI.Run(Sub()
                    Dim other As String = NewDatabase("source", New Object() {"s.tif", "Annual report", 12, 1, #3/4/2026#, False}, New Object() {"t.tif", "Budget", 4, 1, Nothing, False})
+                   ' Its table name has a space.
+                   Scalar("ALTER TABLE [Docs] RENAME TO [Old Docs]")
+                   IO.File.WriteAllText(other, IO.File.ReadAllText(other).Replace("<Tablename>Docs<", "<Tablename>Old Docs<"))
                    Dim f As FormIndexing = ArchiveScreen("lookup")
                    Dim found As New List(Of String)
                    tb(2).Focus()
