@@ -584,6 +584,7 @@ Public Class FormIndexing
    Sub openimage(ByVal filename As String)
       originalfilename = filename
       newfilename = ""
+      tempsourcefile = ""
       clearindexing()
       replacing = False
 
