@@ -1059,8 +1059,8 @@ Public Class FormIndexing
                frmLookup.TopMost = True
             End If
             tb(currenttextbox).Focus()
-            ' mycontroll is set to the focused field before the dialog opens.
-            mycontroll = tb(currenttextbox)
+            ' lookupcontrol is set to the focused field before the dialog opens.
+            lookupcontrol = tb(currenttextbox)
             frmLookup.ShowDialog()
          Case 11
             OpenbyPrimaryKey()

@@ -124,9 +124,9 @@ Public Class FormLookup
             Try
                 ' Value.trim is late-bound and throws for values without Trim, such as numbers or
                 ' DBNull. In that case the raw value is assigned instead.
-                mycontroll.Text = DataGridView1.Rows(myrow).Cells(mycol).Value.trim
+                lookupcontrol.Text = DataGridView1.Rows(myrow).Cells(mycol).Value.trim
             Catch ex As Exception
-                mycontroll.Text = DataGridView1.Rows(myrow).Cells(mycol).Value
+                lookupcontrol.Text = DataGridView1.Rows(myrow).Cells(mycol).Value
             End Try
 
         Catch ex As Exception

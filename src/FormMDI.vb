@@ -307,9 +307,9 @@ Public Class FormMDI
     Private Sub ButtonMenuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMenuOpen.Click
 
         PanelMenu.Focus()
-        ' bdr1 is one hover flag shared by all menu buttons. Clearing it on click drops the
+        ' menuhover is one hover flag shared by all menu buttons. Clearing it on click drops the
         ' highlight while the menu is open.
-        bdr1 = False
+        menuhover = False
         If xmlsetupfile = "" Then
             OpenLastusedDatabaseToolStripMenuItem.Enabled = False
         Else
@@ -330,13 +330,13 @@ Public Class FormMDI
     ''' Refresh repaints immediately, so the border colour follows the mouse.
     ''' </summary>
     Private Sub ButtonMenuFile_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuOpen.MouseEnter
-        bdr1 = True
+        menuhover = True
         ButtonMenuOpen.Refresh()
     End Sub
 
 
     Private Sub ButtonMenuFile_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuOpen.MouseLeave
-        bdr1 = False
+        menuhover = False
         ButtonMenuOpen.Refresh()
     End Sub
 
@@ -349,7 +349,7 @@ Public Class FormMDI
 
         Try
             If ButtonMenuOpen.Enabled = True Then
-                If bdr1 Then
+                If menuhover Then
                     Dim myPen As New Pen(Color.FromArgb(255, 15, 175, 250), 1)
                     e.Graphics.DrawRectangle(myPen, New Rectangle(0, 0, 83, 39))
                 Else
@@ -367,7 +367,7 @@ Public Class FormMDI
     Private Sub ButtonMenuSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMenuSearch.Click
 
         PanelMenu.Focus()
-        bdr1 = False
+        menuhover = False
         ' Other child screens are hidden, not closed, so they keep their state for the next
         ' switch.
         If Not frmIndexing Is Nothing Then frmIndexing.Hide()
@@ -394,13 +394,13 @@ Public Class FormMDI
     End Sub
 
     Private Sub ButtonMenuFinance_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuSearch.MouseEnter
-        bdr1 = True
+        menuhover = True
         ButtonMenuSearch.Refresh()
     End Sub
 
 
     Private Sub ButtonMenuFinance_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuSearch.MouseLeave
-        bdr1 = False
+        menuhover = False
         ButtonMenuSearch.Refresh()
     End Sub
 
@@ -410,7 +410,7 @@ Public Class FormMDI
     ''' </summary>
     Private Sub ButtonMenuSearch_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuSearch.Paint
         Try
-            If bdr1 Then
+            If menuhover Then
                 Dim myPen As New Pen(Color.FromArgb(255, 15, 175, 250), 1)
                 e.Graphics.DrawRectangle(myPen, New Rectangle(0, 0, 83, 39))
             Else
@@ -426,7 +426,7 @@ Public Class FormMDI
     Private Sub ButtonMenuArchive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMenuArchive.Click
 
         PanelMenu.Focus()
-        bdr1 = False
+        menuhover = False
         If Not frmSearch Is Nothing Then frmSearch.Hide()
         If Not frmSetup Is Nothing Then frmSetup.Hide()
 
@@ -448,20 +448,20 @@ Public Class FormMDI
     End Sub
 
     Private Sub ButtonMenuFinance2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuArchive.MouseEnter
-        bdr1 = True
+        menuhover = True
         ButtonMenuArchive.Refresh()
     End Sub
 
 
     Private Sub ButtonMenuFinance2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuArchive.MouseLeave
-        bdr1 = False
+        menuhover = False
         ButtonMenuArchive.Refresh()
     End Sub
 
 
     Private Sub ButtonMenuFinance2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuArchive.Paint
         Try
-            If bdr1 Then
+            If menuhover Then
                 Dim myPen As New Pen(Color.FromArgb(255, 15, 175, 250), 1)
                 e.Graphics.DrawRectangle(myPen, New Rectangle(0, 0, 83, 39))
             Else
@@ -477,7 +477,7 @@ Public Class FormMDI
     Private Sub ButtonMenuSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMenuSet.Click
 
         PanelMenu.Focus()
-        bdr1 = False
+        menuhover = False
 
         ContextMenuStripSetup.Show(Me.Left + ButtonMenuSet.Left + 10, Me.Top + PanelMenu.Height + 30)
 
@@ -487,13 +487,13 @@ Public Class FormMDI
     End Sub
 
     Private Sub ButtonMenuSet_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuSet.MouseEnter
-        bdr1 = True
+        menuhover = True
         ButtonMenuSet.Refresh()
     End Sub
 
 
     Private Sub ButtonMenuSet_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuSet.MouseLeave
-        bdr1 = False
+        menuhover = False
         ButtonMenuSet.Refresh()
     End Sub
 
@@ -501,7 +501,7 @@ Public Class FormMDI
     Private Sub ButtonMenuSet_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuSet.Paint
         Try
             If ButtonMenuSet.Enabled = True Then
-                If bdr1 Then
+                If menuhover Then
                     Dim myPen As New Pen(Color.FromArgb(255, 15, 175, 250), 1)
                     e.Graphics.DrawRectangle(myPen, New Rectangle(0, 0, 83, 39))
                 Else
@@ -518,7 +518,7 @@ Public Class FormMDI
     Private Sub ButtonMenuOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMenuHelp.Click
 
         PanelMenu.Focus()
-        bdr1 = False
+        menuhover = False
         ContextMenuStripHelp.Show(Me.Left + ButtonMenuHelp.Left + 8, Me.Top + PanelMenu.Height + 30)
 
         PanelMenu.Focus()
@@ -526,13 +526,13 @@ Public Class FormMDI
     End Sub
 
     Private Sub ButtonMenuOptions_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuHelp.MouseEnter
-        bdr1 = True
+        menuhover = True
         ButtonMenuHelp.Refresh()
     End Sub
 
 
     Private Sub ButtonMenuOptions_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuHelp.MouseLeave
-        bdr1 = False
+        menuhover = False
         ButtonMenuHelp.Refresh()
     End Sub
 
@@ -540,7 +540,7 @@ Public Class FormMDI
     Private Sub ButtonMenuOptions_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuHelp.Paint
         Try
             If ButtonMenuHelp.Enabled = True Then
-                If bdr1 Then
+                If menuhover Then
                     Dim myPen As New Pen(Color.FromArgb(255, 15, 175, 250), 1)
                     e.Graphics.DrawRectangle(myPen, New Rectangle(0, 0, 83, 39))
                 Else
@@ -555,19 +555,19 @@ Public Class FormMDI
 
 
     Private Sub ButtonMenuOpt_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuOpt.MouseEnter
-        bdr1 = True
+        menuhover = True
         ButtonMenuOpt.Refresh()
     End Sub
 
     Private Sub ButtonMenuOpt_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuOpt.MouseLeave
-        bdr1 = False
+        menuhover = False
         ButtonMenuOpt.Refresh()
     End Sub
 
     Private Sub ButtonMenuOpt_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuOpt.Paint
         Try
             If ButtonMenuOpt.Enabled = True Then
-                If bdr1 Then
+                If menuhover Then
                     Dim myPen As New Pen(Color.FromArgb(255, 15, 175, 250), 1)
                     e.Graphics.DrawRectangle(myPen, New Rectangle(0, 0, 83, 39))
                 Else
@@ -788,7 +788,7 @@ Public Class FormMDI
     ' --------------- operations / global / import /export / custom --------
     Private Sub ButtonMenuOpt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMenuOpt.Click
         PanelMenu.Focus()
-        bdr1 = False
+        menuhover = False
 
         ' Operations need an open database, so the menu is not shown without one.
         If databaseopened = False Then
@@ -904,7 +904,7 @@ Public Class FormMDI
     End Sub
 
     Private Sub AdvancedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AdvancedToolStripMenuItem.Click
-        bdr1 = False
+        menuhover = False
         ' The advanced menu opens under the Setup button.
         AdvancedContextMenuStrip.Show(Me.Left + ButtonMenuSet.Left + 8, Me.Top + PanelMenu.Height + 30)
         PanelMenu.Focus()

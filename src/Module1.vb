@@ -59,8 +59,8 @@ Module Module1
     Public cbOptions(3) As ComboBox
     Public tbCriteria(3) As TextBox
     Public tb() As MaskedTextBox
-    Public mycontroll As Control
-    Public bdr1 As Boolean = False
+    Public lookupcontrol As Control
+    Public menuhover As Boolean = False
     Public firstload As Boolean = True
 
     ' ----- search and archive state
