@@ -41,7 +41,7 @@ Partial Class FormMDI
         Me.UpdateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CompanyToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
-        Me.SboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
         Me.RegisterToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.LabelDatabase = New System.Windows.Forms.Label()
@@ -196,7 +196,7 @@ Partial Class FormMDI
         'ContextMenuStripHelp
         '
         Me.ContextMenuStripHelp.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ContextMenuStripHelp.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpToolStripMenuItem2, Me.TutorialDBToolStripMenuItem, Me.ToolStripSeparator6, Me.FAQToolStripMenuItem, Me.UpdateToolStripMenuItem, Me.CompanyToolStripMenuItem, Me.ToolStripSeparator7, Me.SboutToolStripMenuItem, Me.ToolStripSeparator8, Me.RegisterToolStripMenuItem1})
+        Me.ContextMenuStripHelp.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpToolStripMenuItem2, Me.TutorialDBToolStripMenuItem, Me.ToolStripSeparator6, Me.FAQToolStripMenuItem, Me.UpdateToolStripMenuItem, Me.CompanyToolStripMenuItem, Me.ToolStripSeparator7, Me.AboutToolStripMenuItem, Me.ToolStripSeparator8, Me.RegisterToolStripMenuItem1})
         Me.ContextMenuStripHelp.Name = "ContextMenuStripHelp"
         Me.ContextMenuStripHelp.Size = New System.Drawing.Size(303, 204)
         '
@@ -240,11 +240,11 @@ Partial Class FormMDI
         Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
         Me.ToolStripSeparator7.Size = New System.Drawing.Size(299, 6)
         '
-        'SboutToolStripMenuItem
+        'AboutToolStripMenuItem
         '
-        Me.SboutToolStripMenuItem.Name = "SboutToolStripMenuItem"
-        Me.SboutToolStripMenuItem.Size = New System.Drawing.Size(302, 26)
-        Me.SboutToolStripMenuItem.Text = "About"
+        Me.AboutToolStripMenuItem.Name = "AboutToolStripMenuItem"
+        Me.AboutToolStripMenuItem.Size = New System.Drawing.Size(302, 26)
+        Me.AboutToolStripMenuItem.Text = "About"
         '
         'ToolStripSeparator8
         '
@@ -460,7 +460,7 @@ Partial Class FormMDI
     Friend WithEvents UpdateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CompanyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents RegisterToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LabelDatabase As System.Windows.Forms.Label

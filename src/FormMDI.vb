@@ -329,13 +329,13 @@ Public Class FormMDI
     ''' <summary>
     ''' Refresh repaints immediately, so the border colour follows the mouse.
     ''' </summary>
-    Private Sub ButtonMenuFile_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuOpen.MouseEnter
+    Private Sub ButtonMenuOpen_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuOpen.MouseEnter
         menuhover = True
         ButtonMenuOpen.Refresh()
     End Sub
 
 
-    Private Sub ButtonMenuFile_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuOpen.MouseLeave
+    Private Sub ButtonMenuOpen_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuOpen.MouseLeave
         menuhover = False
         ButtonMenuOpen.Refresh()
     End Sub
@@ -345,7 +345,7 @@ Public Class FormMDI
     ''' Draws a 1-pixel border just inside the 84x40 button: light blue while hovered, dark blue
     ''' otherwise. A disabled button keeps its default look.
     ''' </summary>
-    Private Sub ButtonMenuFile_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuOpen.Paint
+    Private Sub ButtonMenuOpen_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuOpen.Paint
 
         Try
             If ButtonMenuOpen.Enabled = True Then
@@ -393,13 +393,13 @@ Public Class FormMDI
 
     End Sub
 
-    Private Sub ButtonMenuFinance_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuSearch.MouseEnter
+    Private Sub ButtonMenuSearch_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuSearch.MouseEnter
         menuhover = True
         ButtonMenuSearch.Refresh()
     End Sub
 
 
-    Private Sub ButtonMenuFinance_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuSearch.MouseLeave
+    Private Sub ButtonMenuSearch_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuSearch.MouseLeave
         menuhover = False
         ButtonMenuSearch.Refresh()
     End Sub
@@ -447,19 +447,19 @@ Public Class FormMDI
 
     End Sub
 
-    Private Sub ButtonMenuFinance2_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuArchive.MouseEnter
+    Private Sub ButtonMenuArchive_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuArchive.MouseEnter
         menuhover = True
         ButtonMenuArchive.Refresh()
     End Sub
 
 
-    Private Sub ButtonMenuFinance2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuArchive.MouseLeave
+    Private Sub ButtonMenuArchive_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuArchive.MouseLeave
         menuhover = False
         ButtonMenuArchive.Refresh()
     End Sub
 
 
-    Private Sub ButtonMenuFinance2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuArchive.Paint
+    Private Sub ButtonMenuArchive_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuArchive.Paint
         Try
             If menuhover Then
                 Dim myPen As New Pen(Color.FromArgb(255, 15, 175, 250), 1)
@@ -515,7 +515,7 @@ Public Class FormMDI
 
 
     ' help navigation 
-    Private Sub ButtonMenuOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMenuHelp.Click
+    Private Sub ButtonMenuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonMenuHelp.Click
 
         PanelMenu.Focus()
         menuhover = False
@@ -525,19 +525,19 @@ Public Class FormMDI
 
     End Sub
 
-    Private Sub ButtonMenuOptions_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuHelp.MouseEnter
+    Private Sub ButtonMenuHelp_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuHelp.MouseEnter
         menuhover = True
         ButtonMenuHelp.Refresh()
     End Sub
 
 
-    Private Sub ButtonMenuOptions_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuHelp.MouseLeave
+    Private Sub ButtonMenuHelp_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonMenuHelp.MouseLeave
         menuhover = False
         ButtonMenuHelp.Refresh()
     End Sub
 
 
-    Private Sub ButtonMenuOptions_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuHelp.Paint
+    Private Sub ButtonMenuHelp_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonMenuHelp.Paint
         Try
             If ButtonMenuHelp.Enabled = True Then
                 If menuhover Then
@@ -631,7 +631,7 @@ Public Class FormMDI
         End Try
     End Sub
 
-    Private Sub SboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SboutToolStripMenuItem.Click
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         Dim adate As String
         Try
             adate = applicationname

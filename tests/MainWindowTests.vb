@@ -80,7 +80,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub AboutAndRegisterKeepTheDemoWithoutAValidCode()
         UI.Run(Sub()
-                   Main.SboutToolStripMenuItem.PerformClick()
+                   Main.AboutToolStripMenuItem.PerformClick()
                    Assert.True(Saw("Version " & Application.ProductVersion))
                    Assert.True(Saw("DEMO VERSION"))
 
