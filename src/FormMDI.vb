@@ -99,7 +99,6 @@ Public Class FormMDI
 
         demoversion = True
         If preregistered <> "" Then demoversion = False
-        Dim tempx As String
         securityversion = False
         applicationname = "Infothek® Archiver"
         Me.Text = applicationname
@@ -147,7 +146,6 @@ Public Class FormMDI
         Me.Left = Screen.PrimaryScreen.WorkingArea.Width - Me.Width - 20
 
 
-        tempx = ""
         ' ------------ check registration license 
         If demoversion Then
             Try
@@ -632,27 +630,27 @@ Public Class FormMDI
     End Sub
 
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
-        Dim adate As String
+        Dim abouttext As String
         Try
-            adate = applicationname
-            adate = adate & vbCrLf & vbCrLf & "Version " & Application.ProductVersion
-            adate = adate & vbCrLf & vbCrLf & "Copyright 2006-2017 All Rights Reserved."
-            adate = adate & vbCrLf & vbCrLf & "Supplied AS IS without any warranties and without any liability."
-            adate = adate & vbCrLf & vbCrLf & "Infothek® is a registered trademark of Daldanor Inc"
-            adate = adate & vbCrLf & vbCrLf & "www.daldanor.example daldanor-us.example"
+            abouttext = applicationname
+            abouttext = abouttext & vbCrLf & vbCrLf & "Version " & Application.ProductVersion
+            abouttext = abouttext & vbCrLf & vbCrLf & "Copyright 2006-2017 All Rights Reserved."
+            abouttext = abouttext & vbCrLf & vbCrLf & "Supplied AS IS without any warranties and without any liability."
+            abouttext = abouttext & vbCrLf & vbCrLf & "Infothek® is a registered trademark of Daldanor Inc"
+            abouttext = abouttext & vbCrLf & vbCrLf & "www.daldanor.example daldanor-us.example"
 
             If demoversion = False Then
                 If preregistered <> "" Then
-                    adate = adate & vbCrLf & vbCrLf & "Licensed: " & preregistered
+                    abouttext = abouttext & vbCrLf & vbCrLf & "Licensed: " & preregistered
                 ElseIf licensecode <> "" Then
                     ' Only the part of the code from index 15 onward is shown.
-                    If licensecode.Length > 15 Then adate = adate & vbCrLf & vbCrLf & "License: " & licensecode.Substring(15)
+                    If licensecode.Length > 15 Then abouttext = abouttext & vbCrLf & vbCrLf & "License: " & licensecode.Substring(15)
                 End If
             Else
-                adate = adate & vbCrLf & vbCrLf & "DEMO VERSION"
+                abouttext = abouttext & vbCrLf & vbCrLf & "DEMO VERSION"
             End If
 
-            MessageBox.Show(adate, "About", MessageBoxButtons.OK)
+            MessageBox.Show(abouttext, "About", MessageBoxButtons.OK)
         Catch ex As Exception
         End Try
     End Sub
@@ -728,35 +726,35 @@ Public Class FormMDI
         Catch ex As Exception
         End Try
 
-        Dim str2 As String
-        Dim s2 As String
-        Dim mystr As String
+        Dim chosenfile As String
+        Dim xmlfile As String
+        Dim msgtext As String
 
         ' Repeats until an XML setup file is found or the dialog is cancelled. After a failed .mdb
         ' pick the filter narrows to XML files only.
         Do
             If OpenFileDialog1.ShowDialog = DialogResult.OK Then
-                str2 = OpenFileDialog1.FileName
+                chosenfile = OpenFileDialog1.FileName
 
-                If System.IO.Path.GetExtension(str2).ToLower <> ".xml" Then
+                If System.IO.Path.GetExtension(chosenfile).ToLower <> ".xml" Then
 
                     ' A non-XML pick is mapped to the XML file of the same name in the same
                     ' folder, e.g. "D:\Arch\Docs.mdb" becomes "D:\Arch\Docs.xml". Databases open
                     ' only through that file.
-                    s2 = IO.Path.GetDirectoryName(str2) & "\" & IO.Path.GetFileNameWithoutExtension(str2) & ".xml"
+                    xmlfile = IO.Path.GetDirectoryName(chosenfile) & "\" & IO.Path.GetFileNameWithoutExtension(chosenfile) & ".xml"
 
-                    If IO.File.Exists(s2) Then
-                        xmlsetupfile = s2
+                    If IO.File.Exists(xmlfile) Then
+                        xmlsetupfile = xmlfile
                         Exit Do
                     Else
                         OpenFileDialog1.FileName = ""
                         OpenFileDialog1.Filter = "XML setup files (*.xml)|*.xml"
-                        mystr = "Databases can only be opened via the XML file. The XML file (.xml) has the database information for the connection and the setup specifications. Each database has its own XML file. The XML file was created automatically when you built the database with the Infothek database builder."
-                        mystr = mystr & vbCrLf & vbCrLf & "If you do not have the XML file for the database, you can create it in Setup / Advanced options / Create blank XML file.  More information in the user guide."
-                        MessageBox.Show(mystr, "Open", MessageBoxButtons.OK)
+                        msgtext = "Databases can only be opened via the XML file. The XML file (.xml) has the database information for the connection and the setup specifications. Each database has its own XML file. The XML file was created automatically when you built the database with the Infothek database builder."
+                        msgtext = msgtext & vbCrLf & vbCrLf & "If you do not have the XML file for the database, you can create it in Setup / Advanced options / Create blank XML file.  More information in the user guide."
+                        MessageBox.Show(msgtext, "Open", MessageBoxButtons.OK)
                     End If
                 Else
-                    xmlsetupfile = str2
+                    xmlsetupfile = chosenfile
                     Exit Do
                 End If
             Else
@@ -856,45 +854,45 @@ Public Class FormMDI
     ''' folder once. Later calls reuse that copy, so changes to it persist between sessions.
     ''' </summary>
     Public Sub opentutorialdatabase()
-        Dim tutorialdb As String = xmlsetupfile
-        Dim str2 As String = Application.StartupPath & "\Tutorial.xml"
-        Dim sdb As String = Application.StartupPath & "\Tutorial.mdb"
+        Dim setupFileTemp As String = xmlsetupfile
+        Dim tutorialxml As String = Application.StartupPath & "\Tutorial.xml"
+        Dim tutorialmdb As String = Application.StartupPath & "\Tutorial.mdb"
 
         If Not IO.File.Exists(tempfolder & "\Tutorial.mdb") Then
             Try
-                IO.File.Copy(sdb, tempfolder & "\Tutorial.mdb")
-                IO.File.Copy(str2, tempfolder & "\Tutorial.xml")
-                str2 = tempfolder & "\Tutorial.xml"
+                IO.File.Copy(tutorialmdb, tempfolder & "\Tutorial.mdb")
+                IO.File.Copy(tutorialxml, tempfolder & "\Tutorial.xml")
+                tutorialxml = tempfolder & "\Tutorial.xml"
                 ' The shipped setup file names the copy's folder as |DataDirectory|.
-                IO.File.WriteAllText(str2, IO.File.ReadAllText(str2).Replace("|DataDirectory|", tempfolder))
-                xmlsetupfile = str2
+                IO.File.WriteAllText(tutorialxml, IO.File.ReadAllText(tutorialxml).Replace("|DataDirectory|", tempfolder))
+                xmlsetupfile = tutorialxml
             Catch ex As Exception
                 MessageBox.Show("Error copying the tutorial database", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End Try
         Else
-            str2 = tempfolder & "\Tutorial.xml"
-            xmlsetupfile = str2
+            tutorialxml = tempfolder & "\Tutorial.xml"
+            xmlsetupfile = tutorialxml
         End If
 
         ' The program-folder copy must exist even when a copy is already in the temp folder.
-        If Not IO.File.Exists(sdb) Then
-            MessageBox.Show(sdb & " file must be in the " & Application.StartupPath & " folder.", "Missing file", MessageBoxButtons.OK)
+        If Not IO.File.Exists(tutorialmdb) Then
+            MessageBox.Show(tutorialmdb & " file must be in the " & Application.StartupPath & " folder.", "Missing file", MessageBoxButtons.OK)
             Exit Sub
         End If
 
         ' Paths longer than 80 characters are shown as the file name only.
-        If str2.Length > 80 Then
-            ToolStripStatusLabel1.Text = "Database link: " & IO.Path.GetFileName(str2)
+        If tutorialxml.Length > 80 Then
+            ToolStripStatusLabel1.Text = "Database link: " & IO.Path.GetFileName(tutorialxml)
         Else
-            ToolStripStatusLabel1.Text = "Database link: " & str2
+            ToolStripStatusLabel1.Text = "Database link: " & tutorialxml
         End If
 
         istutorial = True
         ' If the tutorial fails to open, the database used before is restored when there was one.
         If Not opendatabase_init() Then
-            If tutorialdb <> "" Then
-                xmlsetupfile = tutorialdb
+            If setupFileTemp <> "" Then
+                xmlsetupfile = setupFileTemp
             End If
         End If
     End Sub
@@ -929,16 +927,16 @@ Public Class FormMDI
             Dim myTiffEncoderParams As New System.Drawing.Imaging.EncoderParameters(1)
             Dim myTiffImageEncoder As System.Drawing.Imaging.ImageCodecInfo = Nothing
             myTiffEncoderParams.Param(0) = New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Compression, System.Drawing.Imaging.EncoderValue.CompressionCCITT4)
-            Dim ice() As System.Drawing.Imaging.ImageCodecInfo = System.Drawing.Imaging.ImageCodecInfo.GetImageEncoders
+            Dim encoders() As System.Drawing.Imaging.ImageCodecInfo = System.Drawing.Imaging.ImageCodecInfo.GetImageEncoders
             Dim ix As System.Drawing.Imaging.ImageCodecInfo
-            For Each ix In ice
+            For Each ix In encoders
                 If ix.MimeType = "image/tiff" Then myTiffImageEncoder = ix
             Next ix
 
-            Dim filen As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\compatibilitytest.tif"
+            Dim testfile As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\compatibilitytest.tif"
             Dim tiffTemp As New System.Drawing.Bitmap(20, 20, Imaging.PixelFormat.Format24bppRgb)
             myTiffEncoderParams.Param(0) = New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Compression, System.Drawing.Imaging.EncoderValue.CompressionCCITT4)
-            tiffTemp.Save(filen, myTiffImageEncoder, myTiffEncoderParams)
+            tiffTemp.Save(testfile, myTiffImageEncoder, myTiffEncoderParams)
 
             syscompatible = True
         Catch ex As Exception
@@ -969,10 +967,10 @@ Public Class FormMDI
         Dim Msgtext As String
         Dim searchline As String = ""
         Dim queryline As String = ""
-        Dim delimiter As String = ""
+        Dim patterns As String = ""
         Dim mask As String = ""
         Dim block As String = ""
-        Dim dropdownid As String = ""
+        Dim dropdownlist As String = ""
         Dim defaults As String = ""
         Dim orderby As String = ""
         Dim fn As String = ""
@@ -1014,8 +1012,8 @@ Public Class FormMDI
                     imgName = CType(r("ImgName"), String)
                     filedir = CType(r("DirSubstitution"), String)
                     searchline = CType(r("SearchLineup"), String)
-                    delimiter = CType(r("Patterns"), String)
-                    dropdownid = CType(r("DropdownList"), String)
+                    patterns = CType(r("Patterns"), String)
+                    dropdownlist = CType(r("DropdownList"), String)
                     mask = CType(r("Mask"), String)
                     block = CType(r("Block"), String)
                     defaults = CType(r("Default"), String)
@@ -1090,7 +1088,7 @@ Public Class FormMDI
             myWriter.WriteEndElement()
 
             myWriter.WriteStartElement("Patterns")
-            myWriter.WriteString(delimiter)
+            myWriter.WriteString(patterns)
             myWriter.WriteEndElement()
 
             myWriter.WriteStartElement("Mask")
@@ -1102,7 +1100,7 @@ Public Class FormMDI
             myWriter.WriteEndElement()
 
             myWriter.WriteStartElement("DropdownList")
-            myWriter.WriteString(dropdownid)
+            myWriter.WriteString(dropdownlist)
             myWriter.WriteEndElement()
 
             myWriter.WriteStartElement("Default")
