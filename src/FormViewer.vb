@@ -208,7 +208,7 @@ Public Class FormViewer
     ''' <summary>
     ''' The 22 px are the status strip height. The image itself is laid out again only on ResizeEnd.
     ''' </summary>
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub FormViewer_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
 
         'If the client window changes size, also resize the controls
         Panel1.Height = Me.ClientRectangle.Height - 22
@@ -1101,7 +1101,7 @@ Public Class FormViewer
     ''' <summary>
     ''' Fit and width layouts are recomputed once dragging ends; actual size is left as it is.
     ''' </summary>
-    Private Sub Form1_ResizeEnd(sender As Object, e As EventArgs) Handles MyBase.ResizeEnd
+    Private Sub FormViewer_ResizeEnd(sender As Object, e As EventArgs) Handles MyBase.ResizeEnd
         Select Case sizemethod
             Case "fit"
                 displayfit()
