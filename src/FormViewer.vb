@@ -92,11 +92,11 @@ Public Class FormViewer
                             End If
                             bitmapStream = New System.IO.FileStream(filename, FileMode.Open)
                             Dim DecodeOption As BitmapCreateOptions = BitmapCreateOptions.None
-                            Dim CacheOPtion As BitmapCacheOption = BitmapCacheOption.None
+                            Dim CacheOption As BitmapCacheOption = BitmapCacheOption.None
                             ' With BitmapCacheOption.None the decoder reads frame data from
                             ' bitmapStream on demand, so that stream stays open in the field until
                             ' the next openfile or FormClosing disposes it.
-                            TiffDecoder = New System.Windows.Media.Imaging.TiffBitmapDecoder(bitmapStream, DecodeOption, CacheOPtion)
+                            TiffDecoder = New System.Windows.Media.Imaging.TiffBitmapDecoder(bitmapStream, DecodeOption, CacheOption)
                             nrpages = TiffDecoder.Frames.Count
                             TiffdecoderON = True
                         Catch ex As Exception
@@ -969,7 +969,7 @@ Public Class FormViewer
             Dim hheight As Single = 0
             Dim realheight As Integer
             Dim realwidth As Integer
-            Dim paperwidth, paperheight, copies, k As Integer
+            Dim paperwidth, paperheight, copies, lastindex As Integer
             Dim scalevalue As Single
             Dim scalevalueW As Single
             Dim scalevalueH As Single
@@ -979,7 +979,7 @@ Public Class FormViewer
             Dim fileinfo As FileInfo
             Dim filenamefull As String
 
-            k = pgs_print - 1
+            lastindex = pgs_print - 1
             ' Page bounds are in hundredths of an inch. The 50 and 37 subtracted leave room at the
             ' right and bottom edges.
             paperwidth = PrintDocument1.DefaultPageSettings.Bounds.Width - 50
@@ -998,7 +998,7 @@ Public Class FormViewer
             ' through the last page.
             If PrintDialog1.PrinterSettings.PrintRange = System.Drawing.Printing.PrintRange.AllPages Then
                 fromPage = 0
-                toPage = k
+                toPage = lastindex
             Else
                 fromPage = PrintDocument1.PrinterSettings.FromPage
                 toPage = PrintDocument1.PrinterSettings.ToPage
@@ -1006,7 +1006,7 @@ Public Class FormViewer
                     fromPage = fromPage - 1
                 End If
                 If toPage = 0 Then
-                    toPage = k
+                    toPage = lastindex
                 Else
                     toPage = toPage - 1
                 End If
