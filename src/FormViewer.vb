@@ -307,7 +307,6 @@ Public Class FormViewer
 
         If refreshonoff = True And PictureBox1.Image IsNot Nothing Then
 
-            Dim myPen As New Pen(Color.FromArgb(128, 12, 95, 161), 2)
             Dim brush As New SolidBrush(Color.FromArgb(128, 12, 95, 161))
             Dim brushwrite As New SolidBrush(Color.White)
             Dim optionsfont As New Font("Segoe UI", 10)
@@ -317,7 +316,6 @@ Public Class FormViewer
             ' semi-transparent.
             e.Graphics.FillRectangle(brush, New Rectangle(0 - PictureBox1.Left, 0 - PictureBox1.Top, 56, 12))
             e.Graphics.DrawString("Options", optionsfont, brushwrite, New Point(0 - PictureBox1.Left, -5 - PictureBox1.Top))
-            myPen.Dispose()
             brush.Dispose()
             brushwrite.Dispose()
             optionsfont.Dispose()
@@ -976,8 +974,6 @@ Public Class FormViewer
             Dim rect_img As Rectangle
             Dim fromPage As Integer
             Dim toPage As Integer
-            Dim fileinfo As FileInfo
-            Dim filenamefull As String
 
             lastindex = pgs_print - 1
             ' Page bounds are in hundredths of an inch. The 50 and 37 subtracted leave room at the
@@ -985,9 +981,7 @@ Public Class FormViewer
             paperwidth = PrintDocument1.DefaultPageSettings.Bounds.Width - 50
             paperheight = PrintDocument1.DefaultPageSettings.Bounds.Height - 37
             copies = PrintDocument1.PrinterSettings.Copies
-            fileinfo = New FileInfo(openfilename)
-            filenamefull = fileinfo.FullName
-            PrintDocument1.DocumentName = filenamefull
+            PrintDocument1.DocumentName = New FileInfo(openfilename).FullName
 
 
             If copies = 0 Then
@@ -1261,8 +1255,7 @@ Public Class FormViewer
     ''' Ctrl held alone rotates counter-clockwise; anything else rotates clockwise.
     ''' </summary>
     Private Sub ToolStripStatusLabel9_Click(sender As Object, e As EventArgs) Handles ToolStripStatusLabel9.Click
-        Dim currentkey As Keys = ModifierKeys
-        If currentkey = Keys.Control Then
+        If ModifierKeys = Keys.Control Then
             rotate(270)
         Else
             rotate(90)
