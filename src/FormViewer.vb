@@ -92,11 +92,11 @@ Public Class FormViewer
                             End If
                             bitmapStream = New System.IO.FileStream(filename, FileMode.Open)
                             Dim DecodeOption As BitmapCreateOptions = BitmapCreateOptions.None
-                            Dim CacheOPtion As BitmapCacheOption = BitmapCacheOption.None
+                            Dim CacheOption As BitmapCacheOption = BitmapCacheOption.None
                             ' With BitmapCacheOption.None the decoder reads frame data from
                             ' bitmapStream on demand, so that stream stays open in the field until
                             ' the next openfile or FormClosing disposes it.
-                            TiffDecoder = New System.Windows.Media.Imaging.TiffBitmapDecoder(bitmapStream, DecodeOption, CacheOPtion)
+                            TiffDecoder = New System.Windows.Media.Imaging.TiffBitmapDecoder(bitmapStream, DecodeOption, CacheOption)
                             nrpages = TiffDecoder.Frames.Count
                             TiffdecoderON = True
                         Catch ex As Exception
@@ -208,7 +208,7 @@ Public Class FormViewer
     ''' <summary>
     ''' The 22 px are the status strip height. The image itself is laid out again only on ResizeEnd.
     ''' </summary>
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub FormViewer_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
 
         'If the client window changes size, also resize the controls
         Panel1.Height = Me.ClientRectangle.Height - 22
@@ -307,7 +307,6 @@ Public Class FormViewer
 
         If refreshonoff = True And PictureBox1.Image IsNot Nothing Then
 
-            Dim myPen As New Pen(Color.FromArgb(128, 12, 95, 161), 2)
             Dim brush As New SolidBrush(Color.FromArgb(128, 12, 95, 161))
             Dim brushwrite As New SolidBrush(Color.White)
             Dim optionsfont As New Font("Segoe UI", 10)
@@ -317,7 +316,6 @@ Public Class FormViewer
             ' semi-transparent.
             e.Graphics.FillRectangle(brush, New Rectangle(0 - PictureBox1.Left, 0 - PictureBox1.Top, 56, 12))
             e.Graphics.DrawString("Options", optionsfont, brushwrite, New Point(0 - PictureBox1.Left, -5 - PictureBox1.Top))
-            myPen.Dispose()
             brush.Dispose()
             brushwrite.Dispose()
             optionsfont.Dispose()
@@ -969,25 +967,21 @@ Public Class FormViewer
             Dim hheight As Single = 0
             Dim realheight As Integer
             Dim realwidth As Integer
-            Dim paperwidth, paperheight, copies, k As Integer
+            Dim paperwidth, paperheight, copies, lastindex As Integer
             Dim scalevalue As Single
             Dim scalevalueW As Single
             Dim scalevalueH As Single
             Dim rect_img As Rectangle
             Dim fromPage As Integer
             Dim toPage As Integer
-            Dim fileinfo As FileInfo
-            Dim filenamefull As String
 
-            k = pgs_print - 1
+            lastindex = pgs_print - 1
             ' Page bounds are in hundredths of an inch. The 50 and 37 subtracted leave room at the
             ' right and bottom edges.
             paperwidth = PrintDocument1.DefaultPageSettings.Bounds.Width - 50
             paperheight = PrintDocument1.DefaultPageSettings.Bounds.Height - 37
             copies = PrintDocument1.PrinterSettings.Copies
-            fileinfo = New FileInfo(openfilename)
-            filenamefull = fileinfo.FullName
-            PrintDocument1.DocumentName = filenamefull
+            PrintDocument1.DocumentName = New FileInfo(openfilename).FullName
 
 
             If copies = 0 Then
@@ -998,7 +992,7 @@ Public Class FormViewer
             ' through the last page.
             If PrintDialog1.PrinterSettings.PrintRange = System.Drawing.Printing.PrintRange.AllPages Then
                 fromPage = 0
-                toPage = k
+                toPage = lastindex
             Else
                 fromPage = PrintDocument1.PrinterSettings.FromPage
                 toPage = PrintDocument1.PrinterSettings.ToPage
@@ -1006,7 +1000,7 @@ Public Class FormViewer
                     fromPage = fromPage - 1
                 End If
                 If toPage = 0 Then
-                    toPage = k
+                    toPage = lastindex
                 Else
                     toPage = toPage - 1
                 End If
@@ -1101,7 +1095,7 @@ Public Class FormViewer
     ''' <summary>
     ''' Fit and width layouts are recomputed once dragging ends; actual size is left as it is.
     ''' </summary>
-    Private Sub Form1_ResizeEnd(sender As Object, e As EventArgs) Handles MyBase.ResizeEnd
+    Private Sub FormViewer_ResizeEnd(sender As Object, e As EventArgs) Handles MyBase.ResizeEnd
         Select Case sizemethod
             Case "fit"
                 displayfit()
@@ -1261,8 +1255,7 @@ Public Class FormViewer
     ''' Ctrl held alone rotates counter-clockwise; anything else rotates clockwise.
     ''' </summary>
     Private Sub ToolStripStatusLabel9_Click(sender As Object, e As EventArgs) Handles ToolStripStatusLabel9.Click
-        Dim currentkey As Keys = ModifierKeys
-        If currentkey = Keys.Control Then
+        If ModifierKeys = Keys.Control Then
             rotate(270)
         Else
             rotate(90)
