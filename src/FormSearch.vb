@@ -380,7 +380,7 @@ Public Class FormSearch
 
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSearch.Click
+    Private Sub ButtonSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSearch.Click
         Dim sql_query As String = ""
         opendatabase()
         If tbCriteria(0).Text.Trim = "!" Then
@@ -702,7 +702,7 @@ Public Class FormSearch
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonApps.Click
+    Private Sub ButtonApps_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonApps.Click
         If File.Exists(setup4) Then
             If apps.GetUpperBound(0) = -1 Then
                 ReDim apps(7)
