@@ -24,7 +24,7 @@ Partial Class FormCustomSearch
     Private Sub InitializeComponent()
         Me.ButtonCancel = New System.Windows.Forms.Button
         Me.ButtonOK = New System.Windows.Forms.Button
-        Me.ButtonPast = New System.Windows.Forms.Button
+        Me.ButtonRecall = New System.Windows.Forms.Button
         Me.TextBox1 = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.SuspendLayout()
@@ -49,15 +49,15 @@ Partial Class FormCustomSearch
         Me.ButtonOK.Text = "OK"
         Me.ButtonOK.UseVisualStyleBackColor = True
         '
-        'ButtonPast
+        'ButtonRecall
         '
-        Me.ButtonPast.Location = New System.Drawing.Point(351, 29)
-        Me.ButtonPast.Name = "ButtonPast"
-        Me.ButtonPast.Size = New System.Drawing.Size(116, 24)
-        Me.ButtonPast.TabIndex = 2
-        Me.ButtonPast.TabStop = False
-        Me.ButtonPast.Text = "Recall last SQL"
-        Me.ButtonPast.UseVisualStyleBackColor = True
+        Me.ButtonRecall.Location = New System.Drawing.Point(351, 29)
+        Me.ButtonRecall.Name = "ButtonRecall"
+        Me.ButtonRecall.Size = New System.Drawing.Size(116, 24)
+        Me.ButtonRecall.TabIndex = 2
+        Me.ButtonRecall.TabStop = False
+        Me.ButtonRecall.Text = "Recall last SQL"
+        Me.ButtonRecall.UseVisualStyleBackColor = True
         '
         'TextBox1
         '
@@ -85,7 +85,7 @@ Partial Class FormCustomSearch
         Me.ClientSize = New System.Drawing.Size(480, 217)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.TextBox1)
-        Me.Controls.Add(Me.ButtonPast)
+        Me.Controls.Add(Me.ButtonRecall)
         Me.Controls.Add(Me.ButtonOK)
         Me.Controls.Add(Me.ButtonCancel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
@@ -102,7 +102,7 @@ Partial Class FormCustomSearch
     End Sub
     Friend WithEvents ButtonCancel As System.Windows.Forms.Button
     Friend WithEvents ButtonOK As System.Windows.Forms.Button
-    Friend WithEvents ButtonPast As System.Windows.Forms.Button
+    Friend WithEvents ButtonRecall As System.Windows.Forms.Button
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
 End Class

@@ -3,7 +3,7 @@
 ''' </summary>
 Public Class FormCustomSearch
 
-    Private Sub ButtonPast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPast.Click
+    Private Sub ButtonPast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRecall.Click
 
         TextBox1.Text = Module1.lastsql
 
@@ -34,7 +34,7 @@ Public Class FormCustomSearch
         TextBox1.SelectionStart = TextBox1.Text.Length
 
         If Module1.lastsql = "" Then
-            ButtonPast.Enabled = False
+            ButtonRecall.Enabled = False
         End If
 
     End Sub

@@ -159,7 +159,7 @@ Public Class SearchTests
                    Dim recalled As String = ""
                    UI.Answer(New Action(Of Form)(Sub(d)
                                                      Dim c As FormCustomSearch = CType(d, FormCustomSearch)
-                                                     c.ButtonPast.PerformClick()
+                                                     c.ButtonRecall.PerformClick()
                                                      recalled = c.TextBox1.Text
                                                      c.TextBox1.Text = "SELECT * FROM [Docs] WHERE [Pages] < 5 ORDER BY [Pages]"
                                                      c.ButtonOK.PerformClick()
