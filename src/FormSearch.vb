@@ -21,11 +21,11 @@ Public Class FormSearch
     Private Sub FormSearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         DataGridView1.AllowUserToAddRows = False
 
-        Dim query0 As String
+        Dim fieldtype As String
         Dim sFont As New Font("Segoe UI", 10)
         Dim idx As Integer
 
-        Dim fieldnames() As String
+        Dim fieldnumbers() As String
 
         For idx = 0 To 3
 
@@ -101,8 +101,8 @@ Public Class FormSearch
         labelquery3.Left = tbCriteria(0).Left
         PanelQuery.Width = 520
 
-        query0 = ""
-        fieldnames = New String() {1, 2, 3, 4}
+        fieldtype = ""
+        fieldnumbers = New String() {1, 2, 3, 4}
 
         If queryfields <> "" Then
             queryfields = queryfields.Trim()
@@ -111,22 +111,22 @@ Public Class FormSearch
             Try
                 Dim str As String = queryfields & "|||"
                 Dim strArr As String() = str.Split("|"c)
-                fieldnames = strArr
+                fieldnumbers = strArr
             Catch ex As Exception
-                fieldnames(0) = 1
-                fieldnames(1) = 2
-                fieldnames(2) = 3
-                fieldnames(3) = 4
+                fieldnumbers(0) = 1
+                fieldnumbers(1) = 2
+                fieldnumbers(2) = 3
+                fieldnumbers(3) = 4
             End Try
 
         End If
 
         For idx = 0 To 3
             Try
-                cbFields(idx).SelectedIndex = Min(Val(fieldnames(idx)) - 1, nrcolumns - 1)
-                query0 = tableschema(1, cbFields(idx).SelectedIndex)
-                If query0 = "System.String" Then
-                    If fieldnames(idx).IndexOf("*") > -1 Then
+                cbFields(idx).SelectedIndex = Min(Val(fieldnumbers(idx)) - 1, nrcolumns - 1)
+                fieldtype = tableschema(1, cbFields(idx).SelectedIndex)
+                If fieldtype = "System.String" Then
+                    If fieldnumbers(idx).IndexOf("*") > -1 Then
                         cbOptions(idx).SelectedIndex = 4
                     Else
                         cbOptions(idx).SelectedIndex = 5
@@ -358,18 +358,18 @@ Public Class FormSearch
 
 
     Private Sub TextBoxCriteria_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxCriteria.KeyPress
-        Dim t2 As String = e.KeyChar
+        Dim keychar As String = e.KeyChar
         Select Case datatype
             Case "System.Int32"
-                If Not IsNumeric(t2) And t2 <> "-" And Not Asc(t2) = Keys.Back Then
+                If Not IsNumeric(keychar) And keychar <> "-" And Not Asc(keychar) = Keys.Back Then
                     e.Handled = True
                 End If
             Case "System.Single"
-                If Not IsNumeric(t2) And t2 <> decsep And t2 <> "-" And Not Asc(t2) = Keys.Back Then
+                If Not IsNumeric(keychar) And keychar <> decsep And keychar <> "-" And Not Asc(keychar) = Keys.Back Then
                     e.Handled = True
                 End If
             Case "System.Boolean"
-                If t2 <> "0" And t2 <> "1" And Not Asc(t2) = Keys.Back Then
+                If keychar <> "0" And keychar <> "1" And Not Asc(keychar) = Keys.Back Then
                     e.Handled = True
                 End If
         End Select
@@ -385,12 +385,12 @@ Public Class FormSearch
         opendatabase()
         If tbCriteria(0).Text.Trim = "!" Then
 
-            Dim frm22 As New FormCustomSearch
-            frm22.Location = New Point(FormMDI.Left + 40, FormMDI.Top + 40)
-            frm22.ShowDialog()
-            If frm22.Tag = "OK" Then
+            Dim frmCustom As New FormCustomSearch
+            frmCustom.Location = New Point(FormMDI.Left + 40, FormMDI.Top + 40)
+            frmCustom.ShowDialog()
+            If frmCustom.Tag = "OK" Then
 
-                sql_query = frm22.TextBox1.Text
+                sql_query = frmCustom.TextBox1.Text
             Else
                 Exit Sub
             End If
@@ -408,11 +408,11 @@ Public Class FormSearch
                 MessageBox.Show(msg, "Search", MessageBoxButtons.OK)
                 Exit Sub
             End If
-            Dim firstcriteria As String = ""
+            Dim criteria As String = ""
             Dim conjunc As String = ""
-            Dim operand As String = ""
+            Dim comparison As String = ""
             Dim delimit As String = ""
-            Dim field As String = ""
+            Dim value As String = ""
             Dim toDelimit As String = "'"
 
 
@@ -424,31 +424,31 @@ Public Class FormSearch
             LabelCount.Visible = True
             Dim optionitem As String = ""
             Dim fieldIndex As Integer = -1
-            Dim criterafield As String = ""
+            Dim fieldtype As String = ""
             For ix = 0 To 3
 
                 If tbCriteria(ix).Text.Trim = "%" Or tbCriteria(ix).Text.Trim = "*" Then
-                    firstcriteria = "%"
+                    criteria = "%"
                     Exit For
                 End If
 
                 If tbCriteria(ix).Text.Trim <> "" Or cbOptions(ix).Text = "IS NULL" Then  '(1)
                     ' get the elements of the query
 
-                    field = tbCriteria(ix).Text
+                    value = tbCriteria(ix).Text
                     optionitem = cbOptions(ix).SelectedItem
                     fieldIndex = cbFields(ix).SelectedIndex
-                    criterafield = tableschema(1, fieldIndex)
+                    fieldtype = tableschema(1, fieldIndex)
                     If cbOptions(ix).Text <> "IS NULL" Then
                         If tableschema(1, fieldIndex) = "System.DateTime" Then
-                            If IsDate(field) Then
+                            If IsDate(value) Then
                             Else
                                 MessageBox.Show("Incorrect date format", "Search", MessageBoxButtons.OK)
                                 Exit Sub
                             End If
                         End If
-                        If criterafield <> "System.String" Then
-                            If IsNumeric(field) Or criterafield = "System.DateTime" Then
+                        If fieldtype <> "System.String" Then
+                            If IsNumeric(value) Or fieldtype = "System.DateTime" Then
                             Else
                                 MessageBox.Show("Incorrect number format", "Search", MessageBoxButtons.OK)
                                 Exit Sub
@@ -456,25 +456,25 @@ Public Class FormSearch
                         End If
                     End If
                     ' escape apost in values
-                    If field.IndexOf("'") > -1 Then field = field.Replace("'", "''")
+                    If value.IndexOf("'") > -1 Then value = value.Replace("'", "''")
                     If optionitem = "IS EXACTLY" Then '(2)
-                        If criterafield = "System.DateTime" Then
-                            operand = "="
+                        If fieldtype = "System.DateTime" Then
+                            comparison = "="
                             delimit = "#"
 
-                        ElseIf criterafield = "System.Single" Then
-                            operand = "="
+                        ElseIf fieldtype = "System.Single" Then
+                            comparison = "="
                             delimit = ""
 
-                        ElseIf criterafield = "System.Boolean" Then
-                            operand = "="
+                        ElseIf fieldtype = "System.Boolean" Then
+                            comparison = "="
                             delimit = ""
 
-                        ElseIf criterafield = "System.String" Then
-                            operand = " ="
+                        ElseIf fieldtype = "System.String" Then
+                            comparison = " ="
                             delimit = "'"
                         Else
-                            operand = "="
+                            comparison = "="
                             delimit = ""
                         End If
 
@@ -483,25 +483,25 @@ Public Class FormSearch
 
                         If optionitem = "IS NOT" Then '(3)
 
-                            If criterafield = "System.DateTime" Then
+                            If fieldtype = "System.DateTime" Then
 
-                                operand = " <>"
+                                comparison = " <>"
                                 delimit = "#"
-                            ElseIf criterafield = "System.Single" Then
-                                operand = " <>"
+                            ElseIf fieldtype = "System.Single" Then
+                                comparison = " <>"
                                 delimit = ""
 
-                            ElseIf criterafield = "System.Boolean" Then
+                            ElseIf fieldtype = "System.Boolean" Then
 
-                                operand = " <>"
+                                comparison = " <>"
                                 delimit = ""
 
-                            ElseIf criterafield = "System.String" Then
-                                operand = " <>"
+                            ElseIf fieldtype = "System.String" Then
+                                comparison = " <>"
                                 delimit = "'"
                             Else
 
-                                operand = " <>"
+                                comparison = " <>"
                                 delimit = ""
 
                             End If
@@ -510,8 +510,8 @@ Public Class FormSearch
 
 
                             If optionitem = "MORE THAN / EQUAL" Then '(4)
-                                operand = " >="
-                                If criterafield = "System.DateTime" Then
+                                comparison = " >="
+                                If fieldtype = "System.DateTime" Then
                                     delimit = "#"
                                 Else
                                     delimit = ""
@@ -521,8 +521,8 @@ Public Class FormSearch
 
 
                                 If optionitem = "LESS THAN / EQUAL" Then '(5)
-                                    operand = " <="
-                                    If criterafield = "System.DateTime" Then
+                                    comparison = " <="
+                                    If fieldtype = "System.DateTime" Then
                                         delimit = "#"
                                     Else
                                         delimit = ""
@@ -532,34 +532,34 @@ Public Class FormSearch
 
                                     If optionitem = "INCLUDES" Then '(6)
 
-                                        field = "%" & field.TrimEnd & "%"
-                                        operand = " LIKE"
+                                        value = "%" & value.TrimEnd & "%"
+                                        comparison = " LIKE"
                                         delimit = "'"
 
                                     Else
 
                                         If optionitem = "STARTS WITH" Then '(7)
-                                            field = field.TrimEnd
-                                            field = field & "%"
-                                            operand = "LIKE"
+                                            value = value.TrimEnd
+                                            value = value & "%"
+                                            comparison = "LIKE"
                                             delimit = "'"
                                         Else
 
                                             If optionitem = "STARTS NOT WITH" Then
-                                                field = field.TrimEnd
-                                                field = field & "%"
-                                                operand = "NOT LIKE"
+                                                value = value.TrimEnd
+                                                value = value & "%"
+                                                comparison = "NOT LIKE"
                                                 delimit = "'"
 
                                             Else
                                                 If optionitem = "IS NULL" Then '(8)
 
-                                                    operand = "IS NULL"
+                                                    comparison = "IS NULL"
                                                     delimit = ""
                                                 Else
                                                     If optionitem = "0 or 1" Then '(9)
 
-                                                        operand = "="
+                                                        comparison = "="
                                                         delimit = ""
                                                     End If
                                                 End If
@@ -570,7 +570,7 @@ Public Class FormSearch
                             End If
                         End If
                     End If
-                    If Not firstcriteria = "" Then
+                    If Not criteria = "" Then
                         If cbYesNo(ix).SelectedIndex = 0 Then
                             conjunc = " AND "
                         Else
@@ -579,15 +579,15 @@ Public Class FormSearch
                     End If
 
                     Dim marker As String = ""
-                    firstcriteria = firstcriteria & " " & conjunc & "[" & cbFields(ix).Text & "] " & operand & " " & delimit & field & marker & delimit
+                    criteria = criteria & " " & conjunc & "[" & cbFields(ix).Text & "] " & comparison & " " & delimit & value & marker & delimit
 
                 End If
             Next ix
 
             sql_query = querystring
-            If firstcriteria = "%" Or firstcriteria = "*" Then
+            If criteria = "%" Or criteria = "*" Then
             Else
-                sql_query = sql_query & " WHERE " & firstcriteria
+                sql_query = sql_query & " WHERE " & criteria
             End If
 
             If Not orderby = "" Then
