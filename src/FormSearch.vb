@@ -630,52 +630,52 @@ Public Class FormSearch
         Else
 
 
-            Dim fname As String
-            Dim mm As String = ""
+            Dim msg As String
+            Dim filename As String = ""
             Try
                 ' treatment for incoming file path and name from database
                 If DirSubstitution <> "" Then
                     ' create the image file name from default text between substrings in Setup - key parameter
                     img = DirSubstitution & Path.GetFileName(IMG_value)
-                    If File.Exists(img) = True Then mm = img
+                    If File.Exists(img) = True Then filename = img
                 Else
-                    If File.Exists(IMG_value) = True Then mm = IMG_value
+                    If File.Exists(IMG_value) = True Then filename = IMG_value
                 End If
-                If File.Exists(mm) = False Then
+                If File.Exists(filename) = False Then
                     Dim drvarr() As String = Directory.GetLogicalDrives()
                     Dim idrv As Integer
-                    Dim mm2 As String
+                    Dim drivefile As String
 
                     For idrv = 0 To drvarr.GetUpperBound(0)
-                        mm2 = drvarr(idrv) & IMG_value.Substring(3)
-                        If File.Exists(mm2) Then mm = mm2
+                        drivefile = drvarr(idrv) & IMG_value.Substring(3)
+                        If File.Exists(drivefile) Then filename = drivefile
                     Next
                 End If
 
-                If mm <> "" Then
+                If filename <> "" Then
                     If Me.CheckBoxViewer.Checked Then
                         If frmView.Visible = False Then
                             frmView = New FormViewer
                             frmView.PictureBox1.Height = 1
                             frmView.Show()
                         End If
-                        frmView.openfile(mm)
+                        frmView.openfile(filename)
                         Application.DoEvents()
                     Else
                         Try
                             Dim objProcess As New System.Diagnostics.Process()
-                            objProcess.StartInfo.FileName = mm
+                            objProcess.StartInfo.FileName = filename
                             objProcess.Start()
                         Catch exp As Exception
-                            MessageBox.Show("Cannot open file " & mm, "Open file", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            MessageBox.Show("Cannot open file " & filename, "Open file", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
                     End If
 
                 Else
-                    fname = ""
-                    fname = IMG_value & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "The file specified in the column does not exist, is incompatible, or the correct DOC field has not been specified."
-                    If istutorial Then fname = "If you use the tutorial database, you may want to edit the DOC field and add a link to an actual image file. The demo tutorial database does not include any referenced image files."
-                    MessageBox.Show(fname, "Open file", MessageBoxButtons.OK)
+                    msg = ""
+                    msg = IMG_value & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "The file specified in the column does not exist, is incompatible, or the correct DOC field has not been specified."
+                    If istutorial Then msg = "If you use the tutorial database, you may want to edit the DOC field and add a link to an actual image file. The demo tutorial database does not include any referenced image files."
+                    MessageBox.Show(msg, "Open file", MessageBoxButtons.OK)
 
                 End If
             Catch exp As Exception
@@ -986,13 +986,13 @@ Public Class FormSearch
 
         toprow = DataGridView1.FirstDisplayedScrollingRowIndex
 
-        Dim tt As String = ""
+        Dim colname As String = ""
         Dim idxcol As Integer = -1
-        Dim dataname As String
+        Dim newvalue As String
         Dim type As String
 
         Try
-            tt = DataGridView1.Columns(currentcolumn).Name
+            colname = DataGridView1.Columns(currentcolumn).Name
             idxcol = currentcolumn
 
         Catch ex As Exception
@@ -1000,37 +1000,37 @@ Public Class FormSearch
             Exit Sub
         End Try
 
-        If tt.ToUpper = Id_name.ToUpper Then
+        If colname.ToUpper = Id_name.ToUpper Then
             MessageBox.Show("The Id value cannot be changed.", "Edit data", MessageBoxButtons.OK)
 
             Exit Sub
         End If
-        Dim frm22 = New FormEdit
-        If mask(currentcolumn) <> "" Then frm22.MaskedTextBox1.Mask = mask(currentcolumn)
+        Dim frmEdit = New FormEdit
+        If mask(currentcolumn) <> "" Then frmEdit.MaskedTextBox1.Mask = mask(currentcolumn)
 
-        frm22.MaskedTextBox1.Text = currentcellvalue.Trim
-        frm22.Tag = ""
-        frm22.Label2.Text = "Original: " & currentcellvalue.Trim
-        frm22.Left = FormMDI.Left + 50
-        frm22.Top = FormMDI.Top + 50
-        frm22.MaskedTextBox1.Focus()
-        frm22.ShowDialog()
+        frmEdit.MaskedTextBox1.Text = currentcellvalue.Trim
+        frmEdit.Tag = ""
+        frmEdit.Label2.Text = "Original: " & currentcellvalue.Trim
+        frmEdit.Left = FormMDI.Left + 50
+        frmEdit.Top = FormMDI.Top + 50
+        frmEdit.MaskedTextBox1.Focus()
+        frmEdit.ShowDialog()
 
-        If frm22.Tag = "" Then
+        If frmEdit.Tag = "" Then
             Exit Sub
         Else
-            If frm22.MaskedTextBox1.Text = "" Then
+            If frmEdit.MaskedTextBox1.Text = "" Then
                 Dim reply As DialogResult = MessageBox.Show("The field will be blank (Null). OK to proceed?", "Edit", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If reply = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 End If
             End If
         End If
-        dataname = frm22.MaskedTextBox1.Text.Trim
+        newvalue = frmEdit.MaskedTextBox1.Text.Trim
 
         If tableschema(1, currentcolumn) = "System.Boolean" Then
 
-            If dataname.ToLower = "true" Or dataname.ToLower = "false" Then
+            If newvalue.ToLower = "true" Or newvalue.ToLower = "false" Then
                 ' no problem
             Else
                 MessageBox.Show("The value must be 'True' or 'False'.", "Edit data", MessageBoxButtons.OK)
@@ -1041,45 +1041,45 @@ Public Class FormSearch
 
         End If
         If pattern(currentcolumn) <> "" Then
-            If dataname Like pattern(currentcolumn) = False Then
+            If newvalue Like pattern(currentcolumn) = False Then
                 MessageBox.Show("Text does not match pattern (" & pattern(currentcolumn) & ").", "Edit data", MessageBoxButtons.OK)
                 Exit Sub
             End If
         End If
-        Dim fieldname As String = ""
+        Dim setclause As String = ""
         Dim strprefix As String = ""
 
-        If dataname = "" Then
-            fieldname = "[" & tt & "]" & "= NULL"
+        If newvalue = "" Then
+            setclause = "[" & colname & "]" & "= NULL"
         Else
 
             'Get the table schema for the column selected
             type = tableschema(1, idxcol)
 
-            If Not tt = Id_name Then
-                strprefix = "[" & tt & "]"
+            If Not colname = Id_name Then
+                strprefix = "[" & colname & "]"
 
                 If type = "System.DateTime" Then
                     If Not mask(idxcol) = "" Then
-                        If IsDate(dataname) = False Then
+                        If IsDate(newvalue) = False Then
                             MessageBox.Show("Incorrect date format", "Edit data", MessageBoxButtons.OK)
                             Exit Sub
                         End If
                     End If
-                    dataname = "#" + dataname + "#"
+                    newvalue = "#" + newvalue + "#"
                 Else
 
                     If type = "System.String" Then
-                        If dataname.IndexOf("'") > -1 Then dataname = dataname.Replace("'", "''")
-                        dataname = "'" + dataname + "'"
+                        If newvalue.IndexOf("'") > -1 Then newvalue = newvalue.Replace("'", "''")
+                        newvalue = "'" + newvalue + "'"
                     End If
                 End If
 
-                fieldname = "[" & tt & "]" + "=" + dataname
+                setclause = "[" & colname & "]" + "=" + newvalue
             End If
         End If
 
-        Dim statement As String = "UPDATE [" & tablename & "] SET " & fieldname & " WHERE [" & Id_name & "] = " & Id_value
+        Dim statement As String = "UPDATE [" & tablename & "] SET " & setclause & " WHERE [" & Id_name & "] = " & Id_value
         Dim conn As New System.Data.OleDb.OleDbConnection
         Dim cmd1 As New System.Data.OleDb.OleDbCommand
         Dim i As Integer
@@ -1183,8 +1183,8 @@ Public Class FormSearch
 
     Private Sub ButtonDetail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDetail.Click
         Try
-            Dim frm22 As New FormMessage
-            frm22.datavalues = New Object(50, 1) {}
+            Dim frmDetail As New FormMessage
+            frmDetail.datavalues = New Object(50, 1) {}
             Dim ix As Integer
             Dim smsg As String = ""
             Dim smsgclip As String = ""
@@ -1205,22 +1205,22 @@ Public Class FormSearch
                     smsg = smsg & DataGridView1.Columns(ix).Name & vbTab & value & vbCrLf
                     '27.10.2013
                     smsgclip = smsgclip & value & vbTab
-                    frm22.datavalues(ix, 0) = DataGridView1.Columns(ix).Name
-                    frm22.datavalues(ix, 1) = value
+                    frmDetail.datavalues(ix, 0) = DataGridView1.Columns(ix).Name
+                    frmDetail.datavalues(ix, 1) = value
                 Next ix
 
             Catch exp As Exception
             End Try
-            frm22.TextBox1.Text = smsg
-            frm22.TextBox1.SelectionStart = 0
+            frmDetail.TextBox1.Text = smsg
+            frmDetail.TextBox1.SelectionStart = 0
             If smsgclip <> "" Then
                 smsgclip = smsgclip.Substring(0, smsgclip.Length - 1)
-                frm22.GroupBox1.Enabled = True
+                frmDetail.GroupBox1.Enabled = True
             Else
-                frm22.GroupBox1.Enabled = False
+                frmDetail.GroupBox1.Enabled = False
             End If
-            frm22.TextBoxLine.Text = smsgclip
-            frm22.ShowDialog()
+            frmDetail.TextBoxLine.Text = smsgclip
+            frmDetail.ShowDialog()
 
         Catch ex As Exception
 
