@@ -293,7 +293,6 @@ Public Class FormSearch
         Dim ix As Integer
         Application.DoEvents()
         currentrow = e.RowIndex
-        Dim dept As String = ""
         If currentrow > -1 Then
             ReDim cells(DataGridView1.Columns.Count - 1)
             For ix = 0 To DataGridView1.Columns.Count - 1
@@ -413,7 +412,6 @@ Public Class FormSearch
             Dim comparison As String = ""
             Dim delimit As String = ""
             Dim value As String = ""
-            Dim toDelimit As String = "'"
 
 
             currentrow = -1
@@ -1047,7 +1045,6 @@ Public Class FormSearch
             End If
         End If
         Dim setclause As String = ""
-        Dim strprefix As String = ""
 
         If newvalue = "" Then
             setclause = "[" & colname & "]" & "= NULL"
@@ -1057,7 +1054,6 @@ Public Class FormSearch
             type = tableschema(1, idxcol)
 
             If Not colname = Id_name Then
-                strprefix = "[" & colname & "]"
 
                 If type = "System.DateTime" Then
                     If Not mask(idxcol) = "" Then
@@ -1082,7 +1078,6 @@ Public Class FormSearch
         Dim statement As String = "UPDATE [" & tablename & "] SET " & setclause & " WHERE [" & Id_name & "] = " & Id_value
         Dim conn As New System.Data.OleDb.OleDbConnection
         Dim cmd1 As New System.Data.OleDb.OleDbCommand
-        Dim i As Integer
 
         conn.ConnectionString = connectionstring
         conn.Open()
@@ -1091,7 +1086,7 @@ Public Class FormSearch
         cmd1.CommandText = statement
 
         Try
-            i = cmd1.ExecuteNonQuery()
+            cmd1.ExecuteNonQuery()
             MessageBox.Show("Record updated", "Update", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             conn.Close()
 
@@ -1136,7 +1131,6 @@ Public Class FormSearch
 
             Dim conn As New System.Data.OleDb.OleDbConnection
             Dim cmd1 As New System.Data.OleDb.OleDbCommand
-            Dim i As Integer
             conn.ConnectionString = connectionstring
             conn.Open()
             cmd1 = New System.Data.OleDb.OleDbCommand
@@ -1151,7 +1145,7 @@ Public Class FormSearch
                     Id_value = -1
                     Id_value = DataGridView1.SelectedRows(ix).Cells(Id_index).Value
                     cmd1.CommandText = "DELETE FROM [" & tablename & "] WHERE [" & Id_name & "] = " & Id_value
-                    i = cmd1.ExecuteNonQuery()
+                    cmd1.ExecuteNonQuery()
                 Catch exception2 As Exception
                     MessageBox.Show(exception2.Message, "Delete", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     conn.Close()
