@@ -109,9 +109,7 @@ Public Class FormSearch
         End If
         If queryfields <> "" Then
             Try
-                Dim str As String = queryfields & "|||"
-                Dim strArr As String() = str.Split("|"c)
-                fieldnumbers = strArr
+                fieldnumbers = (queryfields & "|||").Split("|"c)
             Catch ex As Exception
                 fieldnumbers(0) = 1
                 fieldnumbers(1) = 2
@@ -576,8 +574,7 @@ Public Class FormSearch
                         End If
                     End If
 
-                    Dim marker As String = ""
-                    criteria = criteria & " " & conjunc & "[" & cbFields(ix).Text & "] " & comparison & " " & delimit & value & marker & delimit
+                    criteria = criteria & " " & conjunc & "[" & cbFields(ix).Text & "] " & comparison & " " & delimit & value & delimit
 
                 End If
             Next ix
@@ -590,8 +587,7 @@ Public Class FormSearch
 
             If Not orderby = "" Then
                 If orderby.EndsWith(" DESC") Then
-                    Dim ss As String = orderby.Substring(0, orderby.Length - 5)
-                    sql_query = sql_query & " ORDER BY [" & ss & "] DESC"
+                    sql_query = sql_query & " ORDER BY [" & orderby.Substring(0, orderby.Length - 5) & "] DESC"
                 Else
                     sql_query = sql_query & " ORDER BY [" & orderby & "]"
                 End If
@@ -909,10 +905,8 @@ Public Class FormSearch
         If Not searchfields.Trim = "" Then
             Try
                 ' dismiss the last fieldname
-                Dim str As String = searchfields & "|||"
-                Dim strArr As String() = str.Split("|"c)
                 ' The returned name is the field number as used for populating the query
-                fieldnumbers = strArr
+                fieldnumbers = (searchfields & "|||").Split("|"c)
                 ' extract the field numbers and convert to integer
                 For ix = 0 To DataGridView1.Columns.Count - 1
                     If ix = 4 Then
@@ -939,8 +933,7 @@ Public Class FormSearch
             Dim cwp As Single = 1.0
             If nc < 6 Then cwp = 1.5
             For ix = 0 To nc - 1
-                Dim h As String = tableschema(1, ix)
-                If Not h = "System.String" Then
+                If Not tableschema(1, ix) = "System.String" Then
                     w0 = 80
                 Else
                     w0 = Max(dtrow(ix).ToString.Length * 10, tableschema(0, ix).Length * 10)
