@@ -7,17 +7,17 @@ Public Class FormApps
     ''' Slot n of these arrays maps to the App{n} and AppSW{n} elements of the settings file, so the
     ''' index must stay 0 to 9.
     ''' </summary>
-    Dim tb1(9) As TextBox
-    Dim tb2(9) As TextBox
-    Dim bt(9) As Button
+    Dim tbpath(9) As TextBox
+    Dim tbswitch(9) As TextBox
+    Dim btbrowse(9) As Button
 
     Private Sub FormApps_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         '
-        Dim ss As String = "Insert up to 10 linked applications. Enter the .exe file name"
-        ss = ss & vbCrLf & "by clicking on the Ellipsis (...) button. The 'Switch' entry"
-        ss = ss & vbCrLf & "is optional and is normally not required. See also user guide."
+        Dim msg As String = "Insert up to 10 linked applications. Enter the .exe file name"
+        msg = msg & vbCrLf & "by clicking on the Ellipsis (...) button. The 'Switch' entry"
+        msg = msg & vbCrLf & "is optional and is normally not required. See also user guide."
         '
-        Label1.Text = ss
+        Label1.Text = msg
         Labelfilepath.Text = setup4
         '
         Dim fbox As New Font("Arial", 8)
@@ -25,41 +25,41 @@ Public Class FormApps
         '
         Dim i As Integer = 0
         Do
-            tb1(i) = New TextBox
-            tb1(i).Left = 10
+            tbpath(i) = New TextBox
+            tbpath(i).Left = 10
             ' Rows are 24 apart. Row 9 ends at 28 + 9*24 + 20 = 264, beyond the panel's 167, so
             ' the panel scrolls.
-            tb1(i).Top = 28 + i * 24
-            tb1(i).Width = 460
-            tb1(i).Height = 20
-            tb1(i).Visible = True
-            tb1(i).ReadOnly = True
-            tb1(i).Font = fbox
-            tb1(i).TabStop = False
+            tbpath(i).Top = 28 + i * 24
+            tbpath(i).Width = 460
+            tbpath(i).Height = 20
+            tbpath(i).Visible = True
+            tbpath(i).ReadOnly = True
+            tbpath(i).Font = fbox
+            tbpath(i).TabStop = False
             '
-            Panel1.Controls.Add(tb1(i))
+            Panel1.Controls.Add(tbpath(i))
             '
-            bt(i) = New Button
-            bt(i).Left = 472
-            bt(i).Top = 28 + i * 24
-            bt(i).Width = 30
-            bt(i).Height = 20
-            bt(i).Font = ftext
-            bt(i).Text = Chr(183) & Chr(183) & Chr(183)
-            bt(i).Visible = True
+            btbrowse(i) = New Button
+            btbrowse(i).Left = 472
+            btbrowse(i).Top = 28 + i * 24
+            btbrowse(i).Width = 30
+            btbrowse(i).Height = 20
+            btbrowse(i).Font = ftext
+            btbrowse(i).Text = Chr(183) & Chr(183) & Chr(183)
+            btbrowse(i).Visible = True
             '
-            Panel1.Controls.Add(bt(i))
+            Panel1.Controls.Add(btbrowse(i))
             '
-            tb2(i) = New TextBox
-            tb2(i).Left = 516
-            tb2(i).Top = 28 + i * 24
-            tb2(i).Width = 60
-            tb2(i).Height = 20
-            tb2(i).Visible = True
+            tbswitch(i) = New TextBox
+            tbswitch(i).Left = 516
+            tbswitch(i).Top = 28 + i * 24
+            tbswitch(i).Width = 60
+            tbswitch(i).Height = 20
+            tbswitch(i).Visible = True
             '
-            Panel1.Controls.Add(tb2(i))
+            Panel1.Controls.Add(tbswitch(i))
             '
-            AddHandler bt(i).Click, AddressOf ButtonMaster_Click
+            AddHandler btbrowse(i).Click, AddressOf ButtonMaster_Click
             '
             '
             i = i + 1
@@ -85,9 +85,9 @@ Public Class FormApps
                         ' A slot is filled only when both columns exist. Save writes the pair only
                         ' for non-empty paths, so unused slots have no columns and stay blank.
                         If dt.Columns.Contains("App" & j.ToString) AndAlso dt.Columns.Contains("AppSW" & j.ToString) Then
-                            tb1(j).Text = row("App" & j.ToString)
-                            tb1(j).SelectionStart = tb1(j).Text.Length
-                            tb2(j).Text = row("AppSW" & j.ToString)
+                            tbpath(j).Text = row("App" & j.ToString)
+                            tbpath(j).SelectionStart = tbpath(j).Text.Length
+                            tbswitch(j).Text = row("AppSW" & j.ToString)
                         End If
                     Next
                 Next
@@ -106,10 +106,10 @@ Public Class FormApps
         '
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Try
-                ' Each row button finds its row by its position in bt. A sender not in bt gives
+                ' Each row button finds its row by its position in btbrowse. A sender not in btbrowse gives
                 ' -1, the array access throws, and the Catch only beeps.
-                Dim i As Integer = Array.IndexOf(bt, sender)
-                tb1(i).Text = OpenFileDialog1.FileName
+                Dim i As Integer = Array.IndexOf(btbrowse, sender)
+                tbpath(i).Text = OpenFileDialog1.FileName
             Catch ex As Exception
                 Beep()
             End Try
@@ -135,13 +135,13 @@ Public Class FormApps
             Do
                 ' Rows without a path are skipped, dropping any switch typed there. The element
                 ' name keeps the slot number, so gaps survive a reload.
-                If tb1(i).Text <> "" Then
+                If tbpath(i).Text <> "" Then
                     xmlWriter.WriteStartElement("App" & i.ToString)
-                    xmlWriter.WriteString(tb1(i).Text)
+                    xmlWriter.WriteString(tbpath(i).Text)
                     xmlWriter.WriteEndElement()
                     '
                     xmlWriter.WriteStartElement("AppSW" & i.ToString)
-                    xmlWriter.WriteString(tb2(i).Text)
+                    xmlWriter.WriteString(tbswitch(i).Text)
                     xmlWriter.WriteEndElement()
                 End If
                 i = i + 1
