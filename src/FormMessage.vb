@@ -45,9 +45,9 @@ Public Class FormMessage
     End Sub
 
     Private Sub ButtonCell_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCell.Click
-        Dim str As String = Convert.ToString(DataGridView1.Item(DataGridView1.CurrentCell.ColumnIndex, DataGridView1.CurrentCell.RowIndex).Value)
+        Dim celltext As String = Convert.ToString(DataGridView1.Item(DataGridView1.CurrentCell.ColumnIndex, DataGridView1.CurrentCell.RowIndex).Value)
         ' The check keeps SetText from throwing on an empty cell.
-        If str <> "" Then Clipboard.SetText(str) 'Add the texts to the clipboard.
+        If celltext <> "" Then Clipboard.SetText(celltext) 'Add the texts to the clipboard.
     End Sub
 
     Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
