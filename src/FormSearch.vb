@@ -21,11 +21,11 @@ Public Class FormSearch
     Private Sub FormSearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         DataGridView1.AllowUserToAddRows = False
 
-        Dim query0 As String
+        Dim fieldtype As String
         Dim sFont As New Font("Segoe UI", 10)
         Dim idx As Integer
 
-        Dim fieldnames() As String
+        Dim fieldnumbers() As String
 
         For idx = 0 To 3
 
@@ -101,32 +101,30 @@ Public Class FormSearch
         labelquery3.Left = tbCriteria(0).Left
         PanelQuery.Width = 520
 
-        query0 = ""
-        fieldnames = New String() {1, 2, 3, 4}
+        fieldtype = ""
+        fieldnumbers = New String() {1, 2, 3, 4}
 
         If queryfields <> "" Then
             queryfields = queryfields.Trim()
         End If
         If queryfields <> "" Then
             Try
-                Dim str As String = queryfields & "|||"
-                Dim strArr As String() = str.Split("|"c)
-                fieldnames = strArr
+                fieldnumbers = (queryfields & "|||").Split("|"c)
             Catch ex As Exception
-                fieldnames(0) = 1
-                fieldnames(1) = 2
-                fieldnames(2) = 3
-                fieldnames(3) = 4
+                fieldnumbers(0) = 1
+                fieldnumbers(1) = 2
+                fieldnumbers(2) = 3
+                fieldnumbers(3) = 4
             End Try
 
         End If
 
         For idx = 0 To 3
             Try
-                cbFields(idx).SelectedIndex = Min(Val(fieldnames(idx)) - 1, nrcolumns - 1)
-                query0 = tableschema(1, cbFields(idx).SelectedIndex)
-                If query0 = "System.String" Then
-                    If fieldnames(idx).IndexOf("*") > -1 Then
+                cbFields(idx).SelectedIndex = Min(Val(fieldnumbers(idx)) - 1, nrcolumns - 1)
+                fieldtype = tableschema(1, cbFields(idx).SelectedIndex)
+                If fieldtype = "System.String" Then
+                    If fieldnumbers(idx).IndexOf("*") > -1 Then
                         cbOptions(idx).SelectedIndex = 4
                     Else
                         cbOptions(idx).SelectedIndex = 5
@@ -293,7 +291,6 @@ Public Class FormSearch
         Dim ix As Integer
         Application.DoEvents()
         currentrow = e.RowIndex
-        Dim dept As String = ""
         If currentrow > -1 Then
             ReDim cells(DataGridView1.Columns.Count - 1)
             For ix = 0 To DataGridView1.Columns.Count - 1
@@ -358,18 +355,18 @@ Public Class FormSearch
 
 
     Private Sub TextBoxCriteria_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxCriteria.KeyPress
-        Dim t2 As String = e.KeyChar
+        Dim keychar As String = e.KeyChar
         Select Case datatype
             Case "System.Int32"
-                If Not IsNumeric(t2) And t2 <> "-" And Not Asc(t2) = Keys.Back Then
+                If Not IsNumeric(keychar) And keychar <> "-" And Not Asc(keychar) = Keys.Back Then
                     e.Handled = True
                 End If
             Case "System.Single"
-                If Not IsNumeric(t2) And t2 <> decsep And t2 <> "-" And Not Asc(t2) = Keys.Back Then
+                If Not IsNumeric(keychar) And keychar <> decsep And keychar <> "-" And Not Asc(keychar) = Keys.Back Then
                     e.Handled = True
                 End If
             Case "System.Boolean"
-                If t2 <> "0" And t2 <> "1" And Not Asc(t2) = Keys.Back Then
+                If keychar <> "0" And keychar <> "1" And Not Asc(keychar) = Keys.Back Then
                     e.Handled = True
                 End If
         End Select
@@ -380,17 +377,17 @@ Public Class FormSearch
 
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSearch.Click
+    Private Sub ButtonSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSearch.Click
         Dim sql_query As String = ""
         opendatabase()
         If tbCriteria(0).Text.Trim = "!" Then
 
-            Dim frm22 As New FormCustomSearch
-            frm22.Location = New Point(FormMDI.Left + 40, FormMDI.Top + 40)
-            frm22.ShowDialog()
-            If frm22.Tag = "OK" Then
+            Dim frmCustom As New FormCustomSearch
+            frmCustom.Location = New Point(FormMDI.Left + 40, FormMDI.Top + 40)
+            frmCustom.ShowDialog()
+            If frmCustom.Tag = "OK" Then
 
-                sql_query = frm22.TextBox1.Text
+                sql_query = frmCustom.TextBox1.Text
             Else
                 Exit Sub
             End If
@@ -408,12 +405,11 @@ Public Class FormSearch
                 MessageBox.Show(msg, "Search", MessageBoxButtons.OK)
                 Exit Sub
             End If
-            Dim firstcriteria As String = ""
+            Dim criteria As String = ""
             Dim conjunc As String = ""
-            Dim operand As String = ""
+            Dim comparison As String = ""
             Dim delimit As String = ""
-            Dim field As String = ""
-            Dim toDelimit As String = "'"
+            Dim value As String = ""
 
 
             currentrow = -1
@@ -424,31 +420,31 @@ Public Class FormSearch
             LabelCount.Visible = True
             Dim optionitem As String = ""
             Dim fieldIndex As Integer = -1
-            Dim criterafield As String = ""
+            Dim fieldtype As String = ""
             For ix = 0 To 3
 
                 If tbCriteria(ix).Text.Trim = "%" Or tbCriteria(ix).Text.Trim = "*" Then
-                    firstcriteria = "%"
+                    criteria = "%"
                     Exit For
                 End If
 
                 If tbCriteria(ix).Text.Trim <> "" Or cbOptions(ix).Text = "IS NULL" Then  '(1)
                     ' get the elements of the query
 
-                    field = tbCriteria(ix).Text
+                    value = tbCriteria(ix).Text
                     optionitem = cbOptions(ix).SelectedItem
                     fieldIndex = cbFields(ix).SelectedIndex
-                    criterafield = tableschema(1, fieldIndex)
+                    fieldtype = tableschema(1, fieldIndex)
                     If cbOptions(ix).Text <> "IS NULL" Then
                         If tableschema(1, fieldIndex) = "System.DateTime" Then
-                            If IsDate(field) Then
+                            If IsDate(value) Then
                             Else
                                 MessageBox.Show("Incorrect date format", "Search", MessageBoxButtons.OK)
                                 Exit Sub
                             End If
                         End If
-                        If criterafield <> "System.String" Then
-                            If IsNumeric(field) Or criterafield = "System.DateTime" Then
+                        If fieldtype <> "System.String" Then
+                            If IsNumeric(value) Or fieldtype = "System.DateTime" Then
                             Else
                                 MessageBox.Show("Incorrect number format", "Search", MessageBoxButtons.OK)
                                 Exit Sub
@@ -456,25 +452,25 @@ Public Class FormSearch
                         End If
                     End If
                     ' escape apost in values
-                    If field.IndexOf("'") > -1 Then field = field.Replace("'", "''")
+                    If value.IndexOf("'") > -1 Then value = value.Replace("'", "''")
                     If optionitem = "IS EXACTLY" Then '(2)
-                        If criterafield = "System.DateTime" Then
-                            operand = "="
+                        If fieldtype = "System.DateTime" Then
+                            comparison = "="
                             delimit = "#"
 
-                        ElseIf criterafield = "System.Single" Then
-                            operand = "="
+                        ElseIf fieldtype = "System.Single" Then
+                            comparison = "="
                             delimit = ""
 
-                        ElseIf criterafield = "System.Boolean" Then
-                            operand = "="
+                        ElseIf fieldtype = "System.Boolean" Then
+                            comparison = "="
                             delimit = ""
 
-                        ElseIf criterafield = "System.String" Then
-                            operand = " ="
+                        ElseIf fieldtype = "System.String" Then
+                            comparison = " ="
                             delimit = "'"
                         Else
-                            operand = "="
+                            comparison = "="
                             delimit = ""
                         End If
 
@@ -483,25 +479,25 @@ Public Class FormSearch
 
                         If optionitem = "IS NOT" Then '(3)
 
-                            If criterafield = "System.DateTime" Then
+                            If fieldtype = "System.DateTime" Then
 
-                                operand = " <>"
+                                comparison = " <>"
                                 delimit = "#"
-                            ElseIf criterafield = "System.Single" Then
-                                operand = " <>"
+                            ElseIf fieldtype = "System.Single" Then
+                                comparison = " <>"
                                 delimit = ""
 
-                            ElseIf criterafield = "System.Boolean" Then
+                            ElseIf fieldtype = "System.Boolean" Then
 
-                                operand = " <>"
+                                comparison = " <>"
                                 delimit = ""
 
-                            ElseIf criterafield = "System.String" Then
-                                operand = " <>"
+                            ElseIf fieldtype = "System.String" Then
+                                comparison = " <>"
                                 delimit = "'"
                             Else
 
-                                operand = " <>"
+                                comparison = " <>"
                                 delimit = ""
 
                             End If
@@ -510,8 +506,8 @@ Public Class FormSearch
 
 
                             If optionitem = "MORE THAN / EQUAL" Then '(4)
-                                operand = " >="
-                                If criterafield = "System.DateTime" Then
+                                comparison = " >="
+                                If fieldtype = "System.DateTime" Then
                                     delimit = "#"
                                 Else
                                     delimit = ""
@@ -521,8 +517,8 @@ Public Class FormSearch
 
 
                                 If optionitem = "LESS THAN / EQUAL" Then '(5)
-                                    operand = " <="
-                                    If criterafield = "System.DateTime" Then
+                                    comparison = " <="
+                                    If fieldtype = "System.DateTime" Then
                                         delimit = "#"
                                     Else
                                         delimit = ""
@@ -532,34 +528,34 @@ Public Class FormSearch
 
                                     If optionitem = "INCLUDES" Then '(6)
 
-                                        field = "%" & field.TrimEnd & "%"
-                                        operand = " LIKE"
+                                        value = "%" & value.TrimEnd & "%"
+                                        comparison = " LIKE"
                                         delimit = "'"
 
                                     Else
 
                                         If optionitem = "STARTS WITH" Then '(7)
-                                            field = field.TrimEnd
-                                            field = field & "%"
-                                            operand = "LIKE"
+                                            value = value.TrimEnd
+                                            value = value & "%"
+                                            comparison = "LIKE"
                                             delimit = "'"
                                         Else
 
                                             If optionitem = "STARTS NOT WITH" Then
-                                                field = field.TrimEnd
-                                                field = field & "%"
-                                                operand = "NOT LIKE"
+                                                value = value.TrimEnd
+                                                value = value & "%"
+                                                comparison = "NOT LIKE"
                                                 delimit = "'"
 
                                             Else
                                                 If optionitem = "IS NULL" Then '(8)
 
-                                                    operand = "IS NULL"
+                                                    comparison = "IS NULL"
                                                     delimit = ""
                                                 Else
                                                     If optionitem = "0 or 1" Then '(9)
 
-                                                        operand = "="
+                                                        comparison = "="
                                                         delimit = ""
                                                     End If
                                                 End If
@@ -570,7 +566,7 @@ Public Class FormSearch
                             End If
                         End If
                     End If
-                    If Not firstcriteria = "" Then
+                    If Not criteria = "" Then
                         If cbYesNo(ix).SelectedIndex = 0 Then
                             conjunc = " AND "
                         Else
@@ -578,22 +574,20 @@ Public Class FormSearch
                         End If
                     End If
 
-                    Dim marker As String = ""
-                    firstcriteria = firstcriteria & " " & conjunc & "[" & cbFields(ix).Text & "] " & operand & " " & delimit & field & marker & delimit
+                    criteria = criteria & " " & conjunc & "[" & cbFields(ix).Text & "] " & comparison & " " & delimit & value & delimit
 
                 End If
             Next ix
 
             sql_query = querystring
-            If firstcriteria = "%" Or firstcriteria = "*" Then
+            If criteria = "%" Or criteria = "*" Then
             Else
-                sql_query = sql_query & " WHERE " & firstcriteria
+                sql_query = sql_query & " WHERE " & criteria
             End If
 
             If Not orderby = "" Then
                 If orderby.EndsWith(" DESC") Then
-                    Dim ss As String = orderby.Substring(0, orderby.Length - 5)
-                    sql_query = sql_query & " ORDER BY [" & ss & "] DESC"
+                    sql_query = sql_query & " ORDER BY [" & orderby.Substring(0, orderby.Length - 5) & "] DESC"
                 Else
                     sql_query = sql_query & " ORDER BY [" & orderby & "]"
                 End If
@@ -630,52 +624,52 @@ Public Class FormSearch
         Else
 
 
-            Dim fname As String
-            Dim mm As String = ""
+            Dim msg As String
+            Dim filename As String = ""
             Try
                 ' treatment for incoming file path and name from database
                 If DirSubstitution <> "" Then
                     ' create the image file name from default text between substrings in Setup - key parameter
                     img = DirSubstitution & Path.GetFileName(IMG_value)
-                    If File.Exists(img) = True Then mm = img
+                    If File.Exists(img) = True Then filename = img
                 Else
-                    If File.Exists(IMG_value) = True Then mm = IMG_value
+                    If File.Exists(IMG_value) = True Then filename = IMG_value
                 End If
-                If File.Exists(mm) = False Then
+                If File.Exists(filename) = False Then
                     Dim drvarr() As String = Directory.GetLogicalDrives()
                     Dim idrv As Integer
-                    Dim mm2 As String
+                    Dim drivefile As String
 
                     For idrv = 0 To drvarr.GetUpperBound(0)
-                        mm2 = drvarr(idrv) & IMG_value.Substring(3)
-                        If File.Exists(mm2) Then mm = mm2
+                        drivefile = drvarr(idrv) & IMG_value.Substring(3)
+                        If File.Exists(drivefile) Then filename = drivefile
                     Next
                 End If
 
-                If mm <> "" Then
+                If filename <> "" Then
                     If Me.CheckBoxViewer.Checked Then
                         If frmView.Visible = False Then
                             frmView = New FormViewer
                             frmView.PictureBox1.Height = 1
                             frmView.Show()
                         End If
-                        frmView.openfile(mm)
+                        frmView.openfile(filename)
                         Application.DoEvents()
                     Else
                         Try
                             Dim objProcess As New System.Diagnostics.Process()
-                            objProcess.StartInfo.FileName = mm
+                            objProcess.StartInfo.FileName = filename
                             objProcess.Start()
                         Catch exp As Exception
-                            MessageBox.Show("Cannot open file " & mm, "Open file", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            MessageBox.Show("Cannot open file " & filename, "Open file", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
                     End If
 
                 Else
-                    fname = ""
-                    fname = IMG_value & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "The file specified in the column does not exist, is incompatible, or the correct DOC field has not been specified."
-                    If istutorial Then fname = "If you use the tutorial database, you may want to edit the DOC field and add a link to an actual image file. The demo tutorial database does not include any referenced image files."
-                    MessageBox.Show(fname, "Open file", MessageBoxButtons.OK)
+                    msg = ""
+                    msg = IMG_value & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "The file specified in the column does not exist, is incompatible, or the correct DOC field has not been specified."
+                    If istutorial Then msg = "If you use the tutorial database, you may want to edit the DOC field and add a link to an actual image file. The demo tutorial database does not include any referenced image files."
+                    MessageBox.Show(msg, "Open file", MessageBoxButtons.OK)
 
                 End If
             Catch exp As Exception
@@ -702,7 +696,7 @@ Public Class FormSearch
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonApps.Click
+    Private Sub ButtonApps_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonApps.Click
         If File.Exists(setup4) Then
             If apps.GetUpperBound(0) = -1 Then
                 ReDim apps(7)
@@ -911,10 +905,8 @@ Public Class FormSearch
         If Not searchfields.Trim = "" Then
             Try
                 ' dismiss the last fieldname
-                Dim str As String = searchfields & "|||"
-                Dim strArr As String() = str.Split("|"c)
                 ' The returned name is the field number as used for populating the query
-                fieldnumbers = strArr
+                fieldnumbers = (searchfields & "|||").Split("|"c)
                 ' extract the field numbers and convert to integer
                 For ix = 0 To DataGridView1.Columns.Count - 1
                     If ix = 4 Then
@@ -941,8 +933,7 @@ Public Class FormSearch
             Dim cwp As Single = 1.0
             If nc < 6 Then cwp = 1.5
             For ix = 0 To nc - 1
-                Dim h As String = tableschema(1, ix)
-                If Not h = "System.String" Then
+                If Not tableschema(1, ix) = "System.String" Then
                     w0 = 80
                 Else
                     w0 = Max(dtrow(ix).ToString.Length * 10, tableschema(0, ix).Length * 10)
@@ -986,13 +977,13 @@ Public Class FormSearch
 
         toprow = DataGridView1.FirstDisplayedScrollingRowIndex
 
-        Dim tt As String = ""
+        Dim colname As String = ""
         Dim idxcol As Integer = -1
-        Dim dataname As String
+        Dim newvalue As String
         Dim type As String
 
         Try
-            tt = DataGridView1.Columns(currentcolumn).Name
+            colname = DataGridView1.Columns(currentcolumn).Name
             idxcol = currentcolumn
 
         Catch ex As Exception
@@ -1000,37 +991,37 @@ Public Class FormSearch
             Exit Sub
         End Try
 
-        If tt.ToUpper = Id_name.ToUpper Then
+        If colname.ToUpper = Id_name.ToUpper Then
             MessageBox.Show("The Id value cannot be changed.", "Edit data", MessageBoxButtons.OK)
 
             Exit Sub
         End If
-        Dim frm22 = New FormEdit
-        If mask(currentcolumn) <> "" Then frm22.MaskedTextBox1.Mask = mask(currentcolumn)
+        Dim frmEdit = New FormEdit
+        If mask(currentcolumn) <> "" Then frmEdit.MaskedTextBox1.Mask = mask(currentcolumn)
 
-        frm22.MaskedTextBox1.Text = currentcellvalue.Trim
-        frm22.Tag = ""
-        frm22.Label2.Text = "Original: " & currentcellvalue.Trim
-        frm22.Left = FormMDI.Left + 50
-        frm22.Top = FormMDI.Top + 50
-        frm22.MaskedTextBox1.Focus()
-        frm22.ShowDialog()
+        frmEdit.MaskedTextBox1.Text = currentcellvalue.Trim
+        frmEdit.Tag = ""
+        frmEdit.Label2.Text = "Original: " & currentcellvalue.Trim
+        frmEdit.Left = FormMDI.Left + 50
+        frmEdit.Top = FormMDI.Top + 50
+        frmEdit.MaskedTextBox1.Focus()
+        frmEdit.ShowDialog()
 
-        If frm22.Tag = "" Then
+        If frmEdit.Tag = "" Then
             Exit Sub
         Else
-            If frm22.MaskedTextBox1.Text = "" Then
+            If frmEdit.MaskedTextBox1.Text = "" Then
                 Dim reply As DialogResult = MessageBox.Show("The field will be blank (Null). OK to proceed?", "Edit", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If reply = Windows.Forms.DialogResult.No Then
                     Exit Sub
                 End If
             End If
         End If
-        dataname = frm22.MaskedTextBox1.Text.Trim
+        newvalue = frmEdit.MaskedTextBox1.Text.Trim
 
         If tableschema(1, currentcolumn) = "System.Boolean" Then
 
-            If dataname.ToLower = "true" Or dataname.ToLower = "false" Then
+            If newvalue.ToLower = "true" Or newvalue.ToLower = "false" Then
                 ' no problem
             Else
                 MessageBox.Show("The value must be 'True' or 'False'.", "Edit data", MessageBoxButtons.OK)
@@ -1041,48 +1032,45 @@ Public Class FormSearch
 
         End If
         If pattern(currentcolumn) <> "" Then
-            If dataname Like pattern(currentcolumn) = False Then
+            If newvalue Like pattern(currentcolumn) = False Then
                 MessageBox.Show("Text does not match pattern (" & pattern(currentcolumn) & ").", "Edit data", MessageBoxButtons.OK)
                 Exit Sub
             End If
         End If
-        Dim fieldname As String = ""
-        Dim strprefix As String = ""
+        Dim setclause As String = ""
 
-        If dataname = "" Then
-            fieldname = "[" & tt & "]" & "= NULL"
+        If newvalue = "" Then
+            setclause = "[" & colname & "]" & "= NULL"
         Else
 
             'Get the table schema for the column selected
             type = tableschema(1, idxcol)
 
-            If Not tt = Id_name Then
-                strprefix = "[" & tt & "]"
+            If Not colname = Id_name Then
 
                 If type = "System.DateTime" Then
                     If Not mask(idxcol) = "" Then
-                        If IsDate(dataname) = False Then
+                        If IsDate(newvalue) = False Then
                             MessageBox.Show("Incorrect date format", "Edit data", MessageBoxButtons.OK)
                             Exit Sub
                         End If
                     End If
-                    dataname = "#" + dataname + "#"
+                    newvalue = "#" + newvalue + "#"
                 Else
 
                     If type = "System.String" Then
-                        If dataname.IndexOf("'") > -1 Then dataname = dataname.Replace("'", "''")
-                        dataname = "'" + dataname + "'"
+                        If newvalue.IndexOf("'") > -1 Then newvalue = newvalue.Replace("'", "''")
+                        newvalue = "'" + newvalue + "'"
                     End If
                 End If
 
-                fieldname = "[" & tt & "]" + "=" + dataname
+                setclause = "[" & colname & "]" + "=" + newvalue
             End If
         End If
 
-        Dim statement As String = "UPDATE [" & tablename & "] SET " & fieldname & " WHERE [" & Id_name & "] = " & Id_value
+        Dim statement As String = "UPDATE [" & tablename & "] SET " & setclause & " WHERE [" & Id_name & "] = " & Id_value
         Dim conn As New System.Data.OleDb.OleDbConnection
         Dim cmd1 As New System.Data.OleDb.OleDbCommand
-        Dim i As Integer
 
         conn.ConnectionString = connectionstring
         conn.Open()
@@ -1091,7 +1079,7 @@ Public Class FormSearch
         cmd1.CommandText = statement
 
         Try
-            i = cmd1.ExecuteNonQuery()
+            cmd1.ExecuteNonQuery()
             MessageBox.Show("Record updated", "Update", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             conn.Close()
 
@@ -1136,7 +1124,6 @@ Public Class FormSearch
 
             Dim conn As New System.Data.OleDb.OleDbConnection
             Dim cmd1 As New System.Data.OleDb.OleDbCommand
-            Dim i As Integer
             conn.ConnectionString = connectionstring
             conn.Open()
             cmd1 = New System.Data.OleDb.OleDbCommand
@@ -1151,7 +1138,7 @@ Public Class FormSearch
                     Id_value = -1
                     Id_value = DataGridView1.SelectedRows(ix).Cells(Id_index).Value
                     cmd1.CommandText = "DELETE FROM [" & tablename & "] WHERE [" & Id_name & "] = " & Id_value
-                    i = cmd1.ExecuteNonQuery()
+                    cmd1.ExecuteNonQuery()
                 Catch exception2 As Exception
                     MessageBox.Show(exception2.Message, "Delete", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     conn.Close()
@@ -1183,8 +1170,8 @@ Public Class FormSearch
 
     Private Sub ButtonDetail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDetail.Click
         Try
-            Dim frm22 As New FormMessage
-            frm22.datavalues = New Object(50, 1) {}
+            Dim frmDetail As New FormMessage
+            frmDetail.datavalues = New Object(50, 1) {}
             Dim ix As Integer
             Dim smsg As String = ""
             Dim smsgclip As String = ""
@@ -1205,22 +1192,22 @@ Public Class FormSearch
                     smsg = smsg & DataGridView1.Columns(ix).Name & vbTab & value & vbCrLf
                     '27.10.2013
                     smsgclip = smsgclip & value & vbTab
-                    frm22.datavalues(ix, 0) = DataGridView1.Columns(ix).Name
-                    frm22.datavalues(ix, 1) = value
+                    frmDetail.datavalues(ix, 0) = DataGridView1.Columns(ix).Name
+                    frmDetail.datavalues(ix, 1) = value
                 Next ix
 
             Catch exp As Exception
             End Try
-            frm22.TextBox1.Text = smsg
-            frm22.TextBox1.SelectionStart = 0
+            frmDetail.TextBox1.Text = smsg
+            frmDetail.TextBox1.SelectionStart = 0
             If smsgclip <> "" Then
                 smsgclip = smsgclip.Substring(0, smsgclip.Length - 1)
-                frm22.GroupBox1.Enabled = True
+                frmDetail.GroupBox1.Enabled = True
             Else
-                frm22.GroupBox1.Enabled = False
+                frmDetail.GroupBox1.Enabled = False
             End If
-            frm22.TextBoxLine.Text = smsgclip
-            frm22.ShowDialog()
+            frmDetail.TextBoxLine.Text = smsgclip
+            frmDetail.ShowDialog()
 
         Catch ex As Exception
 
