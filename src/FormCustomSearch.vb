@@ -3,7 +3,7 @@
 ''' </summary>
 Public Class FormCustomSearch
 
-    Private Sub ButtonPast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRecall.Click
+    Private Sub ButtonRecall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRecall.Click
 
         TextBox1.Text = Module1.lastsql
 
