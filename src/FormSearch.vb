@@ -30,19 +30,19 @@ Public Class FormSearch
         For idx = 0 To 3
 
             If idx > 0 Then
-                cbYesNo(idx) = New ComboBox
-                cbYesNo(idx).Left = 0
-                cbYesNo(idx).Top = 24 + idx * 28
-                cbYesNo(idx).Width = 60
-                cbYesNo(idx).Height = 20
-                cbYesNo(idx).DropDownStyle = ComboBoxStyle.DropDownList
-                cbYesNo(idx).Font = sFont
-                PanelQuery.Controls.Add(cbYesNo(idx))
-                cbYesNo(idx).Visible = True
-                cbYesNo(idx).Items.Add("AND")
-                cbYesNo(idx).Items.Add("OR")
-                cbYesNo(idx).SelectedIndex = 0
-                cbYesNo(idx).TabStop = False
+                cbAndOr(idx) = New ComboBox
+                cbAndOr(idx).Left = 0
+                cbAndOr(idx).Top = 24 + idx * 28
+                cbAndOr(idx).Width = 60
+                cbAndOr(idx).Height = 20
+                cbAndOr(idx).DropDownStyle = ComboBoxStyle.DropDownList
+                cbAndOr(idx).Font = sFont
+                PanelQuery.Controls.Add(cbAndOr(idx))
+                cbAndOr(idx).Visible = True
+                cbAndOr(idx).Items.Add("AND")
+                cbAndOr(idx).Items.Add("OR")
+                cbAndOr(idx).SelectedIndex = 0
+                cbAndOr(idx).TabStop = False
 
 
             End If
@@ -95,7 +95,7 @@ Public Class FormSearch
             AddHandler tbCriteria(idx).KeyPress, AddressOf TextBoxCriteria_KeyPress
             AddHandler tbCriteria(idx).Enter, AddressOf TextBoxCriteria_Enter
         Next idx
-        Labelquery0.Left = cbYesNo(1).Left
+        Labelquery0.Left = cbAndOr(1).Left
         labelquery1.Left = cbFields(0).Left
         labelquery2.Left = cbOptions(0).Left
         labelquery3.Left = tbCriteria(0).Left
@@ -567,7 +567,7 @@ Public Class FormSearch
                         End If
                     End If
                     If Not criteria = "" Then
-                        If cbYesNo(ix).SelectedIndex = 0 Then
+                        If cbAndOr(ix).SelectedIndex = 0 Then
                             conjunc = " AND "
                         Else
                             conjunc = " OR "

@@ -54,7 +54,7 @@ Module Module1
     Public frmSearch As FormSearch
     Public frmIndexing As FormIndexing
     Public frmSetup As FormSetup
-    Public cbYesNo(3) As ComboBox
+    Public cbAndOr(3) As ComboBox
     Public cbFields(3) As ComboBox
     Public cbOptions(3) As ComboBox
     Public tbCriteria(3) As TextBox

@@ -59,7 +59,7 @@ Public Class SearchTests
             cbFields(i).SelectedItem = p(0)
             cbOptions(i).SelectedItem = p(1)
             tbCriteria(i).Text = p(2)
-            If p.Length > 3 Then cbYesNo(i).SelectedItem = p(3)
+            If p.Length > 3 Then cbAndOr(i).SelectedItem = p(3)
         Next
         f.ButtonSearch.PerformClick()
         Return Titles(f)
