@@ -25,8 +25,6 @@ Public Class FormGlobal
             MessageBox.Show("The " & Id_name & "field cannot be changed.", "Global edit", MessageBoxButtons.OK)
             Exit Sub
         End If
-        'look up field type
-        Dim fieldtype As String = tableschema(1, ComboBoxFields.SelectedIndex)
         'do not allow trailing or leading spaces
         If TextBoxPrefix.Text.Length <> TextBoxPrefix.Text.Trim.Length Then
             MessageBox.Show("Leading and lagging spaces are not allowed.", "Global edit", MessageBoxButtons.OK)
@@ -83,9 +81,7 @@ Public Class FormGlobal
         Dim Id_value As Integer = -1
         Dim upField As String 'sub-string to update one given field
         Dim prefixcheck As Boolean = False
-        Dim sqlcmd As String = ""
         Dim msg As String = ""
-        Dim comparator As StringComparison = StringComparison.CurrentCultureIgnoreCase
         Dim selectvalue As String = Nothing 'parameter value for text-type searches
 
         LabelSQL.Text = "" 'sql command string display on label
@@ -246,7 +242,6 @@ Public Class FormGlobal
 
             'perform the updates
             Dim upStmt As String = "UPDATE [" & tablename & "] SET " & upField & " WHERE [" & Id_name & "] = " & Id_value
-            sqlcmd = upStmt
 
             cmd_update.CommandText = upStmt
             ' cmd_update is reused for every row, so the parameter from the previous row has to be

@@ -22,7 +22,6 @@ Public Class FormImport
         OpenFileDialog1.Filter = "Text Files (*.txt)|*.txt|All Files (*.*)|*.*"
         OpenFileDialog1.Title = "Please select the import text file"
         OpenFileDialog1.FilterIndex = 1
-        Dim lyne As String = ""
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             filename = OpenFileDialog1.FileName
             Dim sr As StreamReader = New StreamReader(filename)
@@ -82,9 +81,6 @@ Public Class FormImport
     End Sub
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
-        Dim k As Integer = 0
-        Dim lyne As String = ""
-        Dim cyclenumber As String = ""
         Dim checkstring As String = ""
         Dim anythingelse As Boolean = False
         ' The tick count gives each run its own log name, because FileMode.Create would overwrite

@@ -19,7 +19,6 @@ Public Class FormSetup
         Dim tmp_field As Exception, tmpImg_field As Exception, tmpOrderby As Exception
         Dim tbfont As Font
         Dim pattern_arr() As String, mask_arr() As String, block_arr() As String, default_arr() As String, list_arr() As String
-        Dim t As Integer, ubt As Integer, sz As Drawing.Size, c As Integer, arr() As Char, u As Integer
         If Img_name = "" Then Img_name = "DOC"
         If Id_name = "" Then Id_name = "Idx"
 
