@@ -196,16 +196,13 @@ Public Class FormGlobal
             Id_value = ds_global.Tables(tablename).Rows(i).Item(Id_index)
             new_fd_value = newprefix 'new value (can be a replacement prefix or the complete replacement value)
 
-            Dim strlen As Integer
-
             'further prepare the new_fd_value
             If prefixcheck = True Then
-                strlen = prefix.Length
                 ' Keeps the rest of the old value after the first prefix.Length characters and
                 ' puts newprefix in front. For example, prefix "AB", newprefix "XY" and old
                 ' "AB123" give "XY123". The LIKE match is not case-sensitive, so a leading "ab" is
                 ' replaced the same way.
-                new_fd_value = newprefix & old_fd_value.Substring(strlen) 'this updates only the portion after the first ocurrence of the search string!
+                new_fd_value = newprefix & old_fd_value.Substring(prefix.Length) 'this updates only the portion after the first ocurrence of the search string!
                 upField = "[" & fd_name & "]=?"
             ElseIf fieldtype = "System.Boolean" Then
                 upField = "[" & fd_name & "]= " & new_fd_value

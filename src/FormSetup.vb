@@ -273,14 +273,13 @@ Public Class FormSetup
     ''' </summary>
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
         Dim result As String, with_specs As Boolean = False
-        Dim t As Integer = 0, ubt As Integer, u As Integer = 0, uclm As Integer, ut As Integer, us As Integer, uu As Integer, ux As Integer, uy As Integer
-        Dim tmpxml As String, oProfile1 As System.Xml.XmlTextWriter, ev As Exception, ux1 As Integer
+        Dim t As Integer = 0, u As Integer = 0, ut As Integer, us As Integer, uu As Integer
+        Dim tmpxml As String, oProfile1 As System.Xml.XmlTextWriter, ev As Exception
 
         ' The spec globals are overwritten here, before the validation and file dialog below. An
         ' early exit therefore leaves them changed in memory with nothing written.
         patternspecs = ""
-        ubt = tb_pattern.GetUpperBound(0)
-        For t = 0 To ubt
+        For t = 0 To tb_pattern.GetUpperBound(0)
             If tb_pattern(t).Text.Trim <> "" Then
                 patternspecs += tb_pattern(t).Text.Trim + ";"
                 with_specs = True
@@ -296,8 +295,7 @@ Public Class FormSetup
         with_specs = False
 
         maskspecs = ""
-        uclm = tb_mask.GetUpperBound(0)
-        For u = 0 To uclm
+        For u = 0 To tb_mask.GetUpperBound(0)
             If tb_mask(u).Text.Trim <> "" Then
                 maskspecs += tb_mask(u).Text.Trim + ";"
                 with_specs = True
@@ -313,8 +311,7 @@ Public Class FormSetup
         with_specs = False
 
         defaultspecs = ""
-        ux = tb_default.GetUpperBound(0)
-        For ut = 0 To ux
+        For ut = 0 To tb_default.GetUpperBound(0)
             If tb_default(ut).Text.Trim <> "" Then
                 defaultspecs += tb_default(ut).Text.Trim + ";"
                 with_specs = True
@@ -330,8 +327,7 @@ Public Class FormSetup
         with_specs = False
 
         blockspecs = ""
-        uy = ck_blocked.GetUpperBound(0)
-        For us = 0 To uy
+        For us = 0 To ck_blocked.GetUpperBound(0)
             If ck_blocked(us).Checked = True Then
                 ' CStr(True) gives "True", so a checked row is stored as "True".
                 blockspecs += CStr(ck_blocked(us).Checked) + ";"
@@ -349,8 +345,7 @@ Public Class FormSetup
         with_specs = False
 
         listspecs = ""
-        ux1 = tb_list.GetUpperBound(0)
-        For uu = 0 To ux1
+        For uu = 0 To tb_list.GetUpperBound(0)
             If tb_list(uu).Text.Trim <> "" Then
                 listspecs += tb_list(uu).Text.Trim + ";"
                 with_specs = True
@@ -503,7 +498,7 @@ Public Class FormSetup
     ''' search lineup, the substitution and every row editor, but leaves the query lineup as it is.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim t As Integer, ub As Integer
+        Dim t As Integer
         ComboBoxIdField.SelectedItem = Id_name
         ComboBoxImgField.SelectedItem = Img_name
         TextBoxSearchLineup.Text = ""
@@ -512,8 +507,7 @@ Public Class FormSetup
         TextBoxConnectionstring.Focus()
         SaveFileDialog1.FileName = ""
 
-        ub = nrcolumns - 1
-        For t = 0 To ub
+        For t = 0 To nrcolumns - 1
             tb_pattern(t).Text = ""
             tb_mask(t).Text = ""
             tb_list(t).Text = ""
