@@ -101,7 +101,7 @@ Public Class FormExport
                     ' Only the first tab is replaced, e.g. "a<tab>b<tab>c" becomes "a b<tab>c"; a
                     ' second tab still splits the line into an extra column.
                     Do While columnvalue.IndexOf(ControlChars.Tab) > -1
-                        position = CInt(columnvalue.IndexOf(ControlChars.Tab))
+                        position = columnvalue.IndexOf(ControlChars.Tab)
                         part1 = columnvalue.Substring(0, position)
                         part2 = columnvalue.Substring(position + 1)
                         columnvalue = part1 & " " & part2
@@ -221,7 +221,7 @@ Public Class FormExport
 
                 Try
                     Do While columnvalue.IndexOf(ControlChars.Tab) > -1
-                        position = CInt(columnvalue.IndexOf(ControlChars.Tab))
+                        position = columnvalue.IndexOf(ControlChars.Tab)
                         part1 = columnvalue.Substring(0, position)
                         part2 = columnvalue.Substring(position + 1)
                         columnvalue = part1 & " " & part2
