@@ -290,7 +290,7 @@ Public Class FormImport
     Private Sub TextBoxMaster_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxMaster.KeyPress
         Dim keychar As String = e.KeyChar
         'This numeric test enables the user to be able to press keys, e.g. to cut & paste etc.
-        If Not IsNumeric(keychar) And Not Asc(keychar) = 8 Then
+        If Not IsNumeric(keychar) And Not Asc(keychar) = Keys.Back Then
             e.Handled = True
         Else
             TextBoxImportFile.Text = ""
