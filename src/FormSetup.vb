@@ -15,7 +15,7 @@ Public Class FormSetup
     Dim ck_blocked(nrcolumns - 1) As CheckBox
 
     Private Sub FormSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim i As Integer, b As Drawing.Size, lb() As Label, startrow As Integer, x As Integer
+        Dim i As Integer, maxsize As Drawing.Size, lb() As Label, startrow As Integer, x As Integer
         Dim tmp_field As Exception, tmpImg_field As Exception, tmpOrderby As Exception
         Dim tbfont As Font
         Dim pattern_arr() As String, mask_arr() As String, block_arr() As String, default_arr() As String, list_arr() As String
@@ -56,9 +56,9 @@ Public Class FormSetup
         TextBoxDirSubstitution.Text = DirSubstitution
         ' Height 0 leaves the height unlimited while the width is capped at the panel width, so a
         ' long setup path wraps instead of widening the label.
-        b.Width = Panel1.Width
-        b.Height = 0
-        LabelTablename.MaximumSize = b
+        maxsize.Width = Panel1.Width
+        maxsize.Height = 0
+        LabelTablename.MaximumSize = maxsize
 
         SaveFileDialog1.Filter = "XML file|*.xml"
         SaveFileDialog1.FileName = xmlsetupfile
@@ -272,8 +272,8 @@ Public Class FormSetup
     ''' "A;;", which keeps three positions. If every row is empty the result is "" rather than ";;".
     ''' </summary>
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
-        Dim result As String, with_specs As Boolean = False
-        Dim t As Integer = 0, u As Integer = 0, ut As Integer, us As Integer, uu As Integer
+        Dim xmlfile As String, with_specs As Boolean = False
+        Dim t As Integer = 0
         Dim tmpxml As String, oProfile1 As System.Xml.XmlTextWriter, ev As Exception
 
         ' The spec globals are overwritten here, before the validation and file dialog below. An
@@ -295,9 +295,9 @@ Public Class FormSetup
         with_specs = False
 
         maskspecs = ""
-        For u = 0 To tb_mask.GetUpperBound(0)
-            If tb_mask(u).Text.Trim <> "" Then
-                maskspecs += tb_mask(u).Text.Trim + ";"
+        For t = 0 To tb_mask.GetUpperBound(0)
+            If tb_mask(t).Text.Trim <> "" Then
+                maskspecs += tb_mask(t).Text.Trim + ";"
                 with_specs = True
             Else
                 maskspecs += ";"
@@ -311,9 +311,9 @@ Public Class FormSetup
         with_specs = False
 
         defaultspecs = ""
-        For ut = 0 To tb_default.GetUpperBound(0)
-            If tb_default(ut).Text.Trim <> "" Then
-                defaultspecs += tb_default(ut).Text.Trim + ";"
+        For t = 0 To tb_default.GetUpperBound(0)
+            If tb_default(t).Text.Trim <> "" Then
+                defaultspecs += tb_default(t).Text.Trim + ";"
                 with_specs = True
             Else
                 defaultspecs += ";"
@@ -327,10 +327,10 @@ Public Class FormSetup
         with_specs = False
 
         blockspecs = ""
-        For us = 0 To ck_blocked.GetUpperBound(0)
-            If ck_blocked(us).Checked = True Then
+        For t = 0 To ck_blocked.GetUpperBound(0)
+            If ck_blocked(t).Checked = True Then
                 ' CStr(True) gives "True", so a checked row is stored as "True".
-                blockspecs += CStr(ck_blocked(us).Checked) + ";"
+                blockspecs += CStr(ck_blocked(t).Checked) + ";"
                 with_specs = True
             Else
                 blockspecs += ";"
@@ -345,9 +345,9 @@ Public Class FormSetup
         with_specs = False
 
         listspecs = ""
-        For uu = 0 To tb_list.GetUpperBound(0)
-            If tb_list(uu).Text.Trim <> "" Then
-                listspecs += tb_list(uu).Text.Trim + ";"
+        For t = 0 To tb_list.GetUpperBound(0)
+            If tb_list(t).Text.Trim <> "" Then
+                listspecs += tb_list(t).Text.Trim + ";"
                 with_specs = True
             Else
                 listspecs += ";"
@@ -370,12 +370,12 @@ Public Class FormSetup
             End If
         End If
 
-        result = ""
+        xmlfile = ""
         SaveFileDialog1.Title = "Save Setup file with same directory as the database but with .xml extension"
         ' Cancelling the dialog or returning an empty name ends the save without writing.
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            result = SaveFileDialog1.FileName
-            If result = "" Then
+            xmlfile = SaveFileDialog1.FileName
+            If xmlfile = "" Then
                 Exit Sub
             End If
         Else
@@ -385,7 +385,7 @@ Public Class FormSetup
         Try
             ' Elements are written in a fixed order under a single Setup root. A write error shows
             ' its message and returns before xmlsetupfile is changed.
-            oProfile1 = New System.Xml.XmlTextWriter(result, System.Text.Encoding.UTF8)
+            oProfile1 = New System.Xml.XmlTextWriter(xmlfile, System.Text.Encoding.UTF8)
             oProfile1.WriteStartDocument()
             oProfile1.WriteStartElement("Setup")
 
@@ -457,7 +457,7 @@ Public Class FormSetup
         ' returns False, the old path is restored, unless the old path was empty, in which case
         ' the new one stays.
         tmpxml = xmlsetupfile
-        xmlsetupfile = result
+        xmlsetupfile = xmlfile
 
         If Not opendatabase_init() Then
             If tmpxml <> "" Then
@@ -558,9 +558,9 @@ Public Class FormSetup
                     TextBoxSearchLineup.Focus()
                 Else
                     ' Only ubnd items are converted, which drops the trailing empty one.
-                    Dim nub(ubnd - 1) As Integer
+                    Dim fieldnumbers(ubnd - 1) As Integer
                     For t As Integer = 0 To ubnd - 1
-                        nub(t) = Val(arrstr(t))
+                        fieldnumbers(t) = Val(arrstr(t))
                     Next
 
                     ' Every pair of entries is compared, so "1|3|1" is rejected. At most four
@@ -568,7 +568,7 @@ Public Class FormSetup
                     For t As Integer = 0 To ubnd - 1
                         For t1 As Integer = 0 To ubnd - 1
                             If t <> t1 Then
-                                If nub(t) = nub(t1) Then
+                                If fieldnumbers(t) = fieldnumbers(t1) Then
                                     MessageBox.Show("Error: Duplicate field number", "Fields lineup", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                     TextBoxSearchLineup.Focus()
                                     Exit Sub
@@ -578,7 +578,7 @@ Public Class FormSetup
                     Next
                 End If
             End If
-        Catch sex As Exception
+        Catch ex As Exception
             Beep()
         End Try
     End Sub
@@ -672,7 +672,7 @@ Public Class FormSetup
                     TextBoxQueryLineup.Focus()
                 End If
             End If
-        Catch sex As Exception
+        Catch ex As Exception
             Beep()
         End Try
     End Sub
