@@ -274,7 +274,7 @@ Public Class FormSetup
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
         Dim xmlfile As String, with_specs As Boolean = False
         Dim t As Integer = 0
-        Dim tmpxml As String, oProfile1 As System.Xml.XmlTextWriter, ev As Exception
+        Dim tmpxml As String, myWriter As System.Xml.XmlTextWriter, ev As Exception
 
         ' The spec globals are overwritten here, before the validation and file dialog below. An
         ' early exit therefore leaves them changed in memory with nothing written.
@@ -385,69 +385,69 @@ Public Class FormSetup
         Try
             ' Elements are written in a fixed order under a single Setup root. A write error shows
             ' its message and returns before xmlsetupfile is changed.
-            oProfile1 = New System.Xml.XmlTextWriter(xmlfile, System.Text.Encoding.UTF8)
-            oProfile1.WriteStartDocument()
-            oProfile1.WriteStartElement("Setup")
+            myWriter = New System.Xml.XmlTextWriter(xmlfile, System.Text.Encoding.UTF8)
+            myWriter.WriteStartDocument()
+            myWriter.WriteStartElement("Setup")
 
-            oProfile1.WriteStartElement("Connection")
-            oProfile1.WriteString(connectionstring)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Connection")
+            myWriter.WriteString(connectionstring)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("Tablename")
-            oProfile1.WriteString(tablename)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Tablename")
+            myWriter.WriteString(tablename)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("IdName")
+            myWriter.WriteStartElement("IdName")
             ' The key, document and sort values come from the combos, not from the globals, which
             ' are updated only after the reopen.
-            oProfile1.WriteString(ComboBoxIdField.SelectedItem)
-            oProfile1.WriteEndElement()
+            myWriter.WriteString(ComboBoxIdField.SelectedItem)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("ImgName")
-            oProfile1.WriteString(ComboBoxImgField.SelectedItem)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("ImgName")
+            myWriter.WriteString(ComboBoxImgField.SelectedItem)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("DirSubstitution")
-            oProfile1.WriteString(TextBoxDirSubstitution.Text)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("DirSubstitution")
+            myWriter.WriteString(TextBoxDirSubstitution.Text)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("SearchLineup")
-            oProfile1.WriteString(TextBoxSearchLineup.Text)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("SearchLineup")
+            myWriter.WriteString(TextBoxSearchLineup.Text)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("QueryLineup")
-            oProfile1.WriteString(TextBoxQueryLineup.Text)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("QueryLineup")
+            myWriter.WriteString(TextBoxQueryLineup.Text)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("Patterns")
-            oProfile1.WriteString(patternspecs)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Patterns")
+            myWriter.WriteString(patternspecs)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("Mask")
-            oProfile1.WriteString(maskspecs)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Mask")
+            myWriter.WriteString(maskspecs)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("Block")
-            oProfile1.WriteString(blockspecs)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Block")
+            myWriter.WriteString(blockspecs)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("DropdownList")
-            oProfile1.WriteString(listspecs)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("DropdownList")
+            myWriter.WriteString(listspecs)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("Default")
-            oProfile1.WriteString(defaultspecs)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Default")
+            myWriter.WriteString(defaultspecs)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("OrderBy")
-            oProfile1.WriteString(ComboxOrderby.SelectedItem)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("OrderBy")
+            myWriter.WriteString(ComboxOrderby.SelectedItem)
+            myWriter.WriteEndElement()
 
 
-            oProfile1.WriteEndElement()
-            oProfile1.WriteEndDocument()
-            oProfile1.Flush()
-            oProfile1.Close()
+            myWriter.WriteEndElement()
+            myWriter.WriteEndDocument()
+            myWriter.Flush()
+            myWriter.Close()
         Catch ev
             MessageBox.Show(ev.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
