@@ -48,7 +48,7 @@ Partial Class FormSetup
         Me.LinkLabel4 = New System.Windows.Forms.LinkLabel()
         Me.ComboBoxIdField = New System.Windows.Forms.ComboBox()
         Me.ComboBoxImgField = New System.Windows.Forms.ComboBox()
-        Me.ComboxOrderby = New System.Windows.Forms.ComboBox()
+        Me.ComboBoxOrderby = New System.Windows.Forms.ComboBox()
         Me.LinkLabel5 = New System.Windows.Forms.LinkLabel()
         Me.TextBoxQueryLineup = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
@@ -303,15 +303,15 @@ Partial Class FormSetup
         Me.ComboBoxImgField.Size = New System.Drawing.Size(96, 23)
         Me.ComboBoxImgField.TabIndex = 72
         '
-        'ComboxOrderby
+        'ComboBoxOrderby
         '
-        Me.ComboxOrderby.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboxOrderby.FormattingEnabled = True
-        Me.ComboxOrderby.Location = New System.Drawing.Point(14, 466)
-        Me.ComboxOrderby.Name = "ComboxOrderby"
-        Me.ComboxOrderby.Size = New System.Drawing.Size(138, 23)
-        Me.ComboxOrderby.TabIndex = 73
-        Me.ComboxOrderby.TabStop = False
+        Me.ComboBoxOrderby.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxOrderby.FormattingEnabled = True
+        Me.ComboBoxOrderby.Location = New System.Drawing.Point(14, 466)
+        Me.ComboBoxOrderby.Name = "ComboBoxOrderby"
+        Me.ComboBoxOrderby.Size = New System.Drawing.Size(138, 23)
+        Me.ComboBoxOrderby.TabIndex = 73
+        Me.ComboBoxOrderby.TabStop = False
         '
         'LinkLabel5
         '
@@ -344,7 +344,7 @@ Partial Class FormSetup
         Me.Controls.Add(Me.LinkLabel5)
         Me.Controls.Add(Me.TextBoxQueryLineup)
         Me.Controls.Add(Me.Label4)
-        Me.Controls.Add(Me.ComboxOrderby)
+        Me.Controls.Add(Me.ComboBoxOrderby)
         Me.Controls.Add(Me.ComboBoxImgField)
         Me.Controls.Add(Me.ComboBoxIdField)
         Me.Controls.Add(Me.LinkLabel4)
@@ -402,7 +402,7 @@ Partial Class FormSetup
     Friend WithEvents LinkLabel4 As System.Windows.Forms.LinkLabel
     Friend WithEvents ComboBoxIdField As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBoxImgField As System.Windows.Forms.ComboBox
-    Friend WithEvents ComboxOrderby As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBoxOrderby As System.Windows.Forms.ComboBox
     Friend WithEvents LinkLabel5 As System.Windows.Forms.LinkLabel
     Friend WithEvents TextBoxQueryLineup As System.Windows.Forms.TextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label

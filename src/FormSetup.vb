@@ -24,14 +24,14 @@ Public Class FormSetup
 
         ComboBoxIdField.Refresh()
         ComboBoxImgField.Refresh()
-        ComboxOrderby.Refresh()
+        ComboBoxOrderby.Refresh()
         ' The sort list gets two items per column, plain and with " DESC", so a table with 3
         ' columns gives 6 sort choices.
         For i = 0 To nrcolumns - 1
             ComboBoxIdField.Items.Add(tableschema(0, i))
             ComboBoxImgField.Items.Add(tableschema(0, i))
-            ComboxOrderby.Items.Add(tableschema(0, i))
-            ComboxOrderby.Items.Add(tableschema(0, i) + " DESC")
+            ComboBoxOrderby.Items.Add(tableschema(0, i))
+            ComboBoxOrderby.Items.Add(tableschema(0, i) + " DESC")
         Next
         ' Any exception from these selections is swallowed so the rest of the form still loads.
         ' The combo may then show no selection.
@@ -44,7 +44,7 @@ Public Class FormSetup
         Catch tmpImg_field
         End Try
         Try
-            ComboxOrderby.SelectedItem = orderby
+            ComboBoxOrderby.SelectedItem = orderby
         Catch tmpOrderby
         End Try
 
@@ -440,7 +440,7 @@ Public Class FormSetup
             myWriter.WriteEndElement()
 
             myWriter.WriteStartElement("OrderBy")
-            myWriter.WriteString(ComboxOrderby.SelectedItem)
+            myWriter.WriteString(ComboBoxOrderby.SelectedItem)
             myWriter.WriteEndElement()
 
 
@@ -466,7 +466,7 @@ Public Class FormSetup
         End If
         ' These globals are set after opendatabase_init, so that call still sees the previous
         ' orderby, Id_name and Img_name.
-        orderby = ComboxOrderby.SelectedItem
+        orderby = ComboBoxOrderby.SelectedItem
         Id_name = ComboBoxIdField.SelectedItem
         Img_name = ComboBoxImgField.SelectedItem
         Me.Close()
@@ -502,7 +502,7 @@ Public Class FormSetup
         ComboBoxIdField.SelectedItem = Id_name
         ComboBoxImgField.SelectedItem = Img_name
         TextBoxSearchLineup.Text = ""
-        ComboxOrderby.SelectedItem = orderby
+        ComboBoxOrderby.SelectedItem = orderby
         TextBoxDirSubstitution.Text = ""
         TextBoxConnectionstring.Focus()
         SaveFileDialog1.FileName = ""

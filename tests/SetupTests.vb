@@ -27,7 +27,7 @@ Public Class SetupTests
                    row(5)(1).Text = ""
                    frmSetup.TextBoxSearchLineup.Text = "3|4"
                    frmSetup.TextBoxQueryLineup.Text = "3*|3"
-                   frmSetup.ComboxOrderby.SelectedItem = "Title DESC"
+                   frmSetup.ComboBoxOrderby.SelectedItem = "Title DESC"
                    UI.Answer(xml)
                    frmSetup.ButtonSave.PerformClick()
                    Assert.Null(frmSetup)
