@@ -14,7 +14,7 @@ Public Class FormGlobal
     Dim cn_update As New OleDbConnection
     Dim cmd_update As New OleDbCommand
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles ButtonOK.Click
+    Private Sub ButtonOK_Click(sender As System.Object, e As System.EventArgs) Handles ButtonOK.Click
 
         'determine the field that is selected
         If ComboBoxFields.SelectedIndex = -1 Then
