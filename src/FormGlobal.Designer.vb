@@ -29,7 +29,7 @@ Partial Class FormGlobal
         Me.ComboBoxFields = New System.Windows.Forms.ComboBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.Labelxxx = New System.Windows.Forms.Label()
+        Me.LabelPrefix = New System.Windows.Forms.Label()
         Me.ButtonClose = New System.Windows.Forms.Button()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.LabelSQL = New System.Windows.Forms.Label()
@@ -97,14 +97,14 @@ Partial Class FormGlobal
         Me.Label2.TabIndex = 9
         Me.Label2.Text = "to be replaced with..."
         '
-        'Labelxxx
+        'LabelPrefix
         '
-        Me.Labelxxx.AutoSize = True
-        Me.Labelxxx.Location = New System.Drawing.Point(23, 233)
-        Me.Labelxxx.Name = "Labelxxx"
-        Me.Labelxxx.Size = New System.Drawing.Size(114, 13)
-        Me.Labelxxx.TabIndex = 10
-        Me.Labelxxx.Text = "String to be replaced..."
+        Me.LabelPrefix.AutoSize = True
+        Me.LabelPrefix.Location = New System.Drawing.Point(23, 233)
+        Me.LabelPrefix.Name = "LabelPrefix"
+        Me.LabelPrefix.Size = New System.Drawing.Size(114, 13)
+        Me.LabelPrefix.TabIndex = 10
+        Me.LabelPrefix.Text = "String to be replaced..."
         '
         'ButtonClose
         '
@@ -181,7 +181,7 @@ Partial Class FormGlobal
         Me.Controls.Add(Me.LabelSQL)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.ButtonClose)
-        Me.Controls.Add(Me.Labelxxx)
+        Me.Controls.Add(Me.LabelPrefix)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.ComboBoxFields)
@@ -204,7 +204,7 @@ Partial Class FormGlobal
     Friend WithEvents ComboBoxFields As System.Windows.Forms.ComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents Labelxxx As System.Windows.Forms.Label
+    Friend WithEvents LabelPrefix As System.Windows.Forms.Label
     Friend WithEvents ButtonClose As System.Windows.Forms.Button
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents LabelSQL As System.Windows.Forms.Label
