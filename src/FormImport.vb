@@ -5,8 +5,8 @@ Public Class FormImport
     ''' <summary>
     ''' Each array has one slot per table column, and slot i lines up with tableschema column i.
     ''' </summary>
-    Private tb2(nrcolumns - 1) As TextBox
-    Private lbl2(nrcolumns - 1) As Label
+    Private tb_item(nrcolumns - 1) As TextBox
+    Private lb_field(nrcolumns - 1) As Label
     Private specimennumber As Integer = 0
     Dim cn_insert As New System.Data.OleDb.OleDbConnection
     Dim cmd As New OleDbCommand
@@ -45,35 +45,35 @@ Public Class FormImport
 
         Dim k As Integer = 0
         For i = 0 To nrcolumns - 1
-            tb2(k) = New TextBox
-            tb2(k).Left = 86
-            tb2(k).Top = 4 + k * 24
-            tb2(k).Width = 60
-            tb2(k).Height = 20
-            tb2(k).Tag = i
-            PanelIndexing.Controls.Add(tb2(k))
-            tb2(k).Visible = True
+            tb_item(k) = New TextBox
+            tb_item(k).Left = 86
+            tb_item(k).Top = 4 + k * 24
+            tb_item(k).Width = 60
+            tb_item(k).Height = 20
+            tb_item(k).Tag = i
+            PanelIndexing.Controls.Add(tb_item(k))
+            tb_item(k).Visible = True
 
-            lbl2(k) = New Label
-            lbl2(k).Left = 4
-            lbl2(k).Top = 4 + k * 24
-            lbl2(k).Width = 80
-            lbl2(k).Height = 20
-            lbl2(k).Text = tableschema(0, i)
-            PanelIndexing.Controls.Add(lbl2(k))
-            lbl2(k).Visible = True
+            lb_field(k) = New Label
+            lb_field(k).Left = 4
+            lb_field(k).Top = 4 + k * 24
+            lb_field(k).Width = 80
+            lb_field(k).Height = 20
+            lb_field(k).Text = tableschema(0, i)
+            PanelIndexing.Controls.Add(lb_field(k))
+            lb_field(k).Visible = True
             ' The comparison ignores case. The ID column's box is hidden so it can never be
             ' filled, and that keeps the ID out of every INSERT.
             If tableschema(0, i).ToUpper = Id_name.ToUpper Then
-                tb2(k).Visible = False
-                lbl2(k).Enabled = False
+                tb_item(k).Visible = False
+                lb_field(k).Enabled = False
             End If
             ' The mapping boxes share TextBoxMaster's key filter and its clearing of the test
             ' flag.
-            AddHandler tb2(k).KeyPress, AddressOf Me.TextBoxMaster_KeyPress
+            AddHandler tb_item(k).KeyPress, AddressOf Me.TextBoxMaster_KeyPress
             k = k + 1
         Next
-        tb2(0).Focus()
+        tb_item(0).Focus()
     End Sub
 
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
@@ -87,8 +87,8 @@ Public Class FormImport
         ' a log that has the same name.
         Dim timeid As Long = Now.Ticks
         Dim importerrorlogpath As String = tempfolder & "\importerrorlog" & timeid.ToString & ".txt"
-        For i = 0 To tb2.GetUpperBound(0)
-            checkstring = checkstring & tb2(i).Text.Trim
+        For i = 0 To tb_item.GetUpperBound(0)
+            checkstring = checkstring & tb_item(i).Text.Trim
         Next
         If checkstring = "" Then
             MessageBox.Show("Please specify the fields.", "Error", MessageBoxButtons.OK)
@@ -185,11 +185,11 @@ Public Class FormImport
 
             For i = 0 To nrcolumns - 1
                 thisfield = ""
-                If tb2(i).Text <> "" Then
+                If tb_item(i).Text <> "" Then
                     ' The text box holds a 1-based item number, so "3" selects items(2). A number
                     ' past the end of the line throws and is handled by the outer Catch, which
                     ' shows the prompt.
-                    thisfield = items(CDbl(tb2(i).Text) - 1)
+                    thisfield = items(CDbl(tb_item(i).Text) - 1)
                     ' The value is converted to its column type here, before the quoting below.
                     ' The statement sends only these converted values through the ? placeholders.
                     ' The quoted text in anothersub appears only in the error messages.
@@ -205,7 +205,7 @@ Public Class FormImport
                         thisfield = "'" & thisfield & "'"
 
                     End If
-                    linebuilder = linebuilder & "[" & lbl2(i).Text & "],"
+                    linebuilder = linebuilder & "[" & lb_field(i).Text & "],"
                     anothersub = anothersub & thisfield & ","
                     ' OleDb parameters bind by position. The column name, the value and the
                     ' placeholder are appended in the same pass so their order always matches.
@@ -303,20 +303,20 @@ Public Class FormImport
         Dim idvalue As String = ""
         Dim verifyid As String = ""
         Dim checkstring As String = ""
-        For i = 0 To tb2.GetUpperBound(0)
-            checkstring = checkstring & tb2(i).Text.Trim
+        For i = 0 To tb_item.GetUpperBound(0)
+            checkstring = checkstring & tb_item(i).Text.Trim
         Next
         If checkstring = "" Then
             MessageBox.Show("Please specify the fields.", "Error", MessageBoxButtons.OK)
             Exit Sub
         End If
 
-        For j = 0 To tb2.GetUpperBound(0)
-            idvalue = tb2(j).Text
+        For j = 0 To tb_item.GetUpperBound(0)
+            idvalue = tb_item(j).Text
 
             k = 0
-            For i = 0 To tb2.GetUpperBound(0)
-                verifyid = tb2(i).Text.Trim
+            For i = 0 To tb_item.GetUpperBound(0)
+                verifyid = tb_item(i).Text.Trim
                 ' A zero would select item -1, so it is rejected for every box before any line is
                 ' read.
                 If verifyid = "0" Then
@@ -348,19 +348,19 @@ Public Class FormImport
                 Dim items() As String = testline.Split(vbTab)
 
 
-                For i = 0 To tb2.GetUpperBound(0)
+                For i = 0 To tb_item.GetUpperBound(0)
                     idvalue = ""
                     ' Boxes that are empty or non-numeric are shown with an empty value instead of
                     ' being checked.
-                    If Val(tb2(i).Text) >= 1 Then
+                    If Val(tb_item(i).Text) >= 1 Then
                         Try
 
-                            idvalue = items(CDbl(tb2(i).Text) - 1)
+                            idvalue = items(CDbl(tb_item(i).Text) - 1)
 
                         Catch ex As Exception
                             Dim errormessage As String
                             errormessage = "Import text line: " & testline & vbNewLine
-                            errormessage = errormessage & "'" & idvalue & "' has incompatible value in field " & "'" & lbl2(i).Text & "'" & " ."
+                            errormessage = errormessage & "'" & idvalue & "' has incompatible value in field " & "'" & lb_field(i).Text & "'" & " ."
                             MessageBox.Show(errormessage, "Error", MessageBoxButtons.OK)
                             TextBoxImportFile.Text = ""
                             sr.Close()
@@ -369,7 +369,7 @@ Public Class FormImport
 
                     End If
 
-                    printable = printable & vbNewLine & lbl2(i).Text & ":  " & idvalue
+                    printable = printable & vbNewLine & lb_field(i).Text & ":  " & idvalue
 
                 Next
                 If MessageBox.Show(printable & vbNewLine + vbNewLine + "OK to test the next line? Run at least two tests. Press 'Cancel' button when you are satisfied with the test and wish to start the import.", "Testing database import", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then Exit Do
