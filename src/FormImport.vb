@@ -82,7 +82,7 @@ Public Class FormImport
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         Dim checkstring As String = ""
-        Dim anythingelse As Boolean = False
+        Dim errorslogged As Boolean = False
         ' The tick count gives each run its own log name, because FileMode.Create would overwrite
         ' a log that has the same name.
         Dim timeid As Long = Now.Ticks
@@ -101,8 +101,8 @@ Public Class FormImport
             MessageBox.Show("You must run a test before you can import. Please click on the 'Test' button.", "Database import", MessageBoxButtons.OK)
             Exit Sub
         End If
-        Dim myy As String = "STOP! Do not continue unless you have a current backup of the database. The action cannot be undone or reversed. Make sure that no one is using the database during the process. Is the database backed up and do you wish to proceed?"
-        If MessageBox.Show(myy, "IMPORTANT", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then Exit Sub
+        Dim msgtext As String = "STOP! Do not continue unless you have a current backup of the database. The action cannot be undone or reversed. Make sure that no one is using the database during the process. Is the database backed up and do you wish to proceed?"
+        If MessageBox.Show(msgtext, "IMPORTANT", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then Exit Sub
 
         Dim importline As String = ""
         Try
@@ -128,14 +128,14 @@ Public Class FormImport
                 ck = insertrecord(importline)
                 If ck = 2 Then
                     w.WriteLine(vbNewLine & importline)
-                    anythingelse = True
+                    errorslogged = True
                     completeimport = False
 
                     ' Stopping keeps every row already inserted. The offending line is logged and
                     ' the rest of the file is not read.
                     Exit Do
                 ElseIf ck = 1 Then
-                    anythingelse = True
+                    errorslogged = True
                     w.WriteLine(vbNewLine & importline)
 
                 End If
@@ -147,7 +147,7 @@ Public Class FormImport
         fs.Close()
         cn_insert.Close()
         Dim fnl As String = ""
-        If anythingelse Then
+        If errorslogged Then
             fnl = vbNewLine + vbNewLine + "Errors have been posted to the error log in  " + tempfolder + "." + vbNewLine + vbNewLine
         End If
         If completeimport = True Then
@@ -166,8 +166,8 @@ Public Class FormImport
         ' chose to stop. A line with fewer than three tab-separated items returns 1 without a
         ' prompt, so the caller only logs it.
         If items.GetUpperBound(0) < 2 Then Return 1
-        Dim linebuilder As String = ""
-        Dim anothersub As String = ""
+        Dim columnlist As String = ""
+        Dim valuelist As String = ""
         Dim thisfield As String = ""
         Dim errormessage As String = ""
         Dim placeholders As String = ""
@@ -177,8 +177,8 @@ Public Class FormImport
         Dim sqlstatement As String
         Dim rowcount As Integer
 
-        linebuilder = ""
-        anothersub = ""
+        columnlist = ""
+        valuelist = ""
         Me.Cursor = Cursors.WaitCursor
 
         Try
@@ -192,7 +192,7 @@ Public Class FormImport
                     thisfield = items(CDbl(tb_item(i).Text) - 1)
                     ' The value is converted to its column type here, before the quoting below.
                     ' The statement sends only these converted values through the ? placeholders.
-                    ' The quoted text in anothersub appears only in the error messages.
+                    ' The quoted text in valuelist appears only in the error messages.
                     parametervalues.Add(fieldvalue(thisfield, tableschema(1, i)))
                     If thisfield.IndexOf("'") > -1 Then
                         thisfield = thisfield.Replace("'", "''")
@@ -205,8 +205,8 @@ Public Class FormImport
                         thisfield = "'" & thisfield & "'"
 
                     End If
-                    linebuilder = linebuilder & "[" & lb_field(i).Text & "],"
-                    anothersub = anothersub & thisfield & ","
+                    columnlist = columnlist & "[" & lb_field(i).Text & "],"
+                    valuelist = valuelist & thisfield & ","
                     ' OleDb parameters bind by position. The column name, the value and the
                     ' placeholder are appended in the same pass so their order always matches.
                     placeholders = placeholders & "?,"
@@ -216,11 +216,11 @@ Public Class FormImport
 
             ' This strips the trailing comma. If no mapped box has text, the length is zero,
             ' Substring throws, and the outer Catch reports the row.
-            linebuilder = linebuilder.Substring(0, linebuilder.Length - 1)
-            anothersub = anothersub.Substring(0, anothersub.Length - 1)
+            columnlist = columnlist.Substring(0, columnlist.Length - 1)
+            valuelist = valuelist.Substring(0, valuelist.Length - 1)
             placeholders = placeholders.Substring(0, placeholders.Length - 1)
 
-            sqlstatement = "INSERT INTO [" + tablename & "] (" & linebuilder & ") VALUES (" & placeholders & ")"
+            sqlstatement = "INSERT INTO [" + tablename & "] (" & columnlist & ") VALUES (" & placeholders & ")"
 
             Application.DoEvents()
             cmd = New OleDbCommand
@@ -234,7 +234,7 @@ Public Class FormImport
                 If rowcount < 1 Then
                     Me.Cursor = Cursors.Default
 
-                    errormessage = anothersub & " item could not be imported for unspecified reason." + vbNewLine + vbNewLine
+                    errormessage = valuelist & " item could not be imported for unspecified reason." + vbNewLine + vbNewLine
                     Dim finalexmessage As String = "The error record is being posted to the error log in  " + tempfolder + "." + vbNewLine + vbNewLine
                     If MessageBox.Show(errormessage + finalexmessage + "Do you wish to continue?", "*Databasename import", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                         Return 2
@@ -250,7 +250,7 @@ Public Class FormImport
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
 
-                errormessage = anothersub & vbNewLine & ex.Message & vbNewLine + vbNewLine
+                errormessage = valuelist & vbNewLine & ex.Message & vbNewLine + vbNewLine
                 Dim finalexmessage As String = "The error record is being posted to the error log in " + tempfolder + "." + vbNewLine + vbNewLine
 
 
@@ -264,7 +264,7 @@ Public Class FormImport
             End Try
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            errormessage = anothersub + vbNewLine + ex.Message + vbNewLine + vbNewLine
+            errormessage = valuelist + vbNewLine + ex.Message + vbNewLine + vbNewLine
             Dim finalexmessage As String = "The error record is being posted to the error log in " + tempfolder + "." + vbNewLine + vbNewLine
 
 
