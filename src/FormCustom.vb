@@ -13,10 +13,10 @@ Public Class FormCustom
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
 
-        Dim saction As String = "STOP! Do not continue unless you have a current backup of the database. The action cannot be undone or reversed. Make sure that no one is using the database during the process. Is the database backed up and do you wish to proceed?"
+        Dim msgtext As String = "STOP! Do not continue unless you have a current backup of the database. The action cannot be undone or reversed. Make sure that no one is using the database during the process. Is the database backed up and do you wish to proceed?"
 
         ' The box offers only Yes and No, so anything but No goes ahead.
-        If MessageBox.Show(saction, "IMPORTANT", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
+        If MessageBox.Show(msgtext, "IMPORTANT", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
 
