@@ -17,10 +17,10 @@ Public Class FormCreateDB
 
     Private Sub FormCreateDB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim ss As String = "Select the database file (.mdb) and enter the table name and the fields."
-        ss = ss & vbCrLf & "The key field (Idx) and the document link field (DOC) are added"
-        ss = ss & vbCrLf & "automatically. The XML setup file is created beside the database."
-        LabelHeader.Text = ss
+        Dim info As String = "Select the database file (.mdb) and enter the table name and the fields."
+        info = info & vbCrLf & "The key field (Idx) and the document link field (DOC) are added"
+        info = info & vbCrLf & "automatically. The XML setup file is created beside the database."
+        LabelHeader.Text = info
 
         For i As Integer = 0 To 9
             tbname(i) = New TextBox
