@@ -14,7 +14,7 @@ Public Class FormGlobal
     Dim cn_update As New OleDbConnection
     Dim cmd_update As New OleDbCommand
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles ButtonOK.Click
+    Private Sub ButtonOK_Click(sender As System.Object, e As System.EventArgs) Handles ButtonOK.Click
 
         'determine the field that is selected
         If ComboBoxFields.SelectedIndex = -1 Then
@@ -25,8 +25,6 @@ Public Class FormGlobal
             MessageBox.Show("The " & Id_name & "field cannot be changed.", "Global edit", MessageBoxButtons.OK)
             Exit Sub
         End If
-        'look up field type
-        Dim fieldtype As String = tableschema(1, ComboBoxFields.SelectedIndex)
         'do not allow trailing or leading spaces
         If TextBoxPrefix.Text.Length <> TextBoxPrefix.Text.Trim.Length Then
             MessageBox.Show("Leading and lagging spaces are not allowed.", "Global edit", MessageBoxButtons.OK)
@@ -83,9 +81,7 @@ Public Class FormGlobal
         Dim Id_value As Integer = -1
         Dim upField As String 'sub-string to update one given field
         Dim prefixcheck As Boolean = False
-        Dim sqlcmd As String = ""
         Dim msg As String = ""
-        Dim comparator As StringComparison = StringComparison.CurrentCultureIgnoreCase
         Dim selectvalue As String = Nothing 'parameter value for text-type searches
 
         LabelSQL.Text = "" 'sql command string display on label
@@ -200,16 +196,13 @@ Public Class FormGlobal
             Id_value = ds_global.Tables(tablename).Rows(i).Item(Id_index)
             new_fd_value = newprefix 'new value (can be a replacement prefix or the complete replacement value)
 
-            Dim strlen As Integer
-
             'further prepare the new_fd_value
             If prefixcheck = True Then
-                strlen = prefix.Length
                 ' Keeps the rest of the old value after the first prefix.Length characters and
                 ' puts newprefix in front. For example, prefix "AB", newprefix "XY" and old
                 ' "AB123" give "XY123". The LIKE match is not case-sensitive, so a leading "ab" is
                 ' replaced the same way.
-                new_fd_value = newprefix & old_fd_value.Substring(strlen) 'this updates only the portion after the first ocurrence of the search string!
+                new_fd_value = newprefix & old_fd_value.Substring(prefix.Length) 'this updates only the portion after the first ocurrence of the search string!
                 upField = "[" & fd_name & "]=?"
             ElseIf fieldtype = "System.Boolean" Then
                 upField = "[" & fd_name & "]= " & new_fd_value
@@ -246,7 +239,6 @@ Public Class FormGlobal
 
             'perform the updates
             Dim upStmt As String = "UPDATE [" & tablename & "] SET " & upField & " WHERE [" & Id_name & "] = " & Id_value
-            sqlcmd = upStmt
 
             cmd_update.CommandText = upStmt
             ' cmd_update is reused for every row, so the parameter from the previous row has to be

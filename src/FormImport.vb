@@ -5,8 +5,8 @@ Public Class FormImport
     ''' <summary>
     ''' Each array has one slot per table column, and slot i lines up with tableschema column i.
     ''' </summary>
-    Private tb2(nrcolumns - 1) As TextBox
-    Private lbl2(nrcolumns - 1) As Label
+    Private tb_item(nrcolumns - 1) As TextBox
+    Private lb_field(nrcolumns - 1) As Label
     Private specimennumber As Integer = 0
     Dim cn_insert As New System.Data.OleDb.OleDbConnection
     Dim cmd As New OleDbCommand
@@ -22,7 +22,6 @@ Public Class FormImport
         OpenFileDialog1.Filter = "Text Files (*.txt)|*.txt|All Files (*.*)|*.*"
         OpenFileDialog1.Title = "Please select the import text file"
         OpenFileDialog1.FilterIndex = 1
-        Dim lyne As String = ""
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             filename = OpenFileDialog1.FileName
             Dim sr As StreamReader = New StreamReader(filename)
@@ -46,35 +45,35 @@ Public Class FormImport
 
         Dim k As Integer = 0
         For i = 0 To nrcolumns - 1
-            tb2(k) = New TextBox
-            tb2(k).Left = 86
-            tb2(k).Top = 4 + k * 24
-            tb2(k).Width = 60
-            tb2(k).Height = 20
-            tb2(k).Tag = i
-            PanelIndexing.Controls.Add(tb2(k))
-            tb2(k).Visible = True
+            tb_item(k) = New TextBox
+            tb_item(k).Left = 86
+            tb_item(k).Top = 4 + k * 24
+            tb_item(k).Width = 60
+            tb_item(k).Height = 20
+            tb_item(k).Tag = i
+            PanelIndexing.Controls.Add(tb_item(k))
+            tb_item(k).Visible = True
 
-            lbl2(k) = New Label
-            lbl2(k).Left = 4
-            lbl2(k).Top = 4 + k * 24
-            lbl2(k).Width = 80
-            lbl2(k).Height = 20
-            lbl2(k).Text = tableschema(0, i)
-            PanelIndexing.Controls.Add(lbl2(k))
-            lbl2(k).Visible = True
+            lb_field(k) = New Label
+            lb_field(k).Left = 4
+            lb_field(k).Top = 4 + k * 24
+            lb_field(k).Width = 80
+            lb_field(k).Height = 20
+            lb_field(k).Text = tableschema(0, i)
+            PanelIndexing.Controls.Add(lb_field(k))
+            lb_field(k).Visible = True
             ' The comparison ignores case. The ID column's box is hidden so it can never be
             ' filled, and that keeps the ID out of every INSERT.
             If tableschema(0, i).ToUpper = Id_name.ToUpper Then
-                tb2(k).Visible = False
-                lbl2(k).Enabled = False
+                tb_item(k).Visible = False
+                lb_field(k).Enabled = False
             End If
             ' The mapping boxes share TextBoxMaster's key filter and its clearing of the test
             ' flag.
-            AddHandler tb2(k).KeyPress, AddressOf Me.TextBoxMaster_KeyPress
+            AddHandler tb_item(k).KeyPress, AddressOf Me.TextBoxMaster_KeyPress
             k = k + 1
         Next
-        tb2(0).Focus()
+        tb_item(0).Focus()
     End Sub
 
     Private Sub ButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCancel.Click
@@ -82,17 +81,14 @@ Public Class FormImport
     End Sub
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
-        Dim k As Integer = 0
-        Dim lyne As String = ""
-        Dim cyclenumber As String = ""
         Dim checkstring As String = ""
-        Dim anythingelse As Boolean = False
+        Dim errorslogged As Boolean = False
         ' The tick count gives each run its own log name, because FileMode.Create would overwrite
         ' a log that has the same name.
         Dim timeid As Long = Now.Ticks
         Dim importerrorlogpath As String = tempfolder & "\importerrorlog" & timeid.ToString & ".txt"
-        For i = 0 To tb2.GetUpperBound(0)
-            checkstring = checkstring & tb2(i).Text.Trim
+        For i = 0 To tb_item.GetUpperBound(0)
+            checkstring = checkstring & tb_item(i).Text.Trim
         Next
         If checkstring = "" Then
             MessageBox.Show("Please specify the fields.", "Error", MessageBoxButtons.OK)
@@ -105,8 +101,8 @@ Public Class FormImport
             MessageBox.Show("You must run a test before you can import. Please click on the 'Test' button.", "Database import", MessageBoxButtons.OK)
             Exit Sub
         End If
-        Dim myy As String = "STOP! Do not continue unless you have a current backup of the database. The action cannot be undone or reversed. Make sure that no one is using the database during the process. Is the database backed up and do you wish to proceed?"
-        If MessageBox.Show(myy, "IMPORTANT", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then Exit Sub
+        Dim msgtext As String = "STOP! Do not continue unless you have a current backup of the database. The action cannot be undone or reversed. Make sure that no one is using the database during the process. Is the database backed up and do you wish to proceed?"
+        If MessageBox.Show(msgtext, "IMPORTANT", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then Exit Sub
 
         Dim importline As String = ""
         Try
@@ -132,14 +128,14 @@ Public Class FormImport
                 ck = insertrecord(importline)
                 If ck = 2 Then
                     w.WriteLine(vbNewLine & importline)
-                    anythingelse = True
+                    errorslogged = True
                     completeimport = False
 
                     ' Stopping keeps every row already inserted. The offending line is logged and
                     ' the rest of the file is not read.
                     Exit Do
                 ElseIf ck = 1 Then
-                    anythingelse = True
+                    errorslogged = True
                     w.WriteLine(vbNewLine & importline)
 
                 End If
@@ -151,7 +147,7 @@ Public Class FormImport
         fs.Close()
         cn_insert.Close()
         Dim fnl As String = ""
-        If anythingelse Then
+        If errorslogged Then
             fnl = vbNewLine + vbNewLine + "Errors have been posted to the error log in  " + tempfolder + "." + vbNewLine + vbNewLine
         End If
         If completeimport = True Then
@@ -170,8 +166,8 @@ Public Class FormImport
         ' chose to stop. A line with fewer than three tab-separated items returns 1 without a
         ' prompt, so the caller only logs it.
         If items.GetUpperBound(0) < 2 Then Return 1
-        Dim linebuilder As String = ""
-        Dim anothersub As String = ""
+        Dim columnlist As String = ""
+        Dim valuelist As String = ""
         Dim thisfield As String = ""
         Dim errormessage As String = ""
         Dim placeholders As String = ""
@@ -181,22 +177,22 @@ Public Class FormImport
         Dim sqlstatement As String
         Dim rowcount As Integer
 
-        linebuilder = ""
-        anothersub = ""
+        columnlist = ""
+        valuelist = ""
         Me.Cursor = Cursors.WaitCursor
 
         Try
 
             For i = 0 To nrcolumns - 1
                 thisfield = ""
-                If tb2(i).Text <> "" Then
+                If tb_item(i).Text <> "" Then
                     ' The text box holds a 1-based item number, so "3" selects items(2). A number
                     ' past the end of the line throws and is handled by the outer Catch, which
                     ' shows the prompt.
-                    thisfield = items(CDbl(tb2(i).Text) - 1)
+                    thisfield = items(CDbl(tb_item(i).Text) - 1)
                     ' The value is converted to its column type here, before the quoting below.
                     ' The statement sends only these converted values through the ? placeholders.
-                    ' The quoted text in anothersub appears only in the error messages.
+                    ' The quoted text in valuelist appears only in the error messages.
                     parametervalues.Add(fieldvalue(thisfield, tableschema(1, i)))
                     If thisfield.IndexOf("'") > -1 Then
                         thisfield = thisfield.Replace("'", "''")
@@ -209,8 +205,8 @@ Public Class FormImport
                         thisfield = "'" & thisfield & "'"
 
                     End If
-                    linebuilder = linebuilder & "[" & lbl2(i).Text & "],"
-                    anothersub = anothersub & thisfield & ","
+                    columnlist = columnlist & "[" & lb_field(i).Text & "],"
+                    valuelist = valuelist & thisfield & ","
                     ' OleDb parameters bind by position. The column name, the value and the
                     ' placeholder are appended in the same pass so their order always matches.
                     placeholders = placeholders & "?,"
@@ -220,11 +216,11 @@ Public Class FormImport
 
             ' This strips the trailing comma. If no mapped box has text, the length is zero,
             ' Substring throws, and the outer Catch reports the row.
-            linebuilder = linebuilder.Substring(0, linebuilder.Length - 1)
-            anothersub = anothersub.Substring(0, anothersub.Length - 1)
+            columnlist = columnlist.Substring(0, columnlist.Length - 1)
+            valuelist = valuelist.Substring(0, valuelist.Length - 1)
             placeholders = placeholders.Substring(0, placeholders.Length - 1)
 
-            sqlstatement = "INSERT INTO [" + tablename & "] (" & linebuilder & ") VALUES (" & placeholders & ")"
+            sqlstatement = "INSERT INTO [" + tablename & "] (" & columnlist & ") VALUES (" & placeholders & ")"
 
             Application.DoEvents()
             cmd = New OleDbCommand
@@ -238,7 +234,7 @@ Public Class FormImport
                 If rowcount < 1 Then
                     Me.Cursor = Cursors.Default
 
-                    errormessage = anothersub & " item could not be imported for unspecified reason." + vbNewLine + vbNewLine
+                    errormessage = valuelist & " item could not be imported for unspecified reason." + vbNewLine + vbNewLine
                     Dim finalexmessage As String = "The error record is being posted to the error log in  " + tempfolder + "." + vbNewLine + vbNewLine
                     If MessageBox.Show(errormessage + finalexmessage + "Do you wish to continue?", "*Databasename import", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                         Return 2
@@ -254,7 +250,7 @@ Public Class FormImport
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
 
-                errormessage = anothersub & vbNewLine & ex.Message & vbNewLine + vbNewLine
+                errormessage = valuelist & vbNewLine & ex.Message & vbNewLine + vbNewLine
                 Dim finalexmessage As String = "The error record is being posted to the error log in " + tempfolder + "." + vbNewLine + vbNewLine
 
 
@@ -268,7 +264,7 @@ Public Class FormImport
             End Try
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            errormessage = anothersub + vbNewLine + ex.Message + vbNewLine + vbNewLine
+            errormessage = valuelist + vbNewLine + ex.Message + vbNewLine + vbNewLine
             Dim finalexmessage As String = "The error record is being posted to the error log in " + tempfolder + "." + vbNewLine + vbNewLine
 
 
@@ -294,7 +290,7 @@ Public Class FormImport
     Private Sub TextBoxMaster_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxMaster.KeyPress
         Dim keychar As String = e.KeyChar
         'This numeric test enables the user to be able to press keys, e.g. to cut & paste etc.
-        If Not IsNumeric(keychar) And Not Asc(keychar) = 8 Then
+        If Not IsNumeric(keychar) And Not Asc(keychar) = Keys.Back Then
             e.Handled = True
         Else
             TextBoxImportFile.Text = ""
@@ -307,20 +303,20 @@ Public Class FormImport
         Dim idvalue As String = ""
         Dim verifyid As String = ""
         Dim checkstring As String = ""
-        For i = 0 To tb2.GetUpperBound(0)
-            checkstring = checkstring & tb2(i).Text.Trim
+        For i = 0 To tb_item.GetUpperBound(0)
+            checkstring = checkstring & tb_item(i).Text.Trim
         Next
         If checkstring = "" Then
             MessageBox.Show("Please specify the fields.", "Error", MessageBoxButtons.OK)
             Exit Sub
         End If
 
-        For j = 0 To tb2.GetUpperBound(0)
-            idvalue = tb2(j).Text
+        For j = 0 To tb_item.GetUpperBound(0)
+            idvalue = tb_item(j).Text
 
             k = 0
-            For i = 0 To tb2.GetUpperBound(0)
-                verifyid = tb2(i).Text.Trim
+            For i = 0 To tb_item.GetUpperBound(0)
+                verifyid = tb_item(i).Text.Trim
                 ' A zero would select item -1, so it is rejected for every box before any line is
                 ' read.
                 If verifyid = "0" Then
@@ -352,19 +348,19 @@ Public Class FormImport
                 Dim items() As String = testline.Split(vbTab)
 
 
-                For i = 0 To tb2.GetUpperBound(0)
+                For i = 0 To tb_item.GetUpperBound(0)
                     idvalue = ""
                     ' Boxes that are empty or non-numeric are shown with an empty value instead of
                     ' being checked.
-                    If Val(tb2(i).Text) >= 1 Then
+                    If Val(tb_item(i).Text) >= 1 Then
                         Try
 
-                            idvalue = items(CDbl(tb2(i).Text) - 1)
+                            idvalue = items(CDbl(tb_item(i).Text) - 1)
 
                         Catch ex As Exception
                             Dim errormessage As String
                             errormessage = "Import text line: " & testline & vbNewLine
-                            errormessage = errormessage & "'" & idvalue & "' has incompatible value in field " & "'" & lbl2(i).Text & "'" & " ."
+                            errormessage = errormessage & "'" & idvalue & "' has incompatible value in field " & "'" & lb_field(i).Text & "'" & " ."
                             MessageBox.Show(errormessage, "Error", MessageBoxButtons.OK)
                             TextBoxImportFile.Text = ""
                             sr.Close()
@@ -373,7 +369,7 @@ Public Class FormImport
 
                     End If
 
-                    printable = printable & vbNewLine & lbl2(i).Text & ":  " & idvalue
+                    printable = printable & vbNewLine & lb_field(i).Text & ":  " & idvalue
 
                 Next
                 If MessageBox.Show(printable & vbNewLine + vbNewLine + "OK to test the next line? Run at least two tests. Press 'Cancel' button when you are satisfied with the test and wish to start the import.", "Testing database import", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Cancel Then Exit Do

@@ -15,24 +15,23 @@ Public Class FormSetup
     Dim ck_blocked(nrcolumns - 1) As CheckBox
 
     Private Sub FormSetup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim i As Integer, b As Drawing.Size, lb() As Label, startrow As Integer, x As Integer
+        Dim i As Integer, maxsize As Drawing.Size, lb() As Label, startrow As Integer, x As Integer
         Dim tmp_field As Exception, tmpImg_field As Exception, tmpOrderby As Exception
         Dim tbfont As Font
         Dim pattern_arr() As String, mask_arr() As String, block_arr() As String, default_arr() As String, list_arr() As String
-        Dim t As Integer, ubt As Integer, sz As Drawing.Size, c As Integer, arr() As Char, u As Integer
         If Img_name = "" Then Img_name = "DOC"
         If Id_name = "" Then Id_name = "Idx"
 
         ComboBoxIdField.Refresh()
         ComboBoxImgField.Refresh()
-        ComboxOrderby.Refresh()
+        ComboBoxOrderby.Refresh()
         ' The sort list gets two items per column, plain and with " DESC", so a table with 3
         ' columns gives 6 sort choices.
         For i = 0 To nrcolumns - 1
             ComboBoxIdField.Items.Add(tableschema(0, i))
             ComboBoxImgField.Items.Add(tableschema(0, i))
-            ComboxOrderby.Items.Add(tableschema(0, i))
-            ComboxOrderby.Items.Add(tableschema(0, i) + " DESC")
+            ComboBoxOrderby.Items.Add(tableschema(0, i))
+            ComboBoxOrderby.Items.Add(tableschema(0, i) + " DESC")
         Next
         ' Any exception from these selections is swallowed so the rest of the form still loads.
         ' The combo may then show no selection.
@@ -45,7 +44,7 @@ Public Class FormSetup
         Catch tmpImg_field
         End Try
         Try
-            ComboxOrderby.SelectedItem = orderby
+            ComboBoxOrderby.SelectedItem = orderby
         Catch tmpOrderby
         End Try
 
@@ -57,9 +56,9 @@ Public Class FormSetup
         TextBoxDirSubstitution.Text = DirSubstitution
         ' Height 0 leaves the height unlimited while the width is capped at the panel width, so a
         ' long setup path wraps instead of widening the label.
-        b.Width = Panel1.Width
-        b.Height = 0
-        LabelTablename.MaximumSize = b
+        maxsize.Width = Panel1.Width
+        maxsize.Height = 0
+        LabelTablename.MaximumSize = maxsize
 
         SaveFileDialog1.Filter = "XML file|*.xml"
         SaveFileDialog1.FileName = xmlsetupfile
@@ -273,15 +272,14 @@ Public Class FormSetup
     ''' "A;;", which keeps three positions. If every row is empty the result is "" rather than ";;".
     ''' </summary>
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
-        Dim result As String, with_specs As Boolean = False
-        Dim t As Integer = 0, ubt As Integer, u As Integer = 0, uclm As Integer, ut As Integer, us As Integer, uu As Integer, ux As Integer, uy As Integer
-        Dim tmpxml As String, oProfile1 As System.Xml.XmlTextWriter, ev As Exception, ux1 As Integer
+        Dim xmlfile As String, with_specs As Boolean = False
+        Dim t As Integer = 0
+        Dim tmpxml As String, myWriter As System.Xml.XmlTextWriter, ev As Exception
 
         ' The spec globals are overwritten here, before the validation and file dialog below. An
         ' early exit therefore leaves them changed in memory with nothing written.
         patternspecs = ""
-        ubt = tb_pattern.GetUpperBound(0)
-        For t = 0 To ubt
+        For t = 0 To tb_pattern.GetUpperBound(0)
             If tb_pattern(t).Text.Trim <> "" Then
                 patternspecs += tb_pattern(t).Text.Trim + ";"
                 with_specs = True
@@ -297,10 +295,9 @@ Public Class FormSetup
         with_specs = False
 
         maskspecs = ""
-        uclm = tb_mask.GetUpperBound(0)
-        For u = 0 To uclm
-            If tb_mask(u).Text.Trim <> "" Then
-                maskspecs += tb_mask(u).Text.Trim + ";"
+        For t = 0 To tb_mask.GetUpperBound(0)
+            If tb_mask(t).Text.Trim <> "" Then
+                maskspecs += tb_mask(t).Text.Trim + ";"
                 with_specs = True
             Else
                 maskspecs += ";"
@@ -314,10 +311,9 @@ Public Class FormSetup
         with_specs = False
 
         defaultspecs = ""
-        ux = tb_default.GetUpperBound(0)
-        For ut = 0 To ux
-            If tb_default(ut).Text.Trim <> "" Then
-                defaultspecs += tb_default(ut).Text.Trim + ";"
+        For t = 0 To tb_default.GetUpperBound(0)
+            If tb_default(t).Text.Trim <> "" Then
+                defaultspecs += tb_default(t).Text.Trim + ";"
                 with_specs = True
             Else
                 defaultspecs += ";"
@@ -331,11 +327,10 @@ Public Class FormSetup
         with_specs = False
 
         blockspecs = ""
-        uy = ck_blocked.GetUpperBound(0)
-        For us = 0 To uy
-            If ck_blocked(us).Checked = True Then
+        For t = 0 To ck_blocked.GetUpperBound(0)
+            If ck_blocked(t).Checked = True Then
                 ' CStr(True) gives "True", so a checked row is stored as "True".
-                blockspecs += CStr(ck_blocked(us).Checked) + ";"
+                blockspecs += CStr(ck_blocked(t).Checked) + ";"
                 with_specs = True
             Else
                 blockspecs += ";"
@@ -350,10 +345,9 @@ Public Class FormSetup
         with_specs = False
 
         listspecs = ""
-        ux1 = tb_list.GetUpperBound(0)
-        For uu = 0 To ux1
-            If tb_list(uu).Text.Trim <> "" Then
-                listspecs += tb_list(uu).Text.Trim + ";"
+        For t = 0 To tb_list.GetUpperBound(0)
+            If tb_list(t).Text.Trim <> "" Then
+                listspecs += tb_list(t).Text.Trim + ";"
                 with_specs = True
             Else
                 listspecs += ";"
@@ -376,12 +370,12 @@ Public Class FormSetup
             End If
         End If
 
-        result = ""
+        xmlfile = ""
         SaveFileDialog1.Title = "Save Setup file with same directory as the database but with .xml extension"
         ' Cancelling the dialog or returning an empty name ends the save without writing.
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            result = SaveFileDialog1.FileName
-            If result = "" Then
+            xmlfile = SaveFileDialog1.FileName
+            If xmlfile = "" Then
                 Exit Sub
             End If
         Else
@@ -391,69 +385,69 @@ Public Class FormSetup
         Try
             ' Elements are written in a fixed order under a single Setup root. A write error shows
             ' its message and returns before xmlsetupfile is changed.
-            oProfile1 = New System.Xml.XmlTextWriter(result, System.Text.Encoding.UTF8)
-            oProfile1.WriteStartDocument()
-            oProfile1.WriteStartElement("Setup")
+            myWriter = New System.Xml.XmlTextWriter(xmlfile, System.Text.Encoding.UTF8)
+            myWriter.WriteStartDocument()
+            myWriter.WriteStartElement("Setup")
 
-            oProfile1.WriteStartElement("Connection")
-            oProfile1.WriteString(connectionstring)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Connection")
+            myWriter.WriteString(connectionstring)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("Tablename")
-            oProfile1.WriteString(tablename)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Tablename")
+            myWriter.WriteString(tablename)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("IdName")
+            myWriter.WriteStartElement("IdName")
             ' The key, document and sort values come from the combos, not from the globals, which
             ' are updated only after the reopen.
-            oProfile1.WriteString(ComboBoxIdField.SelectedItem)
-            oProfile1.WriteEndElement()
+            myWriter.WriteString(ComboBoxIdField.SelectedItem)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("ImgName")
-            oProfile1.WriteString(ComboBoxImgField.SelectedItem)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("ImgName")
+            myWriter.WriteString(ComboBoxImgField.SelectedItem)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("DirSubstitution")
-            oProfile1.WriteString(TextBoxDirSubstitution.Text)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("DirSubstitution")
+            myWriter.WriteString(TextBoxDirSubstitution.Text)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("SearchLineup")
-            oProfile1.WriteString(TextBoxSearchLineup.Text)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("SearchLineup")
+            myWriter.WriteString(TextBoxSearchLineup.Text)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("QueryLineup")
-            oProfile1.WriteString(TextBoxQueryLineup.Text)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("QueryLineup")
+            myWriter.WriteString(TextBoxQueryLineup.Text)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("Patterns")
-            oProfile1.WriteString(patternspecs)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Patterns")
+            myWriter.WriteString(patternspecs)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("Mask")
-            oProfile1.WriteString(maskspecs)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Mask")
+            myWriter.WriteString(maskspecs)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("Block")
-            oProfile1.WriteString(blockspecs)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Block")
+            myWriter.WriteString(blockspecs)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("DropdownList")
-            oProfile1.WriteString(listspecs)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("DropdownList")
+            myWriter.WriteString(listspecs)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("Default")
-            oProfile1.WriteString(defaultspecs)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("Default")
+            myWriter.WriteString(defaultspecs)
+            myWriter.WriteEndElement()
 
-            oProfile1.WriteStartElement("OrderBy")
-            oProfile1.WriteString(ComboxOrderby.SelectedItem)
-            oProfile1.WriteEndElement()
+            myWriter.WriteStartElement("OrderBy")
+            myWriter.WriteString(ComboBoxOrderby.SelectedItem)
+            myWriter.WriteEndElement()
 
 
-            oProfile1.WriteEndElement()
-            oProfile1.WriteEndDocument()
-            oProfile1.Flush()
-            oProfile1.Close()
+            myWriter.WriteEndElement()
+            myWriter.WriteEndDocument()
+            myWriter.Flush()
+            myWriter.Close()
         Catch ev
             MessageBox.Show(ev.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -463,7 +457,7 @@ Public Class FormSetup
         ' returns False, the old path is restored, unless the old path was empty, in which case
         ' the new one stays.
         tmpxml = xmlsetupfile
-        xmlsetupfile = result
+        xmlsetupfile = xmlfile
 
         If Not opendatabase_init() Then
             If tmpxml <> "" Then
@@ -472,7 +466,7 @@ Public Class FormSetup
         End If
         ' These globals are set after opendatabase_init, so that call still sees the previous
         ' orderby, Id_name and Img_name.
-        orderby = ComboxOrderby.SelectedItem
+        orderby = ComboBoxOrderby.SelectedItem
         Id_name = ComboBoxIdField.SelectedItem
         Img_name = ComboBoxImgField.SelectedItem
         Me.Close()
@@ -504,17 +498,16 @@ Public Class FormSetup
     ''' search lineup, the substitution and every row editor, but leaves the query lineup as it is.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim t As Integer, ub As Integer
+        Dim t As Integer
         ComboBoxIdField.SelectedItem = Id_name
         ComboBoxImgField.SelectedItem = Img_name
         TextBoxSearchLineup.Text = ""
-        ComboxOrderby.SelectedItem = orderby
+        ComboBoxOrderby.SelectedItem = orderby
         TextBoxDirSubstitution.Text = ""
         TextBoxConnectionstring.Focus()
         SaveFileDialog1.FileName = ""
 
-        ub = nrcolumns - 1
-        For t = 0 To ub
+        For t = 0 To nrcolumns - 1
             tb_pattern(t).Text = ""
             tb_mask(t).Text = ""
             tb_list(t).Text = ""
@@ -565,9 +558,9 @@ Public Class FormSetup
                     TextBoxSearchLineup.Focus()
                 Else
                     ' Only ubnd items are converted, which drops the trailing empty one.
-                    Dim nub(ubnd - 1) As Integer
+                    Dim fieldnumbers(ubnd - 1) As Integer
                     For t As Integer = 0 To ubnd - 1
-                        nub(t) = Val(arrstr(t))
+                        fieldnumbers(t) = Val(arrstr(t))
                     Next
 
                     ' Every pair of entries is compared, so "1|3|1" is rejected. At most four
@@ -575,7 +568,7 @@ Public Class FormSetup
                     For t As Integer = 0 To ubnd - 1
                         For t1 As Integer = 0 To ubnd - 1
                             If t <> t1 Then
-                                If nub(t) = nub(t1) Then
+                                If fieldnumbers(t) = fieldnumbers(t1) Then
                                     MessageBox.Show("Error: Duplicate field number", "Fields lineup", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                     TextBoxSearchLineup.Focus()
                                     Exit Sub
@@ -585,7 +578,7 @@ Public Class FormSetup
                     Next
                 End If
             End If
-        Catch sex As Exception
+        Catch ex As Exception
             Beep()
         End Try
     End Sub
@@ -679,7 +672,7 @@ Public Class FormSetup
                     TextBoxQueryLineup.Focus()
                 End If
             End If
-        Catch sex As Exception
+        Catch ex As Exception
             Beep()
         End Try
     End Sub
