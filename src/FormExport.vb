@@ -98,8 +98,7 @@ Public Class FormExport
                 Dim part2 As String
 
                 Try
-                    ' Only the first tab is replaced, e.g. "a<tab>b<tab>c" becomes "a b<tab>c"; a
-                    ' second tab still splits the line into an extra column.
+                    ' Every tab is replaced, e.g. "a<tab>b<tab>c" becomes "a b c".
                     Do While columnvalue.IndexOf(ControlChars.Tab) > -1
                         position = columnvalue.IndexOf(ControlChars.Tab)
                         part1 = columnvalue.Substring(0, position)
