@@ -55,7 +55,7 @@ Partial Class FormIndexing
         Me.OKInsertToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
         Me.NextPageToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.PrevioustPageToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PreviousPageToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
         Me.Rotate90ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Rotate270ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -253,7 +253,7 @@ Partial Class FormIndexing
         'ContextMenuStripOptions
         '
         Me.ContextMenuStripOptions.Font = New System.Drawing.Font("Segoe UI", 10.0!)
-        Me.ContextMenuStripOptions.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenFileToolStripMenuItem, Me.NextFileToolStripMenuItem, Me.OpenByPrimaryKeyToolStripMenuItem, Me.ToolStripSeparator1, Me.RepeatEntryToolStripMenuItem, Me.DatabaseLookupToolStripMenuItem, Me.FilePathToolStripMenuItem, Me.ToolStripSeparator2, Me.UndoToolStripMenuItem, Me.ToolStripSeparator3, Me.OKInsertToolStripMenuItem, Me.ToolStripSeparator4, Me.NextPageToolStripMenuItem, Me.PrevioustPageToolStripMenuItem, Me.ToolStripSeparator5, Me.Rotate90ToolStripMenuItem, Me.Rotate270ToolStripMenuItem, Me.ToolStripSeparator6, Me.ChangeDisplayToolStripMenuItem, Me.ToolStripSeparator7, Me.CloseAdobeViewerToolStripMenuItem})
+        Me.ContextMenuStripOptions.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenFileToolStripMenuItem, Me.NextFileToolStripMenuItem, Me.OpenByPrimaryKeyToolStripMenuItem, Me.ToolStripSeparator1, Me.RepeatEntryToolStripMenuItem, Me.DatabaseLookupToolStripMenuItem, Me.FilePathToolStripMenuItem, Me.ToolStripSeparator2, Me.UndoToolStripMenuItem, Me.ToolStripSeparator3, Me.OKInsertToolStripMenuItem, Me.ToolStripSeparator4, Me.NextPageToolStripMenuItem, Me.PreviousPageToolStripMenuItem, Me.ToolStripSeparator5, Me.Rotate90ToolStripMenuItem, Me.Rotate270ToolStripMenuItem, Me.ToolStripSeparator6, Me.ChangeDisplayToolStripMenuItem, Me.ToolStripSeparator7, Me.CloseAdobeViewerToolStripMenuItem})
         Me.ContextMenuStripOptions.Name = "ContextMenuStripOptions"
         Me.ContextMenuStripOptions.Size = New System.Drawing.Size(318, 382)
         '
@@ -341,14 +341,14 @@ Partial Class FormIndexing
         Me.NextPageToolStripMenuItem.Text = "Open next page"
         Me.NextPageToolStripMenuItem.Visible = False
         '
-        'PrevioustPageToolStripMenuItem
+        'PreviousPageToolStripMenuItem
         '
-        Me.PrevioustPageToolStripMenuItem.Name = "PrevioustPageToolStripMenuItem"
-        Me.PrevioustPageToolStripMenuItem.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
+        Me.PreviousPageToolStripMenuItem.Name = "PreviousPageToolStripMenuItem"
+        Me.PreviousPageToolStripMenuItem.ShortcutKeys = CType(((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.Shift) _
                     Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
-        Me.PrevioustPageToolStripMenuItem.Size = New System.Drawing.Size(317, 24)
-        Me.PrevioustPageToolStripMenuItem.Text = "Open previous page"
-        Me.PrevioustPageToolStripMenuItem.Visible = False
+        Me.PreviousPageToolStripMenuItem.Size = New System.Drawing.Size(317, 24)
+        Me.PreviousPageToolStripMenuItem.Text = "Open previous page"
+        Me.PreviousPageToolStripMenuItem.Visible = False
         '
         'ToolStripSeparator5
         '
@@ -549,7 +549,7 @@ Partial Class FormIndexing
     Friend WithEvents LabelDatabase As System.Windows.Forms.Label
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents NextPageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PrevioustPageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreviousPageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MaskedTextBox1 As System.Windows.Forms.MaskedTextBox
     Friend WithEvents ChangeDisplayToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator

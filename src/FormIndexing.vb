@@ -982,11 +982,11 @@ Public Class FormIndexing
       ' Page items appear only when the viewer holds more than one page.
       If frmView.nrpages > 1 Then
          NextPageToolStripMenuItem.Visible = True
-         PrevioustPageToolStripMenuItem.Visible = True
+         PreviousPageToolStripMenuItem.Visible = True
          ToolStripSeparator4.Visible = True
       Else
          NextPageToolStripMenuItem.Visible = False
-         PrevioustPageToolStripMenuItem.Visible = False
+         PreviousPageToolStripMenuItem.Visible = False
          ToolStripSeparator4.Visible = False
       End If
       OKInsertToolStripMenuItem.Enabled = ButtonConfirm.Enabled
@@ -1030,7 +1030,7 @@ Public Class FormIndexing
       shortcuts(16)
    End Sub
 
-   Private Sub PrevioustPageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevioustPageToolStripMenuItem.Click
+   Private Sub PreviousPageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreviousPageToolStripMenuItem.Click
       shortcuts(116)
    End Sub
 
