@@ -34,7 +34,7 @@ Public Class FormLookup
         DataGridView1.Height = Math.Max(160, Me.Height - DataGridView1.Top - 100)
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As System.EventArgs) Handles ButtonSearch1.Click
+    Private Sub ButtonSearch1_Click(sender As Object, e As System.EventArgs) Handles ButtonSearch1.Click
         Try
             Dim searchstring$ = TextBoxSearchString1.Text.Trim
             Dim searchfield = ListBoxSearchField.SelectedItem
@@ -143,7 +143,7 @@ Public Class FormLookup
         Me.DialogResult = DialogResult.Cancel
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As System.EventArgs) Handles Button1.Click
         selectdatabase()
     End Sub
     Sub selectdatabase()
