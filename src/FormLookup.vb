@@ -79,20 +79,20 @@ Public Class FormLookup
                     DataGridView1.DataSource = tb_query
                 End If
                 ' SearchLineup lists 1-based column numbers separated by "|". The appended "|||"
-                ' guarantees at least four entries after Split, so lu(0) to lu(3) can always be
+                ' guarantees at least four entries after Split, so lineup(0) to lineup(3) can always be
                 ' read. For example, "3|1" splits into {"3","1","","",""}, which puts column index
                 ' 2 first and column index 0 second.
                 If qlineup.Trim <> "" Then
                     qlineup = qlineup + "|||"
-                    Dim lu() As String = qlineup.Split("|"c)
+                    Dim lineup() As String = qlineup.Split("|"c)
                     For f As Integer = 0 To DataGridView1.Columns.Count - 1
                         ' Only the first four display positions are set from the lineup.
                         If f = 4 Then Exit For
                         ' Val yields 0 for an empty or non-numeric entry, so such a position is
                         ' left unchanged.
-                        Dim o As Integer = CInt(Val(lu(f)))
-                        If o > 0 Then
-                            DataGridView1.Columns(o - 1).DisplayIndex = f
+                        Dim column As Integer = CInt(Val(lineup(f)))
+                        If column > 0 Then
+                            DataGridView1.Columns(column - 1).DisplayIndex = f
                         End If
                     Next
                 End If
