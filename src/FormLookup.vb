@@ -198,7 +198,7 @@ Public Class FormLookup
         End Try
         ListBoxSearchField.Items.Clear()
         For i As Integer = 0 To colcount - 1
-            ListBoxSearchField.Items.Add(ds_query.Tables(tbl).Columns(i).ColumnName.ToString)
+            ListBoxSearchField.Items.Add(ds_query.Tables(tbl).Columns(i).ColumnName)
         Next
         ListBoxSearchField.SelectedIndex = 0
     End Sub
