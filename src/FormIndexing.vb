@@ -189,8 +189,8 @@ Public Class FormIndexing
 
       Dim fld As String = ""
       Dim b1 As String = ""
-      Dim b2 As String = ""
-      Dim fil As String = ""
+      Dim value As String = ""
+      Dim placeholders As String = ""
 
       sqlstr = ""
       ' The id field is blanked so the identity column never appears in the INSERT, because blank
@@ -198,7 +198,7 @@ Public Class FormIndexing
       tb(Id_index).Text = ""
 
       Dim cn As New OleDbConnection
-      Dim newerecord As Boolean = False
+      Dim newrecord As Boolean = False
       Dim oldfile As String = If(IMG_index >= 0, tb(IMG_index).Text, "")
       Dim vals As New System.Collections.Generic.List(Of Object)
 
@@ -209,16 +209,16 @@ Public Class FormIndexing
          If tb(j).Text.Trim <> "" And tb(j).Text <> "False" Then
             If IMG_index >= 0 Then
                If tb(j).Text <> oldfile Then
-                  newerecord = True
+                  newrecord = True
                End If
             Else
-               newerecord = True
+               newrecord = True
             End If
          End If
       Next
 
-      If IMG_index >= 0 And nrcolumns = 2 Then newerecord = True
-      If newerecord = False Then
+      If IMG_index >= 0 And nrcolumns = 2 Then newrecord = True
+      If newrecord = False Then
          MessageBox.Show("Please enter the data.", "Insert", MessageBoxButtons.OK)
          If tb(0).Visible = True Then
             tb(currenttextbox).BackColor = SystemColors.Control
@@ -252,34 +252,34 @@ Public Class FormIndexing
                repeats(j) = tb(j).Text
                If tb(j).Text.Trim <> "" Then
                   '-----------------
-                  b2 = tb(j).Text.Trim
+                  value = tb(j).Text.Trim
                   Dim datatype As String = tableschema(1, j)
                   ' A masked date that is not a real date is dropped from the INSERT. An unmasked
                   ' one goes to CDate, and bad text raises the error shown in the Catch.
                   If datatype = "System.DateTime" Then
                      If mask(j) <> "" Then
-                        If Not IsDate(b2) Then
-                           b2 = ""
+                        If Not IsDate(value) Then
+                           value = ""
                         End If
                      End If
                   End If
-                  If b2 <> "" Then
+                  If value <> "" Then
 
                      ' Values go in as positional ? placeholders. OLE DB ignores the "@p" names,
                      ' so vals must stay in the same order as the column list in fld.
                      b1 = "[" & tableschema(0, j) & "]"
                      fld = fld & b1 & ","
-                     fil &= "?,"
-                     vals.Add(fieldvalue(b2, datatype))
+                     placeholders &= "?,"
+                     vals.Add(fieldvalue(value, datatype))
 
                   End If
                End If
             Next
             ' If no field qualifies, fld is empty, Substring throws, and the Catch reports it.
             fld = fld.Substring(0, fld.Length - 1)
-            fil = fil.Substring(0, fil.Length - 1)
+            placeholders = placeholders.Substring(0, placeholders.Length - 1)
 
-            sqlstr = "INSERT INTO [" & tablename & "] (" & fld & ") VALUES (" & fil & ")"
+            sqlstr = "INSERT INTO [" & tablename & "] (" & fld & ") VALUES (" & placeholders & ")"
 
             cn.ConnectionString = connectionstring
             cn.Open()
@@ -295,13 +295,13 @@ Public Class FormIndexing
                cn.Close()
             End If
 
-            Dim cmd0 As New OleDbCommand
+            Dim identitycmd As New OleDbCommand
             ' @@IDENTITY is per connection, so it must run on cn before Close to return the
             ' autonumber this INSERT created.
-            cmd0.CommandText = "SELECT @@IDENTITY"
-            cmd0.Connection = cn
+            identitycmd.CommandText = "SELECT @@IDENTITY"
+            identitycmd.Connection = cn
             ' Integer.Parse means the generated id must fit in an Int32.
-            tb(Id_index).Text = Integer.Parse(cmd0.ExecuteScalar.ToString())
+            tb(Id_index).Text = Integer.Parse(identitycmd.ExecuteScalar.ToString())
             cn.Close()
 
             ' The file is moved only after the record is stored, so a failed insert leaves the
@@ -812,44 +812,44 @@ Public Class FormIndexing
 #Region "update"
 
    Private Sub ButtonUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonUpdate.Click
-      Dim b0 As String = ""
-      Dim b1 As String = ""
-      Dim b2 As String = ""
+      Dim assignments As String = ""
+      Dim column As String = ""
+      Dim value As String = ""
       Dim vals As New System.Collections.Generic.List(Of String)
       Dim types As New System.Collections.Generic.List(Of String)
       For j As Integer = 0 To nrcolumns - 1
          Dim dt As String = tableschema(1, j)
          If tb(j).Text.Trim <> "" Then
-            b1 = tableschema(0, j)
-            If b1 <> Id_name Then
-               b1 = "[" & tableschema(0, j) & "]"
-               b2 = tb(j).Text.Trim
+            column = tableschema(0, j)
+            If column <> Id_name Then
+               column = "[" & tableschema(0, j) & "]"
+               value = tb(j).Text.Trim
                If dt = "System.DateTime" Then
                   If mask(j) <> "" Then
-                     If Not IsDate(b2) Then
-                        b2 = ""
+                     If Not IsDate(value) Then
+                        value = ""
                      End If
                   End If
                End If
-               b1 = "[" & tableschema(0, j) & "]"
+               column = "[" & tableschema(0, j) & "]"
                ' A masked date that is not a real date is written as NULL, like a blank field.
-               b0 &= "," & b1 & If(b2 = "", "= NULL", "= ?")
-               If b2 <> "" Then
-                  vals.Add(b2)
+               assignments &= "," & column & If(value = "", "= NULL", "= ?")
+               If value <> "" Then
+                  vals.Add(value)
                   types.Add(dt)
                End If
             End If
          Else
-            b1 = "[" & tableschema(0, j) & "]"
+            column = "[" & tableschema(0, j) & "]"
             ' Blank fields are written as NULL. Only non-blank fields use ? parameters, in order.
-            b0 &= "," & b1 & "= NULL"
+            assignments &= "," & column & "= NULL"
          End If
       Next
-      If b0.StartsWith(",") Then
-         b0 = b0.Substring(1)
+      If assignments.StartsWith(",") Then
+         assignments = assignments.Substring(1)
       End If
-      sqlstr = "UPDATE [" & tablename & "] SET " & b0 & " WHERE [" & Id_name & "] = " & primaryindex
-      b0 = b0.Substring(1)
+      sqlstr = "UPDATE [" & tablename & "] SET " & assignments & " WHERE [" & Id_name & "] = " & primaryindex
+      assignments = assignments.Substring(1)
 
       Dim cn As New OleDbConnection
       cn.ConnectionString = connectionstring
@@ -864,7 +864,7 @@ Public Class FormIndexing
             ' connection.
             cmd.Parameters.AddWithValue("@p" & k, fieldvalue(vals(k), types(k)))
          Next
-         Dim j As Integer = cmd.ExecuteNonQuery()
+         Dim rcds As Integer = cmd.ExecuteNonQuery()
          MessageBox.Show("Record updated", "Update", MessageBoxButtons.OK)
          cn.Close()
       Catch ex As Exception
