@@ -55,9 +55,9 @@ Public Class FormIndexing
             ' listspecs holds one pick list per column, separated by ";" and in column order.
             ' Entries beyond nrcolumns throw, and the empty Catch drops them while keeping those
             ' already copied.
-            Dim sa() As String = listspecs.Split(";")
-            For k As Integer = 0 To sa.GetUpperBound(0)
-               dropdown(k) = sa(k)
+            Dim lists() As String = listspecs.Split(";")
+            For k As Integer = 0 To lists.GetUpperBound(0)
+               dropdown(k) = lists(k)
             Next
          End If
       Catch ex As Exception
@@ -382,34 +382,34 @@ Public Class FormIndexing
 
    Private Sub MonthCalendar1_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateSelected
       Try
-         Dim cb As Integer = currenttextbox
+         Dim current As Integer = currenttextbox
          ' The short date is split on "/", "." or "-", and its parts keep their order. One-digit
          ' parts are zero-padded (3 becomes 03), and the two-digit masks keep only the last two
          ' digits of the year. Any failure is swallowed.
-         Dim x As String = FormatDateTime(MonthCalendar1.SelectionStart, DateFormat.ShortDate)
-         If mask(cb) <> "" Then
-            Dim sa() As String = x.Split("/"c, "."c, "-"c)
-            If sa(0).Length = 1 Then sa(0) = "0" & sa(0)
-            If sa(1).Length = 1 Then sa(1) = "0" & sa(1)
-            Select Case mask(cb)
+         Dim datetext As String = FormatDateTime(MonthCalendar1.SelectionStart, DateFormat.ShortDate)
+         If mask(current) <> "" Then
+            Dim parts() As String = datetext.Split("/"c, "."c, "-"c)
+            If parts(0).Length = 1 Then parts(0) = "0" & parts(0)
+            If parts(1).Length = 1 Then parts(1) = "0" & parts(1)
+            Select Case mask(current)
                Case "00/00/0000"
-                  x = sa(0) & "/" & sa(1) & "/" & sa(2)
+                  datetext = parts(0) & "/" & parts(1) & "/" & parts(2)
                Case "00/00/00"
-                  x = sa(0) & "/" & sa(1) & "/" & sa(2).Substring(2)
+                  datetext = parts(0) & "/" & parts(1) & "/" & parts(2).Substring(2)
                Case "00.00.0000"
-                  x = sa(0) & "." & sa(1) & "." & sa(2)
+                  datetext = parts(0) & "." & parts(1) & "." & parts(2)
                Case "00.00.00"
-                  x = sa(0) & "." & sa(1) & "." & sa(2).Substring(2)
+                  datetext = parts(0) & "." & parts(1) & "." & parts(2).Substring(2)
             End Select
          End If
-         tb(currenttextbox).Text = x
+         tb(currenttextbox).Text = datetext
 
          Try
-            tb(cb).Focus()
+            tb(current).Focus()
             ' After filling, TAB moves focus to the next field.
             SendKeys.Send("{TAB}")
          Catch ex As Exception
-            tb(cb).Focus()
+            tb(current).Focus()
          End Try
       Catch ex As System.Exception
       End Try
@@ -420,22 +420,22 @@ Public Class FormIndexing
    End Sub
 
    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
-      Dim cb As Integer = currenttextbox
+      Dim current As Integer = currenttextbox
       ' An empty item or [Cancel] only closes the list. [Blank] clears the field.
       If (ListBox1.SelectedItem = "" Or ListBox1.SelectedItem = "[Cancel]") Then
-         tb(cb).Focus()
+         tb(current).Focus()
          ListBox1.Visible = False
       ElseIf ListBox1.SelectedItem = "[Blank]" Then
-         tb(cb).Text = ""
-         tb(cb).Focus()
+         tb(current).Text = ""
+         tb(current).Focus()
          SendKeys.Send("{TAB}")
       Else
          tb(currenttextbox).Text = ListBox1.SelectedItem
          Try
-            tb(cb).Focus()
+            tb(current).Focus()
             SendKeys.Send("{TAB}")
          Catch ex As Exception
-            tb(cb).Focus()
+            tb(current).Focus()
          End Try
       End If
    End Sub
@@ -768,12 +768,12 @@ Public Class FormIndexing
             ' At most 1000 files are kept, taken in GetFiles order and sorted only after the cut.
             ReDim arrayfiles(999)
             Dim j As Integer = 0
-            Dim filenam As String = OpenFileDialog2.FileName
-            Dim path As String = IO.Path.GetDirectoryName(filenam)
+            Dim filename As String = OpenFileDialog2.FileName
+            Dim path As String = IO.Path.GetDirectoryName(filename)
 
-            Dim sa() As String = System.IO.Directory.GetFiles(path, filter)
+            Dim files() As String = System.IO.Directory.GetFiles(path, filter)
 
-            For Each fl In sa
+            For Each fl In files
                arrayfiles(j) = fl
                j += 1
                If j = 1000 Then Exit For
@@ -781,7 +781,7 @@ Public Class FormIndexing
             ReDim Preserve arrayfiles(j - 1)
             Array.Sort(arrayfiles)
             Application.DoEvents()
-            arrayfileindex = Array.IndexOf(arrayfiles, filenam)
+            arrayfileindex = Array.IndexOf(arrayfiles, filename)
             ' Ctrl on the first call only builds the list and stays on the current file.
             If ModifierKeys = Keys.Control Then
                Exit Sub
@@ -1045,8 +1045,8 @@ Public Class FormIndexing
 #End Region
 
 #Region " shortcuts"
-   Sub shortcuts(ByVal s As Integer)
-      Select Case s
+   Sub shortcuts(ByVal code As Integer)
+      Select Case code
          Case 15
             openimage_init()
          Case 14
@@ -1081,13 +1081,13 @@ Public Class FormIndexing
          Case 116             'previous page display
             frmView.previouspage()
          Case 4              'change display
-            Dim dt As String = frmView.sizemethod
+            Dim sizemethod As String = frmView.sizemethod
             ' The display cycles actual → fit → width → actual.
-            If dt = "actual" Then
+            If sizemethod = "actual" Then
                frmView.displayfit()
-            ElseIf dt = "fit" Then
+            ElseIf sizemethod = "fit" Then
                frmView.displayfit2width()
-            ElseIf dt = "width" Then
+            ElseIf sizemethod = "width" Then
                frmView.displayactual()
             End If
          Case 21              'Close viewer
@@ -1257,20 +1257,20 @@ Public Class FormIndexing
          ' Ctrl+O = 15, Ctrl+N = 14, Ctrl+I = 9, Ctrl+Z = 26. These codes are the case numbers in
          ' shortcuts(). Codes 22 and 24 (Ctrl+V, Ctrl+X) are left to the text box so paste and cut
          ' still work.
-         Dim t As Integer = Asc(e.KeyChar)
-         If t = 22 Or t = 24 Then
+         Dim code As Integer = Asc(e.KeyChar)
+         If code = 22 Or code = 24 Then
             '-------------------
          Else
             e.Handled = True
-            shortcuts(t)
+            shortcuts(code)
             Application.DoEvents()
          End If
       ElseIf ModifierKeys = (Keys.Control + Keys.Shift) Then
-         Dim t As Integer = Asc(e.KeyChar)
+         Dim code As Integer = Asc(e.KeyChar)
          e.Handled = True
          ' Ctrl+Shift adds 100 to the control code, so Ctrl+Shift+P gives 116 (previous page) and
          ' Ctrl+Shift+R gives 118 (rotate 270). The menu handlers pass the same numbers.
-         shortcuts(t + 100)
+         shortcuts(code + 100)
          Application.DoEvents()
       Else
          Dim ch As String = e.KeyChar
