@@ -1147,36 +1147,36 @@ Public Class FormIndexing
          If pattern(currenttextbox) = "VERIFY" Then
             verificationstring = ""
             Dim pt As Point = tb(currenttextbox).PointToScreen(New Point(0, 0))
-            Dim s1 As String = "Enter data for " & lbl(currenttextbox).Text & vbCr & vbLf & vbCr & vbLf
-            Dim s2 As String = "To clear/cancel the entry, enter one or more spaces and press OK button."
+            Dim prompt As String = "Enter data for " & lbl(currenttextbox).Text & vbCr & vbLf & vbCr & vbLf
+            Dim clearhint As String = "To clear/cancel the entry, enter one or more spaces and press OK button."
             ' InputBox returns "" on Cancel, which leaves the field unchanged. A reply of only
             ' spaces is non-empty and clears the field.
-            Dim st1 As String = InputBox(s1 & s2, "Input", "", pt.X, pt.Y)
-            If st1.Trim <> "" Then
-               verificationstring = st1
+            Dim entry As String = InputBox(prompt & clearhint, "Input", "", pt.X, pt.Y)
+            If entry.Trim <> "" Then
+               verificationstring = entry
                ' The clipboard is cleared when it holds the first entry, so the confirming entry
                ' has to be typed rather than pasted. GetText gives "" for an empty clipboard, where
                ' Mono's GetDataObject gives Nothing.
                If Clipboard.GetText() = verificationstring Then
                   Clipboard.Clear()
                End If
-               Dim st2 As String = InputBox("For verification, enter same data again.", "Input", "", pt.X, pt.Y)
-               If st1.Trim <> "" Then
-                  If st2 = verificationstring Then
+               Dim confirm As String = InputBox("For verification, enter same data again.", "Input", "", pt.X, pt.Y)
+               If entry.Trim <> "" Then
+                  If confirm = verificationstring Then
                      tb(currenttextbox).Text = verificationstring
                   Else
                      If Clipboard.GetText() = verificationstring Then
                         Clipboard.Clear()
                      End If
                      verificationstring = ""
-                     Dim st1a As String = InputBox("Incorrect input, try again. " & s1, "Input", "", pt.X, pt.Y)
-                     If st1a.Trim <> "" Then
-                        verificationstring = st1a
+                     Dim retry As String = InputBox("Incorrect input, try again. " & prompt, "Input", "", pt.X, pt.Y)
+                     If retry.Trim <> "" Then
+                        verificationstring = retry
                         If Clipboard.GetText() = verificationstring Then
                            Clipboard.Clear()
                         End If
-                        Dim st2a As String = InputBox("For verification, enter same data again.", "Input", "", pt.X, pt.Y)
-                        If st2a = verificationstring Then
+                        Dim retryconfirm As String = InputBox("For verification, enter same data again.", "Input", "", pt.X, pt.Y)
+                        If retryconfirm = verificationstring Then
                            tb(currenttextbox).Text = verificationstring
                         Else
                            MessageBox.Show("Incorrect entry. Go back to the field and re-enter the data.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -1192,7 +1192,7 @@ Public Class FormIndexing
                End If
             Else
                verificationstring = ""
-               If st1 <> "" Then tb(currenttextbox).Text = ""
+               If entry <> "" Then tb(currenttextbox).Text = ""
             End If
             Try
                SendKeys.Send("{TAB}")
