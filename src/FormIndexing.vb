@@ -1433,7 +1433,7 @@ Public Class FormIndexing
    End Sub
 
    Public Function checkbeforeleave() As Boolean
-      Dim leave As Boolean = False
+      Dim unsaved As Boolean = False
       Try
          For j As Integer = 0 To nrcolumns - 1
             If tb(j).Text.Trim <> "" Then
@@ -1447,19 +1447,19 @@ Public Class FormIndexing
                   ElseIf mask(j) <> "" Then
                      If mask(j).Length <> tb(j).Text.Length Then
                      Else
-                        leave = True
+                        unsaved = True
                      End If
                   Else
-                     leave = True
+                     unsaved = True
                   End If
                End If
             End If
          Next
       Catch ex As Exception
       End Try
-      If leave Then
-         Dim st As String = "There may be un-saved data. You should always press 'OK Insert' or Clear' after you complete the entries." & vbCrLf & vbCrLf & "Click OK to leave the window WITHOUT saving the data."
-         If MessageBox.Show(st, "Archive", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
+      If unsaved Then
+         Dim msgtext As String = "There may be un-saved data. You should always press 'OK Insert' or Clear' after you complete the entries." & vbCrLf & vbCrLf & "Click OK to leave the window WITHOUT saving the data."
+         If MessageBox.Show(msgtext, "Archive", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
             Return True
          Else
             Return False
