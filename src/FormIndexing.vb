@@ -188,7 +188,6 @@ Public Class FormIndexing
    Sub insertrecord()
 
       Dim fld As String = ""
-      Dim b1 As String = ""
       Dim value As String = ""
       Dim placeholders As String = ""
 
@@ -267,8 +266,7 @@ Public Class FormIndexing
 
                      ' Values go in as positional ? placeholders. OLE DB ignores the "@p" names,
                      ' so vals must stay in the same order as the column list in fld.
-                     b1 = "[" & tableschema(0, j) & "]"
-                     fld = fld & b1 & ","
+                     fld = fld & "[" & tableschema(0, j) & "]" & ","
                      placeholders &= "?,"
                      vals.Add(fieldvalue(value, datatype))
 
@@ -1399,8 +1397,7 @@ Public Class FormIndexing
 
       If pattern.GetUpperBound(0) > -1 Then
          If pattern(currenttextbox).Trim <> "" Then
-            Dim st2 As String = pattern(currenttextbox)
-            If Not txt Like st2 Then
+            If Not txt Like pattern(currenttextbox) Then
                MessageBox.Show("Text does not match pattern (" & pattern(currenttextbox) & ").", "Edit data", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                tb(currenttextbox).Focus()
             Else
