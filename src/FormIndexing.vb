@@ -281,8 +281,7 @@ Public Class FormIndexing
 
             cn.ConnectionString = connectionstring
             cn.Open()
-            Dim cmd As New OleDbCommand
-            cmd = New OleDbCommand(sqlstr, cn)
+            Dim cmd As New OleDbCommand(sqlstr, cn)
             For k As Integer = 0 To vals.Count - 1
                cmd.Parameters.AddWithValue("@p" & k, vals(k))
             Next
@@ -852,8 +851,7 @@ Public Class FormIndexing
       Dim cn As New OleDbConnection
       cn.ConnectionString = connectionstring
       cn.Open()
-      Dim cmd As New OleDbCommand
-      cmd = New OleDbCommand(sqlstr, cn)
+      Dim cmd As New OleDbCommand(sqlstr, cn)
 
 
       Try
