@@ -55,9 +55,9 @@ Public Class FormIndexing
             ' listspecs holds one pick list per column, separated by ";" and in column order.
             ' Entries beyond nrcolumns throw, and the empty Catch drops them while keeping those
             ' already copied.
-            Dim sa() As String = listspecs.Split(";")
-            For k As Integer = 0 To sa.GetUpperBound(0)
-               dropdown(k) = sa(k)
+            Dim lists() As String = listspecs.Split(";")
+            For k As Integer = 0 To lists.GetUpperBound(0)
+               dropdown(k) = lists(k)
             Next
          End If
       Catch ex As Exception
@@ -188,9 +188,8 @@ Public Class FormIndexing
    Sub insertrecord()
 
       Dim fld As String = ""
-      Dim b1 As String = ""
-      Dim b2 As String = ""
-      Dim fil As String = ""
+      Dim value As String = ""
+      Dim placeholders As String = ""
 
       sqlstr = ""
       ' The id field is blanked so the identity column never appears in the INSERT, because blank
@@ -198,7 +197,7 @@ Public Class FormIndexing
       tb(Id_index).Text = ""
 
       Dim cn As New OleDbConnection
-      Dim newerecord As Boolean = False
+      Dim newrecord As Boolean = False
       Dim oldfile As String = If(IMG_index >= 0, tb(IMG_index).Text, "")
       Dim vals As New System.Collections.Generic.List(Of Object)
 
@@ -209,16 +208,16 @@ Public Class FormIndexing
          If tb(j).Text.Trim <> "" And tb(j).Text <> "False" Then
             If IMG_index >= 0 Then
                If tb(j).Text <> oldfile Then
-                  newerecord = True
+                  newrecord = True
                End If
             Else
-               newerecord = True
+               newrecord = True
             End If
          End If
       Next
 
-      If IMG_index >= 0 And nrcolumns = 2 Then newerecord = True
-      If newerecord = False Then
+      If IMG_index >= 0 And nrcolumns = 2 Then newrecord = True
+      If newrecord = False Then
          MessageBox.Show("Please enter the data.", "Insert", MessageBoxButtons.OK)
          If tb(0).Visible = True Then
             tb(currenttextbox).BackColor = SystemColors.Control
@@ -252,39 +251,37 @@ Public Class FormIndexing
                repeats(j) = tb(j).Text
                If tb(j).Text.Trim <> "" Then
                   '-----------------
-                  b2 = tb(j).Text.Trim
+                  value = tb(j).Text.Trim
                   Dim datatype As String = tableschema(1, j)
                   ' A masked date that is not a real date is dropped from the INSERT. An unmasked
                   ' one goes to CDate, and bad text raises the error shown in the Catch.
                   If datatype = "System.DateTime" Then
                      If mask(j) <> "" Then
-                        If Not IsDate(b2) Then
-                           b2 = ""
+                        If Not IsDate(value) Then
+                           value = ""
                         End If
                      End If
                   End If
-                  If b2 <> "" Then
+                  If value <> "" Then
 
                      ' Values go in as positional ? placeholders. OLE DB ignores the "@p" names,
                      ' so vals must stay in the same order as the column list in fld.
-                     b1 = "[" & tableschema(0, j) & "]"
-                     fld = fld & b1 & ","
-                     fil &= "?,"
-                     vals.Add(fieldvalue(b2, datatype))
+                     fld = fld & "[" & tableschema(0, j) & "]" & ","
+                     placeholders &= "?,"
+                     vals.Add(fieldvalue(value, datatype))
 
                   End If
                End If
             Next
             ' If no field qualifies, fld is empty, Substring throws, and the Catch reports it.
             fld = fld.Substring(0, fld.Length - 1)
-            fil = fil.Substring(0, fil.Length - 1)
+            placeholders = placeholders.Substring(0, placeholders.Length - 1)
 
-            sqlstr = "INSERT INTO [" & tablename & "] (" & fld & ") VALUES (" & fil & ")"
+            sqlstr = "INSERT INTO [" & tablename & "] (" & fld & ") VALUES (" & placeholders & ")"
 
             cn.ConnectionString = connectionstring
             cn.Open()
-            Dim cmd As New OleDbCommand
-            cmd = New OleDbCommand(sqlstr, cn)
+            Dim cmd As New OleDbCommand(sqlstr, cn)
             For k As Integer = 0 To vals.Count - 1
                cmd.Parameters.AddWithValue("@p" & k, vals(k))
             Next
@@ -295,13 +292,13 @@ Public Class FormIndexing
                cn.Close()
             End If
 
-            Dim cmd0 As New OleDbCommand
+            Dim identitycmd As New OleDbCommand
             ' @@IDENTITY is per connection, so it must run on cn before Close to return the
             ' autonumber this INSERT created.
-            cmd0.CommandText = "SELECT @@IDENTITY"
-            cmd0.Connection = cn
+            identitycmd.CommandText = "SELECT @@IDENTITY"
+            identitycmd.Connection = cn
             ' Integer.Parse means the generated id must fit in an Int32.
-            tb(Id_index).Text = Integer.Parse(cmd0.ExecuteScalar.ToString())
+            tb(Id_index).Text = Integer.Parse(identitycmd.ExecuteScalar.ToString())
             cn.Close()
 
             ' The file is moved only after the record is stored, so a failed insert leaves the
@@ -382,34 +379,34 @@ Public Class FormIndexing
 
    Private Sub MonthCalendar1_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles MonthCalendar1.DateSelected
       Try
-         Dim cb As Integer = currenttextbox
+         Dim current As Integer = currenttextbox
          ' The short date is split on "/", "." or "-", and its parts keep their order. One-digit
          ' parts are zero-padded (3 becomes 03), and the two-digit masks keep only the last two
          ' digits of the year. Any failure is swallowed.
-         Dim x As String = FormatDateTime(MonthCalendar1.SelectionStart, DateFormat.ShortDate)
-         If mask(cb) <> "" Then
-            Dim sa() As String = x.Split("/"c, "."c, "-"c)
-            If sa(0).Length = 1 Then sa(0) = "0" & sa(0)
-            If sa(1).Length = 1 Then sa(1) = "0" & sa(1)
-            Select Case mask(cb)
+         Dim datetext As String = FormatDateTime(MonthCalendar1.SelectionStart, DateFormat.ShortDate)
+         If mask(current) <> "" Then
+            Dim parts() As String = datetext.Split("/"c, "."c, "-"c)
+            If parts(0).Length = 1 Then parts(0) = "0" & parts(0)
+            If parts(1).Length = 1 Then parts(1) = "0" & parts(1)
+            Select Case mask(current)
                Case "00/00/0000"
-                  x = sa(0) & "/" & sa(1) & "/" & sa(2)
+                  datetext = parts(0) & "/" & parts(1) & "/" & parts(2)
                Case "00/00/00"
-                  x = sa(0) & "/" & sa(1) & "/" & sa(2).Substring(2)
+                  datetext = parts(0) & "/" & parts(1) & "/" & parts(2).Substring(2)
                Case "00.00.0000"
-                  x = sa(0) & "." & sa(1) & "." & sa(2)
+                  datetext = parts(0) & "." & parts(1) & "." & parts(2)
                Case "00.00.00"
-                  x = sa(0) & "." & sa(1) & "." & sa(2).Substring(2)
+                  datetext = parts(0) & "." & parts(1) & "." & parts(2).Substring(2)
             End Select
          End If
-         tb(currenttextbox).Text = x
+         tb(currenttextbox).Text = datetext
 
          Try
-            tb(cb).Focus()
+            tb(current).Focus()
             ' After filling, TAB moves focus to the next field.
             SendKeys.Send("{TAB}")
          Catch ex As Exception
-            tb(cb).Focus()
+            tb(current).Focus()
          End Try
       Catch ex As System.Exception
       End Try
@@ -420,22 +417,22 @@ Public Class FormIndexing
    End Sub
 
    Private Sub ListBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
-      Dim cb As Integer = currenttextbox
+      Dim current As Integer = currenttextbox
       ' An empty item or [Cancel] only closes the list. [Blank] clears the field.
       If (ListBox1.SelectedItem = "" Or ListBox1.SelectedItem = "[Cancel]") Then
-         tb(cb).Focus()
+         tb(current).Focus()
          ListBox1.Visible = False
       ElseIf ListBox1.SelectedItem = "[Blank]" Then
-         tb(cb).Text = ""
-         tb(cb).Focus()
+         tb(current).Text = ""
+         tb(current).Focus()
          SendKeys.Send("{TAB}")
       Else
          tb(currenttextbox).Text = ListBox1.SelectedItem
          Try
-            tb(cb).Focus()
+            tb(current).Focus()
             SendKeys.Send("{TAB}")
          Catch ex As Exception
-            tb(cb).Focus()
+            tb(current).Focus()
          End Try
       End If
    End Sub
@@ -768,12 +765,12 @@ Public Class FormIndexing
             ' At most 1000 files are kept, taken in GetFiles order and sorted only after the cut.
             ReDim arrayfiles(999)
             Dim j As Integer = 0
-            Dim filenam As String = OpenFileDialog2.FileName
-            Dim path As String = IO.Path.GetDirectoryName(filenam)
+            Dim filename As String = OpenFileDialog2.FileName
+            Dim path As String = IO.Path.GetDirectoryName(filename)
 
-            Dim sa() As String = System.IO.Directory.GetFiles(path, filter)
+            Dim files() As String = System.IO.Directory.GetFiles(path, filter)
 
-            For Each fl In sa
+            For Each fl In files
                arrayfiles(j) = fl
                j += 1
                If j = 1000 Then Exit For
@@ -781,7 +778,7 @@ Public Class FormIndexing
             ReDim Preserve arrayfiles(j - 1)
             Array.Sort(arrayfiles)
             Application.DoEvents()
-            arrayfileindex = Array.IndexOf(arrayfiles, filenam)
+            arrayfileindex = Array.IndexOf(arrayfiles, filename)
             ' Ctrl on the first call only builds the list and stays on the current file.
             If ModifierKeys = Keys.Control Then
                Exit Sub
@@ -812,50 +809,49 @@ Public Class FormIndexing
 #Region "update"
 
    Private Sub ButtonUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonUpdate.Click
-      Dim b0 As String = ""
-      Dim b1 As String = ""
-      Dim b2 As String = ""
+      Dim assignments As String = ""
+      Dim column As String = ""
+      Dim value As String = ""
       Dim vals As New System.Collections.Generic.List(Of String)
       Dim types As New System.Collections.Generic.List(Of String)
       For j As Integer = 0 To nrcolumns - 1
          Dim dt As String = tableschema(1, j)
          If tb(j).Text.Trim <> "" Then
-            b1 = tableschema(0, j)
-            If b1 <> Id_name Then
-               b1 = "[" & tableschema(0, j) & "]"
-               b2 = tb(j).Text.Trim
+            column = tableschema(0, j)
+            If column <> Id_name Then
+               column = "[" & tableschema(0, j) & "]"
+               value = tb(j).Text.Trim
                If dt = "System.DateTime" Then
                   If mask(j) <> "" Then
-                     If Not IsDate(b2) Then
-                        b2 = ""
+                     If Not IsDate(value) Then
+                        value = ""
                      End If
                   End If
                End If
-               b1 = "[" & tableschema(0, j) & "]"
+               column = "[" & tableschema(0, j) & "]"
                ' A masked date that is not a real date is written as NULL, like a blank field.
-               b0 &= "," & b1 & If(b2 = "", "= NULL", "= ?")
-               If b2 <> "" Then
-                  vals.Add(b2)
+               assignments &= "," & column & If(value = "", "= NULL", "= ?")
+               If value <> "" Then
+                  vals.Add(value)
                   types.Add(dt)
                End If
             End If
          Else
-            b1 = "[" & tableschema(0, j) & "]"
+            column = "[" & tableschema(0, j) & "]"
             ' Blank fields are written as NULL. Only non-blank fields use ? parameters, in order.
-            b0 &= "," & b1 & "= NULL"
+            assignments &= "," & column & "= NULL"
          End If
       Next
-      If b0.StartsWith(",") Then
-         b0 = b0.Substring(1)
+      If assignments.StartsWith(",") Then
+         assignments = assignments.Substring(1)
       End If
-      sqlstr = "UPDATE [" & tablename & "] SET " & b0 & " WHERE [" & Id_name & "] = " & primaryindex
-      b0 = b0.Substring(1)
+      sqlstr = "UPDATE [" & tablename & "] SET " & assignments & " WHERE [" & Id_name & "] = " & primaryindex
+      assignments = assignments.Substring(1)
 
       Dim cn As New OleDbConnection
       cn.ConnectionString = connectionstring
       cn.Open()
-      Dim cmd As New OleDbCommand
-      cmd = New OleDbCommand(sqlstr, cn)
+      Dim cmd As New OleDbCommand(sqlstr, cn)
 
 
       Try
@@ -864,7 +860,7 @@ Public Class FormIndexing
             ' connection.
             cmd.Parameters.AddWithValue("@p" & k, fieldvalue(vals(k), types(k)))
          Next
-         Dim j As Integer = cmd.ExecuteNonQuery()
+         Dim rcds As Integer = cmd.ExecuteNonQuery()
          MessageBox.Show("Record updated", "Update", MessageBoxButtons.OK)
          cn.Close()
       Catch ex As Exception
@@ -982,11 +978,11 @@ Public Class FormIndexing
       ' Page items appear only when the viewer holds more than one page.
       If frmView.nrpages > 1 Then
          NextPageToolStripMenuItem.Visible = True
-         PrevioustPageToolStripMenuItem.Visible = True
+         PreviousPageToolStripMenuItem.Visible = True
          ToolStripSeparator4.Visible = True
       Else
          NextPageToolStripMenuItem.Visible = False
-         PrevioustPageToolStripMenuItem.Visible = False
+         PreviousPageToolStripMenuItem.Visible = False
          ToolStripSeparator4.Visible = False
       End If
       OKInsertToolStripMenuItem.Enabled = ButtonConfirm.Enabled
@@ -1030,7 +1026,7 @@ Public Class FormIndexing
       shortcuts(16)
    End Sub
 
-   Private Sub PrevioustPageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevioustPageToolStripMenuItem.Click
+   Private Sub PreviousPageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreviousPageToolStripMenuItem.Click
       shortcuts(116)
    End Sub
 
@@ -1045,8 +1041,8 @@ Public Class FormIndexing
 #End Region
 
 #Region " shortcuts"
-   Sub shortcuts(ByVal s As Integer)
-      Select Case s
+   Sub shortcuts(ByVal code As Integer)
+      Select Case code
          Case 15
             openimage_init()
          Case 14
@@ -1081,13 +1077,13 @@ Public Class FormIndexing
          Case 116             'previous page display
             frmView.previouspage()
          Case 4              'change display
-            Dim dt As String = frmView.sizemethod
+            Dim sizemethod As String = frmView.sizemethod
             ' The display cycles actual → fit → width → actual.
-            If dt = "actual" Then
+            If sizemethod = "actual" Then
                frmView.displayfit()
-            ElseIf dt = "fit" Then
+            ElseIf sizemethod = "fit" Then
                frmView.displayfit2width()
-            ElseIf dt = "width" Then
+            ElseIf sizemethod = "width" Then
                frmView.displayactual()
             End If
          Case 21              'Close viewer
@@ -1147,36 +1143,36 @@ Public Class FormIndexing
          If pattern(currenttextbox) = "VERIFY" Then
             verificationstring = ""
             Dim pt As Point = tb(currenttextbox).PointToScreen(New Point(0, 0))
-            Dim s1 As String = "Enter data for " & lbl(currenttextbox).Text & vbCr & vbLf & vbCr & vbLf
-            Dim s2 As String = "To clear/cancel the entry, enter one or more spaces and press OK button."
+            Dim prompt As String = "Enter data for " & lbl(currenttextbox).Text & vbCr & vbLf & vbCr & vbLf
+            Dim clearhint As String = "To clear/cancel the entry, enter one or more spaces and press OK button."
             ' InputBox returns "" on Cancel, which leaves the field unchanged. A reply of only
             ' spaces is non-empty and clears the field.
-            Dim st1 As String = InputBox(s1 & s2, "Input", "", pt.X, pt.Y)
-            If st1.Trim <> "" Then
-               verificationstring = st1
+            Dim entry As String = InputBox(prompt & clearhint, "Input", "", pt.X, pt.Y)
+            If entry.Trim <> "" Then
+               verificationstring = entry
                ' The clipboard is cleared when it holds the first entry, so the confirming entry
                ' has to be typed rather than pasted. GetText gives "" for an empty clipboard, where
                ' Mono's GetDataObject gives Nothing.
                If Clipboard.GetText() = verificationstring Then
                   Clipboard.Clear()
                End If
-               Dim st2 As String = InputBox("For verification, enter same data again.", "Input", "", pt.X, pt.Y)
-               If st1.Trim <> "" Then
-                  If st2 = verificationstring Then
+               Dim confirm As String = InputBox("For verification, enter same data again.", "Input", "", pt.X, pt.Y)
+               If entry.Trim <> "" Then
+                  If confirm = verificationstring Then
                      tb(currenttextbox).Text = verificationstring
                   Else
                      If Clipboard.GetText() = verificationstring Then
                         Clipboard.Clear()
                      End If
                      verificationstring = ""
-                     Dim st1a As String = InputBox("Incorrect input, try again. " & s1, "Input", "", pt.X, pt.Y)
-                     If st1a.Trim <> "" Then
-                        verificationstring = st1a
+                     Dim retry As String = InputBox("Incorrect input, try again. " & prompt, "Input", "", pt.X, pt.Y)
+                     If retry.Trim <> "" Then
+                        verificationstring = retry
                         If Clipboard.GetText() = verificationstring Then
                            Clipboard.Clear()
                         End If
-                        Dim st2a As String = InputBox("For verification, enter same data again.", "Input", "", pt.X, pt.Y)
-                        If st2a = verificationstring Then
+                        Dim retryconfirm As String = InputBox("For verification, enter same data again.", "Input", "", pt.X, pt.Y)
+                        If retryconfirm = verificationstring Then
                            tb(currenttextbox).Text = verificationstring
                         Else
                            MessageBox.Show("Incorrect entry. Go back to the field and re-enter the data.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -1192,7 +1188,7 @@ Public Class FormIndexing
                End If
             Else
                verificationstring = ""
-               If st1 <> "" Then tb(currenttextbox).Text = ""
+               If entry <> "" Then tb(currenttextbox).Text = ""
             End If
             Try
                SendKeys.Send("{TAB}")
@@ -1257,20 +1253,20 @@ Public Class FormIndexing
          ' Ctrl+O = 15, Ctrl+N = 14, Ctrl+I = 9, Ctrl+Z = 26. These codes are the case numbers in
          ' shortcuts(). Codes 22 and 24 (Ctrl+V, Ctrl+X) are left to the text box so paste and cut
          ' still work.
-         Dim t As Integer = Asc(e.KeyChar)
-         If t = 22 Or t = 24 Then
+         Dim code As Integer = Asc(e.KeyChar)
+         If code = 22 Or code = 24 Then
             '-------------------
          Else
             e.Handled = True
-            shortcuts(t)
+            shortcuts(code)
             Application.DoEvents()
          End If
       ElseIf ModifierKeys = (Keys.Control + Keys.Shift) Then
-         Dim t As Integer = Asc(e.KeyChar)
+         Dim code As Integer = Asc(e.KeyChar)
          e.Handled = True
          ' Ctrl+Shift adds 100 to the control code, so Ctrl+Shift+P gives 116 (previous page) and
          ' Ctrl+Shift+R gives 118 (rotate 270). The menu handlers pass the same numbers.
-         shortcuts(t + 100)
+         shortcuts(code + 100)
          Application.DoEvents()
       Else
          Dim ch As String = e.KeyChar
@@ -1399,8 +1395,7 @@ Public Class FormIndexing
 
       If pattern.GetUpperBound(0) > -1 Then
          If pattern(currenttextbox).Trim <> "" Then
-            Dim st2 As String = pattern(currenttextbox)
-            If Not txt Like st2 Then
+            If Not txt Like pattern(currenttextbox) Then
                MessageBox.Show("Text does not match pattern (" & pattern(currenttextbox) & ").", "Edit data", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                tb(currenttextbox).Focus()
             Else
@@ -1433,7 +1428,7 @@ Public Class FormIndexing
    End Sub
 
    Public Function checkbeforeleave() As Boolean
-      Dim leave As Boolean = False
+      Dim unsaved As Boolean = False
       Try
          For j As Integer = 0 To nrcolumns - 1
             If tb(j).Text.Trim <> "" Then
@@ -1447,19 +1442,19 @@ Public Class FormIndexing
                   ElseIf mask(j) <> "" Then
                      If mask(j).Length <> tb(j).Text.Length Then
                      Else
-                        leave = True
+                        unsaved = True
                      End If
                   Else
-                     leave = True
+                     unsaved = True
                   End If
                End If
             End If
          Next
       Catch ex As Exception
       End Try
-      If leave Then
-         Dim st As String = "There may be un-saved data. You should always press 'OK Insert' or Clear' after you complete the entries." & vbCrLf & vbCrLf & "Click OK to leave the window WITHOUT saving the data."
-         If MessageBox.Show(st, "Archive", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
+      If unsaved Then
+         Dim msgtext As String = "There may be un-saved data. You should always press 'OK Insert' or Clear' after you complete the entries." & vbCrLf & vbCrLf & "Click OK to leave the window WITHOUT saving the data."
+         If MessageBox.Show(msgtext, "Archive", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then
             Return True
          Else
             Return False
